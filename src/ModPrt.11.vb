@@ -87,7 +87,7 @@ Partial Module ModPrt
             rc = 1
 
             ' The heading table is added before the first row. The same objTable is passed to
-            ' every Honkouji_NextPage call.
+            ' every Torrorel_NextPage call.
             objTable = GetRenderTable(strData, ichididttititle, baseFont, 0)
             objTable.Style.Borders.Top = New C1.C1Preview.LineDef("1pt", Drawing.Color.Black)
             objTable.Style.Borders.Bottom = New C1.C1Preview.LineDef("1pt", Drawing.Color.Black)
@@ -115,18 +115,18 @@ Partial Module ModPrt
                 ' intRows.
                 Select Case DRow("SansyutuID")
                     Case 0
-                        ' Only this code gets two extra rows from Honkouji_Fusokudo, placed before
+                        ' Only this code gets two extra rows from Torrorel_Fusokudo, placed before
                         ' its own row. Each of s1 and s2 is added straight after the row number,
                         ' so it must bring all the other columns itself.
                         If "" & DRow("CODE") = "Y2E010G00" Then
                             '現場製品で無く、試験求積項目は一つの工種で構成
                             ''工種毎　改ページ↓
                             If intRows >= 32 Then
-                                Call Honkouji_NextPage(objPrepo, PageNo, intRows, objTable)
+                                Call Torrorel_NextPage(objPrepo, PageNo, intRows, objTable)
                             End If
                             Dim s1 As String = ""
                             Dim s2 As String = ""
-                            Call Honkouji_Fusokudo(CONt, s1, s2)
+                            Call Torrorel_Fusokudo(CONt, s1, s2)
                             Dim objTableS1 As RenderTable
                             objTableS1 = GetRenderTable(strLine, CStr(rc) & s1, baseFont, 0)
                             ' Column 2 is the work-type name. Only that column is set in the
@@ -137,7 +137,7 @@ Partial Module ModPrt
                             rc += 1
                             ''工種毎　改ページ↓
                             If intRows >= 32 Then
-                                Call Honkouji_NextPage(objPrepo, PageNo, intRows, objTable)
+                                Call Torrorel_NextPage(objPrepo, PageNo, intRows, objTable)
                             End If
                             Dim objTableS2 As RenderTable
                             objTableS2 = GetRenderTable(strLine, CStr(rc) & s2, baseFont, 0)
@@ -148,7 +148,7 @@ Partial Module ModPrt
                         End If
                         ''工種毎　改ページ↓
                         If intRows >= 32 Then
-                            Call Honkouji_NextPage(objPrepo, PageNo, intRows, objTable)
+                            Call Torrorel_NextPage(objPrepo, PageNo, intRows, objTable)
                         End If
 
                         NextData = CStr(rc) & NextData
@@ -185,7 +185,7 @@ Partial Module ModPrt
                             total = 0
                             For Each sinrowG In DTGyosyu.Rows
                                 If intRows >= 32 Then
-                                    Call Honkouji_NextPage(objPrepo, PageNo, intRows, objTable)
+                                    Call Torrorel_NextPage(objPrepo, PageNo, intRows, objTable)
                                 End If
                                 If "" & DRow("intDoshituBunrui") = "" Then
                                     ' Format to "0.0" is assigned back to a Single, so each amount
@@ -244,7 +244,7 @@ Partial Module ModPrt
                             total = 0
                             For Each Rowdoshitu In DTGyosyu.Rows
                                 If intRows >= 32 Then
-                                    Call Honkouji_NextPage(objPrepo, PageNo, intRows, objTable)
+                                    Call Torrorel_NextPage(objPrepo, PageNo, intRows, objTable)
                                 End If
                                 ' When the soil's blnMoridoJyoken1 is False and a second
                                 ' classification is set, the amount is read from dat_Risseki
@@ -328,7 +328,7 @@ Partial Module ModPrt
                             total = 0
                             For Each wkRRSumRow In DTGyosyu.Rows
                                 If intRows >= 32 Then
-                                    Call Honkouji_NextPage(objPrepo, PageNo, intRows, objTable)
+                                    Call Torrorel_NextPage(objPrepo, PageNo, intRows, objTable)
                                 End If
                                 ab = Format(IIf(IsDBNull(wkRRSumRow("sngRissekiの合計")), 0, wkRRSumRow("sngRissekiの合計")), "0.0")
                                 If "" & DRow("intDoshituBunrui") = "" Then
@@ -376,7 +376,7 @@ Partial Module ModPrt
                             total = 0
                             For Each Rowdoshitu In DTGyosyu.Rows
                                 If intRows >= 32 Then
-                                    Call Honkouji_NextPage(objPrepo, PageNo, intRows, objTable)
+                                    Call Torrorel_NextPage(objPrepo, PageNo, intRows, objTable)
                                 End If
                                 strSQL = "SELECT Sum(dat_DosekiCyosyo.sglDoryo) AS sumdoryo"
                                 strSQL &= " From dat_DosekiCyosyo "
@@ -448,7 +448,7 @@ Partial Module ModPrt
                             total = 0
                             For Each wkRRSumRow In DTGyosyu.Rows
                                 If intRows >= 32 Then
-                                    Call Honkouji_NextPage(objPrepo, PageNo, intRows, objTable)
+                                    Call Torrorel_NextPage(objPrepo, PageNo, intRows, objTable)
                                 End If
                                 ab = Format(IIf(IsDBNull(wkRRSumRow("sngRissekiの合計")), 0, wkRRSumRow("sngRissekiの合計")), "0.0")
                                 If "" & DRow("intDoshituBunrui") = "" Then
@@ -485,7 +485,7 @@ Partial Module ModPrt
                             If "" & DRow("intDoshituBunrui") = "" Then
                                 ''工種毎　改ページ↓
                                 If intRows >= 32 Then
-                                    Call Honkouji_NextPage(objPrepo, PageNo, intRows, objTable)
+                                    Call Torrorel_NextPage(objPrepo, PageNo, intRows, objTable)
                                 End If
 
                                 ab = IIf(IsDBNull(DRowTenatu("sngSumDoryo")), 0, DRowTenatu("sngSumDoryo"))
@@ -511,7 +511,7 @@ Partial Module ModPrt
                                 '数量がない場合は、一行で出力
                                 If total = 0 Then
                                     If intRows >= 32 Then
-                                        Call Honkouji_NextPage(objPrepo, PageNo, intRows, objTable)
+                                        Call Torrorel_NextPage(objPrepo, PageNo, intRows, objTable)
                                     End If
                                     ab = IIf(IsDBNull(DRowTenatu("sngSumDoryo")), 0, DRowTenatu("sngSumDoryo"))
                                     ab = Format(ab, "0.0")
@@ -525,7 +525,7 @@ Partial Module ModPrt
                                     For Each Rowdoshitu As DataRow In DTDoshitu.Rows
                                         ''工種毎　改ページ↓
                                         If intRows >= 32 Then
-                                            Call Honkouji_NextPage(objPrepo, PageNo, intRows, objTable)
+                                            Call Torrorel_NextPage(objPrepo, PageNo, intRows, objTable)
                                         End If
                                         ab = DRowTenatu("sngDoryo" & CStr(Rowdoshitu("bytDkbn")) & CStr(Rowdoshitu("bytDoshituJyun")))
                                         ab = Format(ab, "0.0")
@@ -561,7 +561,7 @@ Partial Module ModPrt
                         For Each rs As DataRow In DTGyosyu.Rows
                             ''工種毎　改ページ↓
                             If intRows >= 32 Then
-                                Call Honkouji_NextPage(objPrepo, PageNo, intRows, objTable)
+                                Call Torrorel_NextPage(objPrepo, PageNo, intRows, objTable)
                             End If
                             NextData = "||"
                             NextData &= "|" & rs("strSCode")

@@ -94,7 +94,7 @@ Partial Module ModPrt
             .PageSettings.BottomMargin = 0
         End With
 
-        If sdmCommon.planMode <> CanStartEnum.sdmCom_Seisan Then
+        If sdmCommon.planMode <> sdmCommon.enumPlanMode.Seisan Then
             fc = sdmCommon.EW_P_Henkou
         Else
             fc = sdmCommon.EW_P_Seisan
@@ -211,14 +211,14 @@ Partial Module ModPrt
                         End If
 
                         ' No change marking is done in the sdmCom_Tousyo mode.
-                        If sdmCommon.planMode <> CanStartEnum.sdmCom_Tousyo Then
+                        If sdmCommon.planMode <> sdmCommon.enumPlanMode.Moto Then
 
                             If sdmCommon2.cvNullToString(AL(0)) <> sdmCommon2.cvNullToString(matchrow("strMorido")) Then
                                 GdAttend = True
                                 GdNashi(0) = True
 
                                 If IS_COLOR Then
-                                    If sdmCommon.planMode <> CanStartEnum.sdmCom_Seisan Then
+                                    If sdmCommon.planMode <> sdmCommon.enumPlanMode.Seisan Then
                                     End If
                                 Else
                                 End If
@@ -237,7 +237,7 @@ Partial Module ModPrt
                                 prtRow = prtRow & matchrow("strRotai" & CStr(i))
                             End If
 
-                            If sdmCommon.planMode <> CanStartEnum.sdmCom_Tousyo Then
+                            If sdmCommon.planMode <> sdmCommon.enumPlanMode.Moto Then
 
                                 ' Prefixing "" turns a null field into an empty string, so a null
                                 ' and an empty previous value both count as unchanged.
@@ -246,7 +246,7 @@ Partial Module ModPrt
                                     GdNashi(i) = True
 
                                     If IS_COLOR Then
-                                        If sdmCommon.planMode <> CanStartEnum.sdmCom_Seisan Then
+                                        If sdmCommon.planMode <> sdmCommon.enumPlanMode.Seisan Then
                                         End If
                                     End If
 
@@ -266,14 +266,14 @@ Partial Module ModPrt
                                 prtRow = prtRow & matchrow("strRotoko" & CStr(i))
                             End If
 
-                            If sdmCommon.planMode <> CanStartEnum.sdmCom_Tousyo Then
+                            If sdmCommon.planMode <> sdmCommon.enumPlanMode.Moto Then
 
                                 If sdmCommon2.cvNullToString(AL(i + 4)) <> ("" & matchrow("strRotoko" & CStr(i))) Then
                                     GdAttend = True
                                     GdNashi(i + 4) = True
 
                                     If IS_COLOR Then
-                                        If sdmCommon.planMode <> CanStartEnum.sdmCom_Seisan Then
+                                        If sdmCommon.planMode <> sdmCommon.enumPlanMode.Seisan Then
                                         End If
                                     End If
 
@@ -292,19 +292,19 @@ Partial Module ModPrt
                             prtRow = prtRow & matchrow("strTotal")
                         End If
 
-                        If sdmCommon.planMode <> CanStartEnum.sdmCom_Tousyo And GdAttend = True Then
+                        If sdmCommon.planMode <> sdmCommon.enumPlanMode.Moto And GdAttend = True Then
 
                             GdNashi(9) = True
 
                             If IS_COLOR Then
-                                If sdmCommon.planMode <> CanStartEnum.sdmCom_Seisan Then
+                                If sdmCommon.planMode <> sdmCommon.enumPlanMode.Seisan Then
                                 End If
                             End If
                         End If
 
                         Dim t3 As RenderTable = GetRenderTable(StyleB(0), prtRow, pFontK, 0)
 
-                        If sdmCommon.planMode <> CanStartEnum.sdmCom_Tousyo Then
+                        If sdmCommon.planMode <> sdmCommon.enumPlanMode.Moto Then
                             For i = 0 To 9
                                 If GdNashi(i) = True Then
                                     If IS_COLOR Then
@@ -356,13 +356,13 @@ Partial Module ModPrt
                 ' A zero subtotal prints blank. A value such as 12345.67 prints as "12,345.7".
                 prtRow = prtRow & Format(GdTotal(0), "#,###,##0.0")
             End If
-            If sdmCommon.planMode <> CanStartEnum.sdmCom_Tousyo And GdNashi(0) = True Then
+            If sdmCommon.planMode <> sdmCommon.enumPlanMode.Moto And GdNashi(0) = True Then
                 FGenten(0) = True
             End If
 
             j = 1
             Do While j <= 8
-                If sdmCommon.planMode <> CanStartEnum.sdmCom_Tousyo And GdNashi(j) = True Then
+                If sdmCommon.planMode <> sdmCommon.enumPlanMode.Moto And GdNashi(j) = True Then
                     FGenten(j) = True
                 End If
                 prtRow = prtRow & "|"
@@ -382,12 +382,12 @@ Partial Module ModPrt
                 prtRow = prtRow & Format(GdTotal(9), "#,###,##0.0")
             End If
 
-            If sdmCommon.planMode <> CanStartEnum.sdmCom_Tousyo And GdNashi(9) = True Then
+            If sdmCommon.planMode <> sdmCommon.enumPlanMode.Moto And GdNashi(9) = True Then
                 FGenten(9) = True
             End If
 
             Dim t4 As RenderTable = GetRenderTable(StyleB(1), prtRow, pFontK, 0)
-            If sdmCommon.planMode <> CanStartEnum.sdmCom_Tousyo Then
+            If sdmCommon.planMode <> sdmCommon.enumPlanMode.Moto Then
                 For i = 0 To 9
                     If GdNashi(i) = True Then
                         If IS_COLOR Then
@@ -439,7 +439,7 @@ Partial Module ModPrt
 
                 Dim t5 As RenderTable = GetRenderTable(StyleB(1), prtRow, pFontK, 0)
 
-                If sdmCommon.planMode <> CanStartEnum.sdmCom_Tousyo Then
+                If sdmCommon.planMode <> sdmCommon.enumPlanMode.Moto Then
                     For i = 0 To 9
                         If FGenten(i) = True Then
                             If IS_COLOR Then

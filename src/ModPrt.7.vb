@@ -59,7 +59,7 @@ Partial Module ModPrt
         LineDefB = New LineDef(CType("0.1pt", Unit), System.Drawing.Color.Black)
         LineDefT = New LineDef(CType("0.5pt", Unit), System.Drawing.Color.Black)
 
-        strRname = Rname("", "")
+        strRname = get_Rname("", "")
 
 
         Db = OpenDatabase("Tmp.ewj", GPath)

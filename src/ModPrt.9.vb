@@ -19,7 +19,7 @@ Partial Module ModPrt
         Dim SQL As String
         Dim strRName As String
 
-        strRName = Rname("", "")
+        strRName = get_Rname("", "")
 
         '値式ファイルをオープン
         Ecn = sdmCommon.OpenDatabase("TMP.ewj", GPath)

@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
 
 
-Partial Public Class frmCalcCondition
+Partial Friend Class frmCalcCondition
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

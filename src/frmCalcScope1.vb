@@ -89,7 +89,7 @@ Friend Class frmCalcScope1
 
         LOAD_FLG = True
 
-        If dataMode = enumDataMode.Mode_Usually Then
+        If dataMode = DataModeEnum.Typ管理_基準 Then
 
             Me.Text = msFORM_TITLE
             lblTitle.Text = msFORM_TITLE

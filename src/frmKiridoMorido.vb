@@ -968,7 +968,7 @@ Friend Class frmKiridoMorido
         loReader = loCommand.ExecuteReader(CommandBehavior.SingleResult)
         If loReader.HasRows = True Then
             ' Enables the next processing step once at least one station exists for this planMode.
-            Call setProcState(planMode, InputPartIndex.KirikaeHaisyutsuT, StatusCode.Enable)
+            Call setProcState(planMode, MNU_KIRIDOMORIDO, ProcStateMode.Complete)
         End If
 
         loConnect.Close()

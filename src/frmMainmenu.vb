@@ -356,8 +356,8 @@ CALL_KIRIMORI:
 			Case sender Is NamaeTsuketeHozon												'名前をつけて保存
 				Call nameWrite(True)
 			Case sender Is VersionJoho															'バージョン情報
-				Call frmAbout.ShowDialog()
-				Call frmAbout.Dispose()
+				Call frmSplash.ShowDialog()
+				Call frmSplash.Dispose()
 			Case sender Is EWShuryo															'終了処理
 				Call unloadMother()
 		End Select

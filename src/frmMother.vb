@@ -8,8 +8,8 @@ Friend Class frmMother
 
     Private Sub mnuAbout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAbout.Click
 
-        frmAbout.ShowDialog()
-        frmAbout.Dispose()
+        frmSplash.ShowDialog()
+        frmSplash.Dispose()
 
     End Sub
 

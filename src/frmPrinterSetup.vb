@@ -28,7 +28,7 @@ Friend Class frmPrinterSetup
 					lblPrinterInfo1.Text = sdmCommon2.EWPrinterDevice
 					lblPrinterInfo2.Text = sdmCommon2.getPrinterProperty(sdmCommon2.EWPrinterDevice, "PortName")
 					'レジストリへ保存
-					sdmCommon.putOptionValue(OptionType.PrinterNameEW, sdmCommon2.EWPrinterDevice)
+					sdmCommon.putOptionValue(OPT_PRINTER, sdmCommon2.EWPrinterDevice)
 				End If
                 FormCloseMode = 1 '' 2009/09/11 MOD
                 Me.Close()

@@ -160,11 +160,11 @@ Friend Class frmSYOKISETTEI
             End If
         End If
 
-        ' A dataMode other than conKoji or conKougi records no process state.
+        ' A dataMode other than DataModeEnum.Typ管理_基準 or DataModeEnum.Typ河川_基準 records no process state.
         Select Case dataMode
-            Case conKoji   '工事
+            Case DataModeEnum.Typ管理_基準   '工事
                 Call setProcState(planMode, 1, 1)
-            Case conKougi  '工起
+            Case DataModeEnum.Typ河川_基準  '工起
                 Call setProcState(planMode, 21, 1)
         End Select
         SaveInit = True   '初期設定更新=True
@@ -229,7 +229,7 @@ Friend Class frmSYOKISETTEI
             ' too; lo_InitilizeControl sets it through gb_SetComboItem. The station-number river
             ' form takes its distance from txt標準単距離_測点 and every other case takes it from
             ' txt標準単距離. The value must be above zero.
-            If dataMode = conKougi And CType(cbo形式.SelectedItem, gb_ComboItem).Number = conKeisikiSyokiti Then
+            If dataMode = DataModeEnum.Typ河川_基準 And CType(cbo形式.SelectedItem, gb_ComboItem).Number = conKeisikiSyokiti Then
                 If isInputDbNullOrEmpty(txt標準単距離_測点.Text) = True OrElse Val(txt標準単距離_測点.Text) <= 0 Then
                     wkBuf = "標準単距離"
                     txt標準単距離_測点.Focus()
@@ -246,7 +246,7 @@ Friend Class frmSYOKISETTEI
             End If
 
             ' Only the river km form needs the meter parts, and only emptiness is tested here.
-            If dataMode = conKougi And CType(cbo形式.SelectedItem, gb_ComboItem).Number = conKeisikiKawa Then
+            If dataMode = DataModeEnum.Typ河川_基準 And CType(cbo形式.SelectedItem, gb_ComboItem).Number = conKeisikiKawa Then
                 If txt河川_始点.Text = "" Then
                     wkBuf = "始点"
                     txt河川_始点.Focus()
@@ -263,7 +263,7 @@ Friend Class frmSYOKISETTEI
         End If
         ' The name checked here is the value isFirstEntry later reads back as strRosen.
         Select Case dataMode
-            Case conKoji   '工事
+            Case DataModeEnum.Typ管理_基準   '工事
                 If cbo種別.Text = "" Then
                     wkBuf = "道路種別"
                     cbo種別.Focus()
@@ -277,7 +277,7 @@ Friend Class frmSYOKISETTEI
                     checkInput = 1
                     Exit Sub
                 End If
-            Case conKougi  '工起
+            Case DataModeEnum.Typ河川_基準  '工起
                 If cbo種別.Text = "" Then
                     wkBuf = "河川種別"
                     cbo種別.Focus()
@@ -408,7 +408,7 @@ Friend Class frmSYOKISETTEI
 
 
             Select Case dataMode
-                Case conKoji   '工事
+                Case DataModeEnum.Typ管理_基準   '工事
                     wkStr &= "     intDataMode      = @p工事種別" & vbCr
                     wkStr &= "    ,bytRoadSyubetu   = @p道路種別" & vbCr
                     wkStr &= "    ,strRoadSyubetu   = @p道路種別名" & vbCr
@@ -427,7 +427,7 @@ Friend Class frmSYOKISETTEI
                     wkStr &= " ,intNendoKohji = @p工事年 " & vbCr
                     wkStr &= " ,txtGengo" & wkPrimaryNo & " = @p作成元号 " & vbCr
                     wkStr &= " ,txtDate" & wkPrimaryNo & " = @p作成年月日 " & vbCr
-                Case conKougi  '工起
+                Case DataModeEnum.Typ河川_基準  '工起
                     wkStr &= "     intDataMode      = @p工事種別" & vbCr
                     wkStr &= "    ,strRoadSyubetu   = @p道路種別名" & vbCr
                     wkStr &= "    ,strRosen         = @p路線名" & vbCr
@@ -457,7 +457,7 @@ Friend Class frmSYOKISETTEI
             ' match the order of the @p placeholders in the SQL built above, including the
             ' optional first-entry and river-form entries.
             Select Case dataMode
-                Case conKoji   '工事
+                Case DataModeEnum.Typ管理_基準   '工事
                     wkCommand.Parameters.Add("@p工事種別", OleDbType.Integer)
                     wkCommand.Parameters.Add("@p道路種別", OleDbType.Integer)
                     wkCommand.Parameters.Add("@p道路種別名", OleDbType.VarChar)
@@ -476,7 +476,7 @@ Friend Class frmSYOKISETTEI
                     wkCommand.Parameters.Add("@p作成元号", OleDbType.VarChar)
                     wkCommand.Parameters.Add("@p作成年月日", OleDbType.VarChar)
 
-                Case conKougi  '工起
+                Case DataModeEnum.Typ河川_基準  '工起
                     wkCommand.Parameters.Add("@p工事種別", OleDbType.Integer)
                     wkCommand.Parameters.Add("@p道路種別名", OleDbType.VarChar)
                     wkCommand.Parameters.Add("@p路線名", OleDbType.VarChar)
@@ -500,7 +500,7 @@ Friend Class frmSYOKISETTEI
                     wkCommand.Parameters.Add("@p作成年月日", OleDbType.VarChar)
             End Select
             Select Case dataMode
-                Case conKoji   '工事
+                Case DataModeEnum.Typ管理_基準   '工事
                     wkCommand.Parameters("@p工事種別").Value = CType(dataMode, Short)
                     ' The road kind code is looked up by name. A name typed into cbo種別 that is not
                     ' in mst_RosenKubun gives 255.
@@ -525,7 +525,7 @@ Friend Class frmSYOKISETTEI
                     wkCommand.Parameters("@p工事年").Value = Convert.ToInt32(txt年度.Text)
                     wkCommand.Parameters("@p作成元号").Value = txt年号_作成日付.Text
                     wkCommand.Parameters("@p作成年月日").Value = txt日付.Text
-                Case conKougi  '工起
+                Case DataModeEnum.Typ河川_基準  '工起
                     wkCommand.Parameters("@p工事種別").Value = CType(dataMode, Short)
                     wkCommand.Parameters("@p道路種別名").Value = cbo種別.Text
                     wkCommand.Parameters("@p路線名").Value = txt路線名.Text
@@ -654,7 +654,7 @@ Friend Class frmSYOKISETTEI
             ' Example: start 3, end 5, distance 20 gives No.3 at 0.00, No.4 at 20.00 and No.5 at
             ' 20.00 with sequence 1 to 3. Start 5, end 3 gives No.5, No.4, No.3.
             Select Case dataMode
-                Case conKoji   '工事
+                Case DataModeEnum.Typ管理_基準   '工事
                     '各測点単距離ともデータが同じ
                     wkStart = CType(txt始点.Text, Integer)
                     wkEnd = CType(txt終点.Text, Integer)
@@ -713,7 +713,7 @@ Friend Class frmSYOKISETTEI
                             wkStart -= 1
                         Next
                     End If
-                Case conKougi  '工起
+                Case DataModeEnum.Typ河川_基準  '工起
                     Select Case CType(cbo形式.SelectedItem, gb_ComboItem).Number
                         ' River km form: the stations are the start point, every multiple of the
                         ' standard distance strictly between start and end, and the end point.
@@ -1160,9 +1160,9 @@ Friend Class frmSYOKISETTEI
     Private Sub lo_setInitValue()
         '初期状態
         Select Case dataMode
-            Case conKoji '工事
+            Case DataModeEnum.Typ管理_基準 '工事
                 txt標準単距離.Text = "20"
-            Case conKougi '工起
+            Case DataModeEnum.Typ河川_基準 '工起
                 cbo形式.SelectedIndex = 0
                 txt標準単距離.Text = "25"
                 txt標準単距離_測点.Text = "20"
@@ -1210,7 +1210,7 @@ Friend Class frmSYOKISETTEI
             txt終点.Visible = True
             txt標準単距離.Visible = True
             txt標準単距離_測点.Visible = False
-            If dataMode = conKoji Then
+            If dataMode = DataModeEnum.Typ管理_基準 Then
                 lbl河川_始Km.Visible = False
                 lbl河川_終Km.Visible = False
                 txt河川_始点.Visible = False
@@ -1230,7 +1230,7 @@ Friend Class frmSYOKISETTEI
             cbo形式.Enabled = True
         End If
         Select Case dataMode
-            Case conKoji   '工事
+            Case DataModeEnum.Typ管理_基準   '工事
                 lbl道河種別.Text = "路線名・工区名"
                 lbl路線番号.Visible = True
                 txt路線番号.Visible = True
@@ -1243,7 +1243,7 @@ Friend Class frmSYOKISETTEI
                 lbl種別_道路.Visible = True
                 lbl種別_河川.Visible = False
 
-            Case conKougi  '工起
+            Case DataModeEnum.Typ河川_基準  '工起
                 lbl道河種別.Text = "河川名・工区名"
                 lbl路線番号.Visible = False
                 txt路線番号.Visible = False
@@ -1282,12 +1282,12 @@ Friend Class frmSYOKISETTEI
         gb_MakeComboBox(cbo設計種別, Con_Enum_ComboBox_Identifier.設計種別)
         gb_SetComboItem(cbo設計種別, 1)
         Select Case dataMode
-            Case conKoji '工事
+            Case DataModeEnum.Typ管理_基準 '工事
                 gb_MakeComboBox(cbo種別, Con_Enum_ComboBox_Identifier.道路種別)
 
                 cbo種別.DropDownStyle = ComboBoxStyle.DropDown
                 cbo工区名.DropDownStyle = ComboBoxStyle.DropDown
-            Case conKougi '工起
+            Case DataModeEnum.Typ河川_基準 '工起
                 gb_MakeComboBox(cbo種別, Con_Enum_ComboBox_Identifier.河川種別)
                 cbo種別.DropDownStyle = ComboBoxStyle.DropDownList
                 cbo工区名.DropDownStyle = ComboBoxStyle.DropDown
@@ -1356,7 +1356,7 @@ Friend Class frmSYOKISETTEI
                 txt工事箇所.Text = CType(wkDataReader("strGenba"), String).ToString
             End If
             '測形式
-            If dataMode = conKougi Then
+            If dataMode = DataModeEnum.Typ河川_基準 Then
                 If Not IsDBNull(wkDataReader("intSokuKeisiki")) Then
                     Call gb_SetComboItem(cbo形式, CType(wkDataReader("intSokuKeisiki"), Integer))
                 End If

@@ -779,7 +779,7 @@ Friend Class frmSokutenD
             l_db_cm.CommandText = l_sql_str
             ' The calculation step is marked complete only when at least one area row was saved.
             If l_db_cm.ExecuteReader(CommandBehavior.SingleResult).HasRows Then
-                setProcState(planMode, ProcNo.CalcRes, ProcStateMode.Complete)
+                setProcState(planMode, MNU_SOKUDANMEN, ProcStateMode.Complete)
             End If
 
             l_db_cm.Dispose()

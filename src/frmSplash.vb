@@ -31,8 +31,8 @@ Partial Friend Class frmSplash
         lblProduct1.BackColor = System.Drawing.Color.Transparent
         lblProduct1.Location = New Point(-2, -2)
 
-        bravaniaCommon.strBufIdC = user.user.XMLRead("ewi", My.Application.Info.DirectoryPath + "\ewuser.xml")
-        lblLicense1.Text = bravaniaCommon.strBufIdC
+        sdmCommon.strBufIdC = user.user.XMLRead("ewi", My.Application.Info.DirectoryPath + "\ewuser.xml")
+        lblLicense1.Text = sdmCommon.strBufIdC
         lblProductJP.Text = My.Application.Info.Title
         lblProduct1.Text = My.Application.Info.Trademark
         lblProduct2.Text = My.Application.Info.Trademark

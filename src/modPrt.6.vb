@@ -56,7 +56,7 @@ Partial Module ModPrt
         Dim PrintMaxX As Long
         '-------------------------------------------------------------------------
 
-        KeyTitle = Rname("", "")
+        KeyTitle = get_Rname("", "")
 
         dbsRyuyou = OpenDatabase("tmp.ewj", GPath)
 

@@ -36,7 +36,7 @@ Partial Module ModPrt
         Dim M1 As Integer
         Dim rh As Integer
 
-        strTitle = Rname("", "")
+        strTitle = get_Rname("", "")
         '
         ' 用紙設定
         '

@@ -128,6 +128,14 @@ Module sdmCommon
     Friend openFile As String
     Friend dataMode As Short '0:道路/1:河川
     Friend planMode As Short '0:当初/1:第1回/2:第2回/3:精算
+    Friend Enum DataModeEnum As Short
+        Typ管理_基準 = 0 '道路
+        Typ河川_基準 = 1 '河川
+    End Enum
+    Friend Enum enumPlanMode As Short
+        Moto = 0 '当初
+        Seisan = 3 '精算
+    End Enum
     Friend GPath As String ' DB格納場所のパスを退避する.
     Friend DBSysVer As String ' DBSystem.ewjのパス
     Friend SaveInit As Boolean '初期設定を保存すべきか(起動時に一度チェックさせる)
@@ -145,6 +153,9 @@ Module sdmCommon
     '--各種の区分ID定義
     Friend Const KOU_KIRIDO As Short = 30         '切土工
     Friend Const KOU_MORIDO As Short = 31         '盛土工
+    Friend Enum ProcStateMode As Short
+        Complete = 1 '入力済(setProcState の intState)
+    End Enum
     'メニューIDの定義
     Friend Const MNU_SYOKISET As Short = 1 '初期設定
     Friend Const MNU_DOSHITUMEI As Short = 2 '土質名

@@ -214,6 +214,40 @@ Module sdmCommon2
 
     End Function
 
+    ''' <summary>
+    ''' frmKOSYUSENTAKU2.TDBGrid の列位置(工種一覧)
+    ''' </summary>
+    Friend Enum tdbgCellCol As Integer
+        Koshu = 0 '工種番号
+        cyoshoBunrui = 1 '土積調書
+        KoshuName = 2 '工種名
+        Short3段1 = 3 '上段名称
+        Short3段2 = 4 '中段名称
+        Short3段3 = 5 '下段名称
+        Tanni = 6 '単位
+        Seido = 7 '精度
+        Doshitu1 = 8
+        Doshitu2 = 9
+        Doshitu3 = 10
+        Doshitu4 = 11
+        Doshitu5 = 12
+        Doshitu6 = 13
+        Doshitu7 = 14
+        JyunNo = 15 '順
+        DistFlg = 16 '偏心距離
+        SekisanBunrui = 17 '積算分類
+        SCode = 18 '施工単価ｺｰﾄﾞ
+    End Enum
+
+    ''' <summary>
+    ''' frmKOSYUSENTAKU.TDBGrid工種名選択 の列位置(dat_Kosyu の列順)
+    ''' </summary>
+    Friend Enum tdbgCellColKoshuAddCheckbox As Integer
+        Koshu = 2 'intKosyuID
+        Tanni = 8 'strTanni
+        Seido = 9 'strSeido
+    End Enum
+
     ''-------------------------------------------------------------------------------
     ''   参照グリッドプロパティ関数
     ''   Description:    参照グリッドの使用条件に沿ってプロパティを設定する

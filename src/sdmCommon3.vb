@@ -273,6 +273,9 @@ Module sdmCommon3
         End Sub
     End Structure
 
+    Friend Const conKeisikiKawa As Integer = 1 '形式: 距離標で作成
+    Friend Const conKeisikiSyokiti As Integer = 2 '形式: 測点番号で作成
+
     ''' <summary>
     ''' コンボボックスの識別子
     ''' </summary>
