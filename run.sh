@@ -10,7 +10,7 @@ GPATH="/usr/share/OBVATRA/The Earth Works 1904"
 
 # Run-time packages, installed only when missing.
 MISSING=""
-for p in mono-complete libmono-sqlite4.0-cil xvfb sqlite3 cups printer-driver-cups-pdf fonts-noto-cjk; do
+for p in mono-complete libmono-sqlite4.0-cil xvfb sqlite3 cups printer-driver-cups-pdf fonts-ipafont-gothic fonts-ipafont-mincho; do
   dpkg -s "$p" >/dev/null 2>&1 || MISSING="$MISSING $p"
 done
 if [ -n "$MISSING" ]; then
@@ -44,4 +44,4 @@ if [ -z "$DISPLAY" ]; then
   export DISPLAY=:99
 fi
 
-MONO_IOMAP=all exec mono "$OUT/EW.exe" "$@"
+FONTCONFIG_FILE="$PWD/fonts.conf" MONO_IOMAP=all exec mono "$OUT/EW.exe" "$@"
