@@ -12,7 +12,7 @@ Friend Class frmCalcCondition2
     <System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
         MyBase.New()
         InitializeComponent()
-        Me.MdiParent = frmMother
+        ' Shown only as a modal dialog (the caller clears MdiParent); Mono keeps a cleared MDI child's location handler, which then fails.
         frmMother.Show()
     End Sub
 

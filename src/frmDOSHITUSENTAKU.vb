@@ -1954,6 +1954,7 @@ Friend Class frmDOSHITUSENTAKU
                             If TDBGrid_岩.Item(i_row, "土質番号").ToString = TDBGrid_岩.Item(ii, "土質番号").ToString Then
                                 'メッセージ
                                 MsgBox("この土質は、既に選択しています。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                                TDBGrid_岩.Item(i_row, "土質番号") = ""
                                 Exit Sub
                             End If
 

@@ -88,6 +88,7 @@ Friend Class frmJititaiItiran
 
         gb_MakeComboBox(cbo自治体種別, Con_Enum_ComboBox_Identifier.自治体種別)
         gb_SetComboItem(cbo自治体種別, 1)
+        cbo自治体種別.Tag = 1
         loExtraction()
         loDispGrid()
         TDBGrid.ResumeBinding()
@@ -293,7 +294,7 @@ Friend Class frmJititaiItiran
 
         For i = 0 To TDBGrid.Rows.Count - 1
             If IsDBNull(TDBGrid.Item(i, "自治体番号")) = False Then
-                If TDBGrid.Item(i, "自治体番号") <> "" Then
+                If TDBGrid.Item(i, "自治体番号").ToString <> "" Then
                     loDT.Rows.Add()
 
                     loDT.Rows(loDT.Rows.Count - 1)("bytCityKubun") = wk自治体種別

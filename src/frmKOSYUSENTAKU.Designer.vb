@@ -285,6 +285,10 @@ Partial Class frmKOSYUSENTAKU
         Me.TDBGrid工種名選択.PreviewInfo.ZoomFactor = 75.0R
         Me.TDBGrid工種名選択.PrintInfo.PageSettings = CType(resources.GetObject("TDBGrid工種名選択.PrintInfo.PageSettings"), System.Drawing.Printing.PageSettings)
         Me.TDBGrid工種名選択.PropBag = resources.GetString("TDBGrid工種名選択.PropBag")
+        ' Columns of the lost PropBag layout, as the code addresses them by position and name (column n feeds dat_Kosyu field n, loInsert).
+        For Each c As String In New String() {"設計状態", "順番", "工種番号", "土積調書", "工種名", "上段名称", "中段名称", "下段名称", "単位", "精度", "10", "11", "12", "13", "14", "15", "16", "順", "偏心距離", "積算分類", "施工単価ｺｰﾄﾞ"}
+            Me.TDBGrid工種名選択.Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn(c, GetType(String)))
+        Next
         Me.TDBGrid工種名選択.RecordSelectors = False
         Me.TDBGrid工種名選択.Size = New System.Drawing.Size(560, 330)
         Me.TDBGrid工種名選択.TabIndex = 2

@@ -795,7 +795,7 @@ Friend Class frmKOSYUSENTAKU
 			System.Windows.Forms.Cursor.Current = Cursors.WaitCursor   '   砂時計
 
 			' At least the first row must carry a work-type number before saving.
-			If IsDBNull(TDBGrid工種名選択.Item(0, "工種番号")) OrElse (TDBGrid工種名選択.Item(0, "工種番号") = "") Then
+			If IsDBNull(TDBGrid工種名選択.Item(0, "工種番号")) OrElse (TDBGrid工種名選択.Item(0, "工種番号").ToString = "") Then
 				MsgBox("保存終了のためには、工種データを１つ以上選択する必要があります。", _
 				 MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, My.Application.Info.Title)
 				Exit Sub

@@ -128,6 +128,10 @@ Partial Class frmKiridoMorido
         Me.TDBGrid_切土.PreviewInfo.ZoomFactor = 75.0R
         Me.TDBGrid_切土.PrintInfo.PageSettings = CType(resources.GetObject("TDBGrid_切土.PrintInfo.PageSettings"), System.Drawing.Printing.PageSettings)
         Me.TDBGrid_切土.PropBag = resources.GetString("TDBGrid_切土.PropBag")
+        ' Columns of the lost PropBag layout, as the code addresses them by position and name.
+        For Each c As String In New String() {"順番", "測点名", "工種名", "", "", "", "", "", "", "", ""}
+          Me.TDBGrid_切土.Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn(c, GetType(String)))
+        Next
         Me.TDBGrid_切土.RecordSelectors = False
         Me.TDBGrid_切土.RowHeight = 16
         Me.TDBGrid_切土.Size = New System.Drawing.Size(897, 381)
@@ -488,6 +492,10 @@ Partial Class frmKiridoMorido
         Me.TDBGrid_盛土.PreviewInfo.ZoomFactor = 75.0R
         Me.TDBGrid_盛土.PrintInfo.PageSettings = CType(resources.GetObject("TDBGrid_盛土.PrintInfo.PageSettings"), System.Drawing.Printing.PageSettings)
         Me.TDBGrid_盛土.PropBag = resources.GetString("TDBGrid_盛土.PropBag")
+        ' Columns of the lost PropBag layout, as the code addresses them by position and name.
+        For Each c As String In New String() {"順番", "測点名", "工種名", "盛土発生(－)", "W<1.0", "1≦W<2.5", "2.5≦W<4", "4.0≦W", "W<1.0", "1≦W<2.5", "2.5≦W<4", "4.0≦W", ""}
+          Me.TDBGrid_盛土.Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn(c, GetType(String)))
+        Next
         Me.TDBGrid_盛土.RecordSelectors = False
         Me.TDBGrid_盛土.RowHeight = 16
         Me.TDBGrid_盛土.Size = New System.Drawing.Size(897, 381)

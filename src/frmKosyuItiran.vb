@@ -278,7 +278,7 @@ Friend Class frmKosyuItiran
         pos = TDBGrid.Row
         ' Only user types, numbered 500 or more, can be deleted. Standard rows and empty rows do
         ' nothing.
-        If IsDBNull(TDBGrid(pos, "工種番号")) = False AndAlso TDBGrid(pos, "工種番号") <> "" AndAlso CInt(TDBGrid(pos, "工種番号")) >= 500 Then
+        If IsDBNull(TDBGrid(pos, "工種番号")) = False AndAlso TDBGrid(pos, "工種番号").ToString <> "" AndAlso CInt(TDBGrid(pos, "工種番号")) >= 500 Then
             If MsgBoxResult.Yes = MsgBox("カーソル位置の行を削除(クリア)します。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) Then
                 TDBGrid.Rows.RemoveAt(pos)
                 ' Rows after the deleted one move up, so 順番 is renumbered from 1.
@@ -335,7 +335,7 @@ Friend Class frmKosyuItiran
 
             For ic_i As Integer = 0 To TDBGrid.RowCount - 1
 
-                If TDBGrid(0, 0) = "" Then
+                If TDBGrid(0, 0).ToString = "" Then
                     Exit For
                 End If
 

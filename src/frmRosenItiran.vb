@@ -620,7 +620,7 @@ Friend Class frmRosenItiran
 
             ' Only rows with a route number are carried into loDT. dtmSelected is left unset on
             ' these rows.
-            If IsDBNull(Me.TDBGrid.Item(i, 1)) = False AndAlso Me.TDBGrid.Item(i, 1) <> "" Then
+            If IsDBNull(Me.TDBGrid.Item(i, 1)) = False AndAlso Me.TDBGrid.Item(i, 1).ToString <> "" Then
 
                 Me.loDT.Rows.Add()
                 Me.loDT.Rows(Me.loDT.Rows.Count - 1)("bytRoadKubun") = wk道路種別

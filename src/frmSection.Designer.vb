@@ -302,6 +302,14 @@
     Me.TDBGrid0.PreviewInfo.ZoomFactor = 75
     Me.TDBGrid0.PrintInfo.PageSettings = CType(resources.GetObject("TDBGrid0.PrintInfo.PageSettings"), System.Drawing.Printing.PageSettings)
     Me.TDBGrid0.PropBag = resources.GetString("TDBGrid0.PropBag")
+    ' Columns of the lost PropBag layout, as the code addresses them by position and name.
+    For Each c As String In New String() {"順番", "測点名", "単距離", ""}
+      Me.TDBGrid0.Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn(c, GetType(String)))
+    Next
+    Me.TDBGrid0.Splits(0).DisplayColumns(0).Width = 35
+    Me.TDBGrid0.Splits(0).DisplayColumns(1).Width = 100
+    Me.TDBGrid0.Splits(0).DisplayColumns(2).Width = 62
+    Me.TDBGrid0.Splits(0).DisplayColumns(3).Width = 20
     Me.TDBGrid0.RecordSelectors = False
     Me.TDBGrid0.ScrollTrack = False
     Me.TDBGrid0.Size = New System.Drawing.Size(910, 374)

@@ -393,6 +393,13 @@ Partial Class frmSokutenD
         Me.TDBGrid1.PreviewInfo.ZoomFactor = 75
         Me.TDBGrid1.PrintInfo.PageSettings = CType(resources.GetObject("TDBGrid1.PrintInfo.PageSettings"), System.Drawing.Printing.PageSettings)
         Me.TDBGrid1.PropBag = resources.GetString("TDBGrid1.PropBag")
+        ' Columns of the lost PropBag layout, as the code addresses them by position and name.
+        For Each c As String In New String() {"順番", "工種番号", "精度", "工種名", "", "", "", "", "", "", "", "", "曲線半径"}
+          Me.TDBGrid1.Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn(c, GetType(String)))
+        Next
+        Me.TDBGrid1.Splits(0).DisplayColumns(0).Width = 40
+        Me.TDBGrid1.Splits(0).DisplayColumns(3).Width = 357
+        Me.TDBGrid1.Splits(0).ColumnCaptionHeight = 44
         Me.TDBGrid1.RecordSelectors = False
         Me.TDBGrid1.RowHeight = 16
         Me.TDBGrid1.Size = New System.Drawing.Size(855, 350)

@@ -115,22 +115,27 @@ End Module
 
 ''' <summary>
 ''' Answers every message box shown on this thread while it lives: the next reply of the queue
-''' (OK when it is empty); keeps each box's text in Texts.
+''' (OK when it is empty); keeps each box's text in Texts. Only the newest live instance answers.
 ''' </summary>
 Friend Class MessageAnswers
     Implements IDisposable
 
+    <ThreadStatic> Private Shared newest As MessageAnswers
+    Private ReadOnly previous As MessageAnswers
     Private ReadOnly timer As New System.Windows.Forms.Timer With {.Interval = 50}
     Private ReadOnly replies As Queue(Of DialogResult)
     Friend ReadOnly Texts As New List(Of String)
 
     Friend Sub New(ByVal ParamArray answers() As DialogResult)
         replies = New Queue(Of DialogResult)(answers)
+        previous = newest
+        newest = Me
         AddHandler timer.Tick, AddressOf Tick
         timer.Start()
     End Sub
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+        If newest IsNot Me Then Return
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None Then
                 Texts.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
@@ -143,6 +148,7 @@ Friend Class MessageAnswers
 
     Public Sub Dispose() Implements IDisposable.Dispose
         timer.Dispose()
+        If newest Is Me Then newest = previous
     End Sub
 
 End Class

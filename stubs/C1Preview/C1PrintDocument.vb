@@ -33,7 +33,8 @@ Namespace Global.C1.C1Preview
         Public Function GetPageTexts() As List(Of List(Of String))
             Dim result As New List(Of List(Of String))
             For n As Integer = 0 To Pages.Count - 1
-                result.Add(Pages(n).Items.Select(Function(t) PageText(t.Text, n)).ToList())
+                Dim index As Integer = n
+                result.Add(Pages(n).Items.Select(Function(t) PageText(t.Text, index)).ToList())
             Next
             Return result
         End Function
@@ -147,6 +148,7 @@ Namespace Global.C1.C1Preview
         Private inHeader As Boolean
         Private Shared ReadOnly measure As Graphics = MakeMeasureGraphics()
         Private Shared ReadOnly fontMap As New Dictionary(Of String, String)
+        Private Shared ReadOnly fonts As New Dictionary(Of String, Font)
 
         Private Shared Function MakeMeasureGraphics() As Graphics
             Return Graphics.FromImage(New Bitmap(1, 1))
@@ -167,6 +169,7 @@ Namespace Global.C1.C1Preview
         Friend Shared Function WrapLines(ByVal text As String, ByVal f As Font, ByVal w As Double) As List(Of String)
             Dim result As New List(Of String)
             For Each part As String In text.Replace(vbCrLf, vbLf).Split(ChrW(10))
+                If TextWidth(part, f) <= w Then result.Add(part) : Continue For
                 Dim line As String = ""
                 For Each ch As Char In part
                     If line <> "" AndAlso ch <> " "c AndAlso TextWidth(line & ch, f) > w Then
@@ -208,7 +211,7 @@ Namespace Global.C1.C1Preview
         Public Function Run() As List(Of LaidOutPage)
             NewPage()
             For Each o As RenderObject In doc.Body.Children
-                Place(o, 0, 0, paperW, Nothing)
+                Place(o, 0, 0, bodyW, Nothing)
             Next
             Return pages
         End Function
@@ -287,8 +290,7 @@ Namespace Global.C1.C1Preview
         End Sub
 
         Private Sub PlaceTable(ByVal tb As RenderTable, ByVal x As Double, ByVal w As Double, ByVal styles As List(Of Style))
-            Dim nCols As Integer = Math.Max(tb.Cells.ColCount, tb.Cols.Count)
-            Dim nRows As Integer = Math.Max(tb.Cells.RowCount, tb.Rows.Count)
+            Dim nCols As Integer = tb.Cols.Count, nRows As Integer = tb.Rows.Count
             If nCols = 0 OrElse nRows = 0 Then Return
             ' column widths: given ones, the rest share what is left of the table's width
             Dim widths(nCols - 1) As Double
@@ -345,17 +347,23 @@ Namespace Global.C1.C1Preview
             Return fallback
         End Function
 
-        ''' <summary>The first font set in the chain (default ＭＳ 明朝 10pt), with the family mapped to an installed one.</summary>
+        ''' <summary>The first font set in the chain (default ＭＳ 明朝 10pt), with the family mapped to an installed one (cached).</summary>
         Private Shared Function FontOf(ByVal styles As List(Of Style)) As Font
             Dim f As Font = Nothing
             For Each s As Style In styles
                 f = s.Font
                 If f IsNot Nothing Then Exit For
             Next
-            If f Is Nothing Then f = New Font("ＭＳ 明朝", 10)
-            Dim family As String = MapFamily(f.OriginalFontName)
-            If family = f.Name Then Return f
-            Return New Font(family, f.SizeInPoints, f.Style, GraphicsUnit.Point)
+            Dim name As String = If(f Is Nothing, "ＭＳ 明朝", If(f.OriginalFontName, f.Name))
+            Dim key As String = name & "|" & If(f Is Nothing, 10, f.SizeInPoints) & "|" & If(f Is Nothing, 0, CInt(f.Style))
+            SyncLock fonts
+                Dim mapped As Font = Nothing
+                If Not fonts.TryGetValue(key, mapped) Then
+                    mapped = New Font(MapFamily(name), If(f Is Nothing, 10, f.SizeInPoints), If(f Is Nothing, FontStyle.Regular, f.Style), GraphicsUnit.Point)
+                    fonts(key) = mapped
+                End If
+                Return mapped
+            End SyncLock
         End Function
 
         ''' <summary>Windows Japanese font names are mapped to an installed CJK family (明朝 → serif, others → sans).</summary>

@@ -350,6 +350,7 @@ Namespace Global.C1.C1Preview
 
     Public Class TableVectorCollection
         Friend ReadOnly Items As New Dictionary(Of Integer, TableVector)
+        Friend CellExtent As Integer ' rows (or columns) reached by the cells
         ''' <summary>Any index is valid; a vector is made on first use.</summary>
         Default Public ReadOnly Property Item(ByVal index As Integer) As TableVector
             Get
@@ -363,7 +364,7 @@ Namespace Global.C1.C1Preview
         End Property
         Public ReadOnly Property Count As Integer
             Get
-                Return If(Items.Count = 0, 0, Items.Keys.Max() + 1)
+                Return Math.Max(CellExtent, If(Items.Count = 0, 0, Items.Keys.Max() + 1))
             End Get
         End Property
         Friend Function Find(ByVal index As Integer) As TableVector
@@ -372,7 +373,7 @@ Namespace Global.C1.C1Preview
             Return v
         End Function
         Friend Function Copy() As TableVectorCollection
-            Dim c As New TableVectorCollection
+            Dim c As New TableVectorCollection With {.CellExtent = CellExtent}
             For Each kv In Items
                 c.Items(kv.Key) = kv.Value.Copy()
             Next
@@ -387,16 +388,19 @@ Namespace Global.C1.C1Preview
 
     Public Class TableCellCollection
         Friend ReadOnly Items As New Dictionary(Of Long, TableCell)
-        Friend RowCount, ColCount As Integer
-        ''' <summary>Any (row, col) is valid; the table grows to hold it.</summary>
+        Private ReadOnly owner As RenderTable
+        Friend Sub New(ByVal owner As RenderTable)
+            Me.owner = owner
+        End Sub
+        ''' <summary>Any (row, col) is valid; the table's Rows and Cols grow to hold it.</summary>
         Default Public ReadOnly Property Item(ByVal row As Integer, ByVal col As Integer) As TableCell
             Get
                 Dim c As TableCell = Nothing
                 If Not Items.TryGetValue(CLng(row) << 32 Or col, c) Then
                     c = New TableCell
                     Items(CLng(row) << 32 Or col) = c
-                    RowCount = Math.Max(RowCount, row + 1)
-                    ColCount = Math.Max(ColCount, col + 1)
+                    owner.Rows.CellExtent = Math.Max(owner.Rows.CellExtent, row + 1)
+                    owner.Cols.CellExtent = Math.Max(owner.Cols.CellExtent, col + 1)
                 End If
                 Return c
             End Get
@@ -406,8 +410,8 @@ Namespace Global.C1.C1Preview
             Items.TryGetValue(CLng(row) << 32 Or col, c)
             Return c
         End Function
-        Friend Function Copy() As TableCellCollection
-            Dim n As New TableCellCollection With {.RowCount = RowCount, .ColCount = ColCount}
+        Friend Function Copy(ByVal newOwner As RenderTable) As TableCellCollection
+            Dim n As New TableCellCollection(newOwner)
             For Each kv In Items
                 n.Items(kv.Key) = New TableCell With {.Text = kv.Value.Text, .Style = kv.Value.Style.Copy()}
             Next
@@ -415,20 +419,25 @@ Namespace Global.C1.C1Preview
         End Function
     End Class
 
+    ''' <summary>A table; Rows.Count and Cols.Count include every row and column a cell was set in.</summary>
     Public Class RenderTable
         Inherits RenderObject
-        Public Cells As New TableCellCollection
+        Public Cells As TableCellCollection
         Public Cols As New TableVectorCollection
         Public Rows As New TableVectorCollection
         Public CellStyle As New Style
         Public StretchColumns As StretchTableEnum
         Public ColumnSizingMode As TableSizingModeEnum
 
+        Public Sub New()
+            Cells = New TableCellCollection(Me)
+        End Sub
+
         Public Overrides Function Clone() As RenderObject
             Dim t As RenderTable = DirectCast(MyBase.Clone(), RenderTable)
-            t.Cells = Cells.Copy()
             t.Cols = Cols.Copy()
             t.Rows = Rows.Copy()
+            t.Cells = Cells.Copy(t)
             t.CellStyle = CellStyle.Copy()
             Return t
         End Function

@@ -89,7 +89,7 @@ Namespace Global.C1.Win.C1TrueDBGrid
         ' Current cell, and the state of an edit being stored.
         Private curRow, curCol As Integer
         Private rowDirty As Boolean
-        Private pendingColumn As C1DataColumn
+        Friend pendingColumn As C1DataColumn
         Private pendingValue As Object
         Private commitCancelled As Boolean
         Friend EditingColumn As C1DataColumn

@@ -68,7 +68,7 @@ Namespace Global.C1.Win.C1TrueDBGrid
         ''' <summary>True while the user's typing in this column is not yet stored.</summary>
         Public ReadOnly Property DataChanged() As Boolean
             Get
-                Return Owner IsNot Nothing AndAlso Owner.EditingColumn Is Me AndAlso Owner.DataChanged
+                Return Owner IsNot Nothing AndAlso ((Owner.EditingColumn Is Me AndAlso Owner.DataChanged) OrElse Owner.pendingColumn Is Me)
             End Get
         End Property
 

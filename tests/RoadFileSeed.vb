@@ -1,0 +1,105 @@
+''' <summary>
+''' A small, consistent road file (planMode 0) as steps 1–5 leave it, for tests of the later jobs:
+''' 10 stations No.0–No.9 (20 m apart), soils 2 砂質土 and 7 軟岩Ⅰ (both reused), cut work types 2
+''' (調書分類 1, per soil) and 3 (調書分類 2, per soil), fill work type 20 (調書分類 5, soil 0), their
+''' areas, 土積計算 on, and the step states the forms' 終了 write. Call SeedSteps1to5 after NewFile(0).
+''' </summary>
+Friend Module RoadFileSeed
+
+    ''' <summary>Areas (m²) at No.0 … No.9 per (work type, soil); 0 = cell left empty.</summary>
+    Friend ReadOnly Areas As New Dictionary(Of String, Double()) From {
+        {"2,2", {10, 12, 14, 8, 6, 0, 0, 0, 0, 0}},
+        {"2,7", {0, 0, 4, 6, 2, 0, 0, 0, 0, 0}},
+        {"3,2", {2, 2, 0, 0, 0, 0, 0, 0, 0, 0}},
+        {"20,0", {0, 0, 0, 0, 5, 10, 15, 12, 8, 4}}}
+
+    Friend Const Tankyo As Double = 20
+
+    Friend Sub SeedSteps1to5()
+        ' 1 初期設定
+        Exec("UPDATE dat_Init SET intDataMode=0, bytRoadSyubetu=1, strRoadSyubetu='一般国道', intRosenNo=101, strRosen='国道101号', " &
+             "strGenba='試験地区', strKoku='第1工区', lngSokutenBeg=0, lngSokutenEnd=9, sngHyojyunTankyo=20, intSekkeiSyubetu=0, " &
+             "txtGengoKohji='令和', intNendoKohji=6, txtGengo0='令和', txtDate0='6年4月1日'")
+        For i As Integer = 1 To 10
+            Exec(String.Format("INSERT INTO dat_Sokuten (bytSekkeijyotai, lngJyunban, strSokutenmei, strTankyo, intHankei, strKosyumei) VALUES (0, {0}, 'No.{1}', '{2}', 0, '')",
+                               i, i - 1, If(i = 1, "0.00", "20.00")))
+        Next
+        MenuStep(1)
+        ' 2 土質名選択 (from mst_Doshitu), 3 計算条件: both soils reused, 土積計算 on
+        Exec("INSERT INTO dat_Doshitu VALUES (0, 1, 1, 2, '砂質土', '砂質土', '1.25', '0.90', -1, 1, 2, 0), " &
+             "(0, 2, 2, 7, '軟岩Ⅰ', '軟岩Ⅰ', '1.30', '1.15', -1, 2, 7, 0)")
+        MenuStep(2)
+        Exec("INSERT INTO dat_KeisanJyoken (bytSekkeijyotai, bytYuusen, blnDosekiKeisan, blnShikigaiMorido, blnKiridoMorido, blnHenshin, intBDmax, intBDave, " &
+             "strZandoBasyo1, strZandoKyori1, strZandoMemo1, strZandoBasyo2, strZandoKyori2, strZandoMemo2, blnFusokudo, strFusokudoKyori, strFusokudoMemo) " &
+             "VALUES (0, 0, -1, 0, 0, 0, 100, 20, '残土場A', '5.0', '', '', '', '', 0, '', '')")
+        MenuStep(3)
+        ' 4 工種名選択: strS1/strS2 = 1 a column per soil, 2 one column (soil 0)
+        Exec("INSERT INTO dat_Kosyu (bytSekkeijyotai, intKosyuJyun, intKosyuID, strSCode, strKosyuName, strKosyuShort1, strKosyuShort2, strKosyuShort3, strTanni, strSeido, strS1, strS2, intSeqNo, blnHenshinFlg, strSekisanBunrui, strCyoshoBunrui) VALUES " &
+             "(0, 1, 2, 'S0002', '掘削工', '掘削', '', '土質名', 'm3', '1', '1', '1', 102, 0, '', '1'), " &
+             "(0, 2, 3, 'S0003', '床掘工', '床掘', '', '土質名', 'm3', '1', '1', '1', 103, 0, '', '2'), " &
+             "(0, 3, 20, 'S0020', '盛土工', '盛土', '', '盛土', 'm3', '1', '2', '2', 301, 0, '', '5')")
+        MenuStep(4)
+        ' 5 表形式断面積入力 (only filled cells are stored; it completes steps 5 and 6)
+        For Each kv In Areas
+            Dim ids() As String = kv.Key.Split(","c)
+            For i As Integer = 0 To 9
+                If kv.Value(i) <> 0 Then Exec(String.Format("INSERT INTO dat_Danmenseki VALUES (0, {0}, {1}, {2}, '{3:0.00}', '')", i + 1, ids(0), ids(1), kv.Value(i)))
+            Next
+        Next
+        MenuStep(5, 6)
+    End Sub
+
+    ''' <summary>Runs K 前計算 over the whole route as the user does: menu button K, 全区間, 計算開始, Yes.</summary>
+    Friend Sub Calculate()
+        Forms.frmMainmenu.btnMaeKeisan.PerformClick()
+        Dim f As EW.frmCalcScope1 = Forms.frmCalcScope1
+        f.Option1_0.Checked = True
+        Using New FilterAnswers(DialogResult.Yes)
+            f.Button1.PerformClick()
+        End Using
+    End Sub
+
+    ''' <summary>A job's 終了 (setProcState … 1), then the main menu shown again, which moves the states on.</summary>
+    Private Sub MenuStep(ByVal ParamArray ids() As Short)
+        For Each id As Short In ids
+            EW.sdmCommon.setProcState(0, id, 1)
+        Next
+        EW.sdmCommon2.EWMainMenuReload = True
+        Forms.frmMainmenu.Close()
+        Forms.frmMainmenu.Show()
+    End Sub
+
+End Module
+
+''' <summary>
+''' Answers the message boxes shown on this thread while it lives, like MessageAnswers, but from a
+''' message filter: the modal loop passes the box's first messages through it before any timer is
+''' due, so the catch-all MessageAnswers of OnUiThread (whose timer comes first) cannot answer OK
+''' in its place.
+''' </summary>
+Friend Class FilterAnswers
+    Implements IMessageFilter, IDisposable
+
+    Private ReadOnly replies As Queue(Of DialogResult)
+    Friend ReadOnly Texts As New List(Of String)
+
+    Friend Sub New(ByVal ParamArray answers() As DialogResult)
+        replies = New Queue(Of DialogResult)(answers)
+        Application.AddMessageFilter(Me)
+    End Sub
+
+    Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None AndAlso replies.Count > 0 Then
+                Texts.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = replies.Dequeue()
+            End If
+        Next
+        Return False
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Application.RemoveMessageFilter(Me)
+    End Sub
+
+End Class
