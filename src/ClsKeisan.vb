@@ -117,7 +117,7 @@ sdmKeisanError:
                 ' exit_sdmKeisanError.
                 If HoseiTankyo() = False Then
                     Unload_wspdb()
-                    objFrmKeisan = Nothing
+                    objFrmKeisan.Dispose()
                     Exit Function
                 End If
             End If

@@ -3,6 +3,23 @@
 ''' </summary>
 Public Class frmKeisan
 
+    ''' <summary>
+    ''' 呼び出し側は処理中メッセージループを回さないため(Mono は描画をループで行う)、ここで画面と各コントロールを直ちに描く。
+    ''' </summary>
+    Public Overrides Sub Refresh()
+        MyBase.Refresh()
+        For Each c As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me, Label1, Picture1, csmeter1}
+            If c.Visible Then
+                Using g As System.Drawing.Graphics = c.CreateGraphics()
+                    Dim e As New System.Windows.Forms.PaintEventArgs(g, c.ClientRectangle)
+                    InvokePaintBackground(c, e)
+                    InvokePaint(c, e)
+                    g.Flush()
+                End Using
+            End If
+        Next
+    End Sub
+
 End Class
 
 ''' <summary>
@@ -48,15 +65,26 @@ Public Class CSMeter
         Set(ByVal Value As Integer)
             intValue = Math.Max(intMin, Math.Min(intMax, Value))
             Me.Invalidate()
+            ' 処理中でも進み具合が見えるよう、直ちに描く。
+            If Me.IsHandleCreated AndAlso Me.Visible Then
+                Using g As System.Drawing.Graphics = Me.CreateGraphics()
+                    DrawBar(g)
+                    g.Flush()
+                End Using
+            End If
         End Set
     End Property
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
-        e.Graphics.Clear(Me.BackColor)
+        DrawBar(e.Graphics)
+    End Sub
+
+    Private Sub DrawBar(ByVal g As System.Drawing.Graphics)
+        g.Clear(Me.BackColor)
         If intMax > intMin Then
             Dim w As Integer = CInt(CDbl(Me.ClientSize.Width) * (intValue - intMin) / (intMax - intMin))
-            e.Graphics.FillRectangle(System.Drawing.Brushes.Blue, 0, 0, w, Me.ClientSize.Height)
+            g.FillRectangle(System.Drawing.Brushes.Blue, 0, 0, w, Me.ClientSize.Height)
         End If
     End Sub
 

@@ -94,6 +94,36 @@ Public Class DoshituTests
                    End Sub)
     End Sub
 
+    ''' <summary>行削除 closes the gap, 行挿入 opens one that must be filled before 終了 saves; the shown order is stored.</summary>
+    <Fact>
+    Public Sub DeleteAndInsertRowsKeepShownOrder()
+        OnUiThread(Sub()
+                       Dim f = OpenForm()
+                       Dim l = Forms.frmDOSHITUSENTAKU2
+                       For Each r In {0, 1, 2}
+                           l.TDBGrid_普通土2.Row = r
+                           l.btn選択.PerformClick()
+                       Next
+                       f.TDBGrid_普通土.Row = 1
+                       Using New MessageAnswers(DialogResult.Yes, DialogResult.Yes)
+                           f.btn行削除.PerformClick()
+                       End Using
+                       f.TDBGrid_普通土.Row = 1
+                       f.btn行挿入.PerformClick()
+                       Using a As New MessageAnswers(DialogResult.Yes)
+                           f.btn終了.PerformClick()
+                           Assert.Equal("データが正しく入力されていません。確認してください。", a.Texts.Last())
+                       End Using
+                       Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM dat_Doshitu"))
+                       TypeInto(f.TDBGrid_普通土, 1, 1, "4")
+                       Using New MessageAnswers(DialogResult.Yes)
+                           f.btn終了.PerformClick()
+                       End Using
+                       Dim d = Query("SELECT bytDoshituID FROM dat_Doshitu ORDER BY bytDoshituJyun")
+                       Assert.Equal({1L, 4L, 3L}, d.Rows.Cast(Of DataRow)().Select(Function(r) CLng(r(0))).ToArray())
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub EndWithoutSoilSavesNothing()
         OnUiThread(Sub()

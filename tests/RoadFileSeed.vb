@@ -1,7 +1,7 @@
 ''' <summary>
 ''' A small, consistent road file (planMode 0) as steps 1–5 leave it, for tests of the later jobs:
 ''' 10 stations No.0–No.9 (20 m apart), soils 2 砂質土 and 7 軟岩Ⅰ (both reused), cut work types 2
-''' (調書分類 1, per soil) and 3 (調書分類 2, per soil), fill work type 20 (調書分類 5, soil 0), their
+''' (調書分類 1, per soil) and 3 (調書分類 2, per soil), fill work type 20 (調書分類 5 盛土, per soil), their
 ''' areas, 土積計算 on, and the step states the forms' 終了 write. Call SeedSteps1to5 after NewFile(0).
 ''' </summary>
 Friend Module RoadFileSeed
@@ -11,7 +11,7 @@ Friend Module RoadFileSeed
         {"2,2", {10, 12, 14, 8, 6, 0, 0, 0, 0, 0}},
         {"2,7", {0, 0, 4, 6, 2, 0, 0, 0, 0, 0}},
         {"3,2", {2, 2, 0, 0, 0, 0, 0, 0, 0, 0}},
-        {"20,0", {0, 0, 0, 0, 5, 10, 15, 12, 8, 4}}}
+        {"20,2", {0, 0, 0, 0, 5, 10, 15, 12, 8, 4}}}
 
     Friend Const Tankyo As Double = 20
 
@@ -29,15 +29,16 @@ Friend Module RoadFileSeed
         Exec("INSERT INTO dat_Doshitu VALUES (0, 1, 1, 2, '砂質土', '砂質土', '1.25', '0.90', -1, 1, 2, 0), " &
              "(0, 2, 2, 7, '軟岩Ⅰ', '軟岩Ⅰ', '1.30', '1.15', -1, 2, 7, 0)")
         MenuStep(2)
+        Exec("UPDATE dat_RyuyoJyun SET bytRyuyoJyun = CASE bytDoshituID WHEN 2 THEN 1 WHEN 7 THEN 2 ELSE 0 END")
         Exec("INSERT INTO dat_KeisanJyoken (bytSekkeijyotai, bytYuusen, blnDosekiKeisan, blnShikigaiMorido, blnKiridoMorido, blnHenshin, intBDmax, intBDave, " &
              "strZandoBasyo1, strZandoKyori1, strZandoMemo1, strZandoBasyo2, strZandoKyori2, strZandoMemo2, blnFusokudo, strFusokudoKyori, strFusokudoMemo) " &
              "VALUES (0, 0, -1, 0, 0, 0, 100, 20, '残土場A', '5.0', '', '', '', '', 0, '', '')")
         MenuStep(3)
-        ' 4 工種名選択: strS1/strS2 = 1 a column per soil, 2 one column (soil 0)
+        ' 4 工種名選択: strS1/strS2 = 1, a column per soil
         Exec("INSERT INTO dat_Kosyu (bytSekkeijyotai, intKosyuJyun, intKosyuID, strSCode, strKosyuName, strKosyuShort1, strKosyuShort2, strKosyuShort3, strTanni, strSeido, strS1, strS2, intSeqNo, blnHenshinFlg, strSekisanBunrui, strCyoshoBunrui) VALUES " &
              "(0, 1, 2, 'S0002', '掘削工', '掘削', '', '土質名', 'm3', '1', '1', '1', 102, 0, '', '1'), " &
              "(0, 2, 3, 'S0003', '床掘工', '床掘', '', '土質名', 'm3', '1', '1', '1', 103, 0, '', '2'), " &
-             "(0, 3, 20, 'S0020', '盛土工', '盛土', '', '盛土', 'm3', '1', '2', '2', 301, 0, '', '5')")
+             "(0, 3, 20, 'S0020', '盛土工', '盛土', '', '盛土', 'm3', '1', '1', '1', 301, 0, '', '5')")
         MenuStep(4)
         ' 5 表形式断面積入力 (only filled cells are stored; it completes steps 5 and 6)
         For Each kv In Areas
@@ -51,6 +52,7 @@ Friend Module RoadFileSeed
 
     ''' <summary>Runs K 前計算 over the whole route as the user does: menu button K, 全区間, 計算開始, Yes.</summary>
     Friend Sub Calculate()
+        MdiChild(Forms.frmCalcScope1)
         Forms.frmMainmenu.btnMaeKeisan.PerformClick()
         Dim f As EW.frmCalcScope1 = Forms.frmCalcScope1
         f.Option1_0.Checked = True
@@ -59,10 +61,20 @@ Friend Module RoadFileSeed
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Mono workaround: a form that sets MdiParent in its Load gets its handle recreated (Load runs
+    ''' twice), and once closed it is sent WM_MOUSEMOVE over and over, each throwing
+    ''' ObjectDisposedException (Application.Exit under the test host). Setting the parent before
+    ''' the form is shown avoids it; Load sets the same parent again.
+    ''' </summary>
+    Friend Sub MdiChild(ByVal f As Form)
+        f.MdiParent = Forms.frmMother
+    End Sub
+
     ''' <summary>A job's 終了 (setProcState … 1), then the main menu shown again, which moves the states on.</summary>
-    Private Sub MenuStep(ByVal ParamArray ids() As Short)
+    Friend Sub MenuStep(ByVal ParamArray ids() As Short)
         For Each id As Short In ids
-            EW.sdmCommon.setProcState(0, id, 1)
+            EW.sdmCommon.setProcState(EW.sdmCommon.planMode, id, 1)
         Next
         EW.sdmCommon2.EWMainMenuReload = True
         Forms.frmMainmenu.Close()
@@ -72,27 +84,47 @@ Friend Module RoadFileSeed
 End Module
 
 ''' <summary>
-''' Answers the message boxes shown on this thread while it lives, like MessageAnswers, but from a
-''' message filter: the modal loop passes the box's first messages through it before any timer is
-''' due, so the catch-all MessageAnswers of OnUiThread (whose timer comes first) cannot answer OK
-''' in its place.
+''' Answers the message boxes shown on this thread while it lives (the next reply of the queue) and
+''' hands every other modal form once to Dialogs (e.g. to click its OK button), from a message
+''' filter. While it lives the timers of MessageAnswers on this thread, OnUiThread's catch-all
+''' among them, are stopped: Mono fires due timers in the order they were started, so the
+''' catch-all would answer OK first whenever the thread was busy before a box.
 ''' </summary>
 Friend Class FilterAnswers
     Implements IMessageFilter, IDisposable
 
     Private ReadOnly replies As Queue(Of DialogResult)
+    Private ReadOnly seen As New HashSet(Of Form)
+    Private ReadOnly stopped As New List(Of System.Windows.Forms.Timer)
     Friend ReadOnly Texts As New List(Of String)
+    Friend Dialogs As Action(Of Form)
 
     Friend Sub New(ByVal ParamArray answers() As DialogResult)
         replies = New Queue(Of DialogResult)(answers)
+        Const flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.Instance
+        Dim queues As Hashtable = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("MessageQueues", flags).GetValue(Nothing)
+        Dim q As Object = queues(Threading.Thread.CurrentThread)
+        Dim timers As ArrayList = q.GetType().GetField("timer_list", flags).GetValue(q)
+        For Each t As System.Windows.Forms.Timer In timers.ToArray()
+            Dim tick As [Delegate] = GetType(System.Windows.Forms.Timer).GetField("Tick", flags).GetValue(t)
+            If tick IsNot Nothing AndAlso TypeOf tick.Target Is MessageAnswers Then
+                t.Stop()
+                stopped.Add(t)
+            End If
+        Next
         Application.AddMessageFilter(Me)
     End Sub
 
     Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None AndAlso replies.Count > 0 Then
+            If Not f.Visible OrElse Not f.Modal OrElse f.DialogResult <> DialogResult.None OrElse seen.Contains(f) Then Continue For
+            If f.GetType().Name = "MessageBoxForm" Then
+                If replies.Count = 0 Then Continue For
                 Texts.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = replies.Dequeue()
+            ElseIf Dialogs IsNot Nothing Then
+                seen.Add(f)
+                Dialogs(f)
             End If
         Next
         Return False
@@ -100,6 +132,7 @@ Friend Class FilterAnswers
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Application.RemoveMessageFilter(Me)
+        stopped.ForEach(Sub(t) t.Start())
     End Sub
 
 End Class

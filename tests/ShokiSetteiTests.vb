@@ -39,6 +39,7 @@ Public Class ShokiSetteiTests
                        Dim init = Query("SELECT * FROM dat_Init").Rows(0)
                        Assert.Equal("国道102号", init("strRosen"))
                        Assert.Equal("さんぷる市", init("strGenba"))
+                       Assert.Equal({"1", "令和", "6", "0", "10", "20"}, {init("bytRoadSyubetu"), init("txtGengoKohji"), init("intNendoKohji"), init("lngSokutenBeg"), init("lngSokutenEnd"), init("sngHyojyunTankyo")}.Select(Function(v) v.ToString()).ToArray())
                        Dim st = Query("SELECT strSokutenmei, strTankyo FROM dat_Sokuten WHERE bytSekkeijyotai=0 ORDER BY lngJyunban")
                        Assert.Equal(11, st.Rows.Count)
                        Assert.Equal("No.0", st.Rows(0)(0))
