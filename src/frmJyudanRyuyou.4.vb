@@ -409,6 +409,21 @@ L0:
         ' and this method catches nothing.
         Ryuyo_NO = CType(drowJyudan("intRyuyoNo1"), Integer)
         If Ryuyo_NO > 0 Then
+            ' In Jet/Access, DELETE with a field list removes whole rows, not just that column.
+            strSQL = "Delete dat_JyudanRyuyo_Tmp.bytSokutenKubun"
+            strSQL = strSQL & " From dat_JyudanRyuyo_Tmp"
+            strSQL = strSQL & " WHERE (dat_JyudanRyuyo_Tmp.bytSokutenKubun=2) and ((intRyuyoNo2=0) or (intRyuyoNo2 is null)) and (intRyuyoNo1=" & Ryuyo_NO & ");"
+            Using cm As New OleDbCommand(strSQL, MyDB)
+                cm.ExecuteNonQuery()
+            End Using
+
+            strSQL = "Delete dat_JyudanRyuyo_Tmp.bytSokutenKubun"
+            strSQL = strSQL & " From dat_JyudanRyuyo_Tmp"
+            strSQL = strSQL & " WHERE (dat_JyudanRyuyo_Tmp.bytSokutenKubun=2) and ((intRyuyoNo1=0) or (intRyuyoNo1 is null)) and (intRyuyoNo2=" & Ryuyo_NO & ");"
+            Using cm As New OleDbCommand(strSQL, MyDB)
+                cm.ExecuteNonQuery()
+            End Using
+
             strSQL = "update dat_JyudanRyuyo_Tmp"
             strSQL = strSQL & " set "
             strSQL = strSQL & " sngRyuAvgKyori=0"
@@ -430,21 +445,6 @@ L0:
             strSQL = strSQL & " set "
             strSQL = strSQL & " intRyuyoNo2=0"
             strSQL = strSQL & " WHERE intRyuyoNo2=" & Ryuyo_NO
-            Using cm As New OleDbCommand(strSQL, MyDB)
-                cm.ExecuteNonQuery()
-            End Using
-
-            ' In Jet/Access, DELETE with a field list removes whole rows, not just that column.
-            strSQL = "Delete dat_JyudanRyuyo_Tmp.bytSokutenKubun"
-            strSQL = strSQL & " From dat_JyudanRyuyo_Tmp"
-            strSQL = strSQL & " WHERE (dat_JyudanRyuyo_Tmp.bytSokutenKubun=2) and ((intRyuyoNo2=0) or (intRyuyoNo2 is null)) and (intRyuyoNo1=" & Ryuyo_NO & ");"
-            Using cm As New OleDbCommand(strSQL, MyDB)
-                cm.ExecuteNonQuery()
-            End Using
-
-            strSQL = "Delete dat_JyudanRyuyo_Tmp.bytSokutenKubun"
-            strSQL = strSQL & " From dat_JyudanRyuyo_Tmp"
-            strSQL = strSQL & " WHERE (dat_JyudanRyuyo_Tmp.bytSokutenKubun=2) and ((intRyuyoNo1=0) or (intRyuyoNo1 is null)) and (intRyuyoNo2=" & Ryuyo_NO & ");"
             Using cm As New OleDbCommand(strSQL, MyDB)
                 cm.ExecuteNonQuery()
             End Using

@@ -20,24 +20,6 @@ Public Class CalcConditionTests
         tm.Start()
     End Sub
 
-    ''' <summary>
-    ''' Stops the catch-all MessageAnswers of OnUiThread: Mono fires due timers in the order they were
-    ''' started, so it would answer OK to every box before a test's own MessageAnswers could.
-    ''' Unexpected boxes then block the test (OnUiThread's timeout tells).
-    ''' </summary>
-    Friend Shared Sub QuietCatchAll()
-        Const F As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static
-        Dim x11 As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11")
-        Dim lists As New List(Of ArrayList) From {DirectCast(x11.GetField("unattached_timer_list", F).GetValue(Nothing), ArrayList)}
-        For Each q As Object In DirectCast(x11.GetField("MessageQueues", F).GetValue(Nothing), Hashtable).Values
-            lists.Add(DirectCast(q.GetType().GetField("timer_list", F).GetValue(q), ArrayList))
-        Next
-        For Each t As Timer In lists.SelectMany(Function(l) l.Cast(Of Timer)()).ToList()
-            Dim tick As [Delegate] = DirectCast(GetType(Timer).GetField("Tick", F).GetValue(t), [Delegate])
-            If tick IsNot Nothing AndAlso TypeOf tick.Target Is MessageAnswers Then t.Stop()
-        Next
-    End Sub
-
     ''' <summary>Rows of a query, each as "a|b|c".</summary>
     Friend Shared Function Rows(ByVal sql As String) As String()
         Return Query(sql).Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
@@ -55,7 +37,6 @@ Public Class CalcConditionTests
         OnUiThread(Sub()
                        NewFile(0)
                        SeedSoils()
-                       QuietCatchAll()
                        Using a As New MessageAnswers(DialogResult.OK, DialogResult.Yes)
                            ' Shown asks for the ranks and opens the dialog listing 軟岩Ⅰ, 粘性土, 砂: rank 粘性土, 軟岩Ⅰ, 砂.
                            OnDialog(Of frmCalcCondition2)(Sub(d)
@@ -91,7 +72,6 @@ Public Class CalcConditionTests
         OnUiThread(Sub()
                        NewFile(0)
                        SeedSoils()
-                       QuietCatchAll()
                        Using a As New MessageAnswers(DialogResult.OK, DialogResult.OK, DialogResult.OK, DialogResult.Yes)
                            OnDialog(Of frmCalcCondition2)(Sub(d)
                                                               d.btn終了.PerformClick()
@@ -114,7 +94,6 @@ Public Class CalcConditionTests
                        NewFile(0)
                        SeedSoils()
                        Exec("UPDATE dat_RyuyoJyun SET bytRyuyoJyun = bytDoshituID WHERE bytDoshituID IN (1,3,7)")
-                       QuietCatchAll()
                        Using a As New MessageAnswers(DialogResult.Yes, DialogResult.OK, DialogResult.Yes)
                            Dim f As frmCalcCondition = OpenStep3()
                            f.txt縦断流用.Text = "0"
@@ -139,7 +118,6 @@ Public Class CalcConditionTests
                        NewFile(0)
                        SeedSoils()
                        Exec("UPDATE dat_RyuyoJyun SET bytRyuyoJyun = bytDoshituID WHERE bytDoshituID IN (1,3,7)")
-                       QuietCatchAll()
                        For Each henshin As Boolean In {False, True}
                            Exec("DELETE FROM dat_MenuState; INSERT INTO dat_MenuState VALUES (0,1,1,3),(0,2,1,3),(0,3,1,3),(0,4,1,3),(0,5,1,3),(0,6,1,3),(0,7,1,3),(0,8,1,3),(0,9,1,3),(0,10,1,3)")
                            Using a As New MessageAnswers(DialogResult.Yes)

@@ -10,7 +10,6 @@ Public Class KosyuTests
         Exec("DELETE FROM dat_MenuState; INSERT INTO dat_MenuState VALUES (0,1,1,3),(0,2,1,3),(0,3,1,3),(0,4,1,2);" &
              "INSERT INTO dat_Doshitu (bytSekkeijyotai,bytDkbn,bytDoshituJyun,bytDoshituID,strDoshituName,strDoshituNameS,strHenkaL,strHenkaC,blnMoridoJyoken1) VALUES " &
              "(0,1,1,1,'砂','砂','1.20','0.95',-1),(0,1,2,3,'粘性土','粘性土','1.30','0.90',-1),(0,2,1,7,'軟岩Ⅰ','軟岩Ⅰ','1.30','1.15',-1)")
-        CalcConditionTests.QuietCatchAll()
         Forms.frmMainmenu.btnKoshuSentaku.Enabled = True
         Forms.frmMainmenu.btnKoshuSentaku.PerformClick()
         Return Forms.frmKOSYUSENTAKU
