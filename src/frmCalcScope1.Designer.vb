@@ -5,7 +5,7 @@ Partial Class frmCalcScope1
 		MyBase.New()
 		'この呼び出しは Windows フォーム デザイナーで必要です。
 		InitializeComponent()
-		
+		Me.MdiParent = frmMother
 	End Sub
 	'Form1 は Dispose をオーバーライドしてコンポーネント一覧をクリーンアップします。
 	<System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)

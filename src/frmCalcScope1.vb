@@ -73,8 +73,6 @@ Friend Class frmCalcScope1
 
     Private Sub frmCalcScope1_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
-        Me.MdiParent = frmMother
-
         '共通クラスのフォームオブジェクトをセット
         cmKeisan1.setFormObjectMaekeisan(Me, New frmKeisan)
 

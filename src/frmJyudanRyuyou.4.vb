@@ -116,8 +116,6 @@ Partial Public Class frmJyudanRyuyou
     End Sub
     Private Sub frmJyudanRyuyou_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        MdiParent = frmMother
-
         sdmCommon.drowPlanMode(lblSJ) ' modeの表示/非表示
         sdmCommon.WindowPOsi(Me)
         ' If the temporary table cannot be loaded, the abort flag is set and nothing else is

@@ -134,5 +134,6 @@ Partial Public Class frmJyudanRyuyou
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        MdiParent = frmMother
     End Sub
 End Class

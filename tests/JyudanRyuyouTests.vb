@@ -6,7 +6,6 @@ Public Class JyudanRyuyouTests
         NewFile(0)
         SeedSteps1to5()
         Calculate()
-        MdiChild(Forms.frmJyudanRyuyou)
         Forms.frmMainmenu.btnJyudanRyuyo.PerformClick()
         Return Forms.frmJyudanRyuyou
     End Function
@@ -136,5 +135,42 @@ Public Class JyudanRyuyouTests
                        Assert.Equal(4, f.PicMain.Controls.Count)
                    End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Answers the message boxes shown on this thread while it lives through a MessageAnswers of its
+    ''' own (the next reply of the queue; their texts in Texts) and hands every other modal form once
+    ''' to Dialogs (e.g. to click its OK button) from a message filter.
+    ''' </summary>
+    Private Class FilterAnswers
+        Implements IMessageFilter, IDisposable
+
+        Private ReadOnly boxes As MessageAnswers
+        Private ReadOnly seen As New HashSet(Of Form)
+        Friend Dialogs As Action(Of Form)
+
+        Friend Sub New(ByVal ParamArray answers() As DialogResult)
+            boxes = New MessageAnswers(answers)
+            Application.AddMessageFilter(Me)
+        End Sub
+
+        Friend ReadOnly Property Texts As List(Of String)
+            Get
+                Return boxes.Texts
+            End Get
+        End Property
+
+        Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                If f.Visible AndAlso f.Modal AndAlso f.DialogResult = DialogResult.None AndAlso f.GetType().Name <> "MessageBoxForm" AndAlso Dialogs IsNot Nothing AndAlso seen.Add(f) Then Dialogs(f)
+            Next
+            Return False
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Application.RemoveMessageFilter(Me)
+            boxes.Dispose()
+        End Sub
+
+    End Class
 
 End Class

@@ -11,8 +11,7 @@ Public Class KeisanTests
     End Function
 
     ''' <summary>Opens K from the main menu, picks the range (Nothing = 全区間) and presses 計算開始.</summary>
-    Private Shared Function RunK(ByVal startIndex As Integer?, ByVal endIndex As Integer, ParamArray answers() As DialogResult) As FilterAnswers
-        MdiChild(Forms.frmCalcScope1)
+    Private Shared Function RunK(ByVal startIndex As Integer?, ByVal endIndex As Integer, ParamArray answers() As DialogResult) As MessageAnswers
         Forms.frmMainmenu.btnMaeKeisan.PerformClick()
         Dim f As EW.frmCalcScope1 = Forms.frmCalcScope1
         If startIndex.HasValue Then
@@ -22,7 +21,7 @@ Public Class KeisanTests
         Else
             f.Option1_0.Checked = True
         End If
-        Dim a As New FilterAnswers(answers)
+        Dim a As New MessageAnswers(answers)
         f.Button1.PerformClick()
         a.Dispose()
         Return a
@@ -88,7 +87,6 @@ Public Class KeisanTests
                        Assert.Equal(0.0, Num("SELECT sngRuikakyori FROM dat_JyudanRyuyo WHERE lngJyunban=3"), 2)
                        Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM dat_JyudanRyuyo WHERE lngJyunban IN (2, 7)"))
                        ' reopened, the form shows the stored section
-                       MdiChild(Forms.frmCalcScope1)
                        Forms.frmMainmenu.btnMaeKeisan.PerformClick()
                        Dim f As EW.frmCalcScope1 = Forms.frmCalcScope1
                        Assert.True(f.Option1_1.Checked)
@@ -103,7 +101,7 @@ Public Class KeisanTests
         OnUiThread(Sub()
                        NewFile(0)
                        SeedSteps1to5()
-                       Dim a As FilterAnswers = RunK(5, 2, DialogResult.OK)
+                       Dim a As MessageAnswers = RunK(5, 2, DialogResult.OK)
                        Assert.Equal({"計算区間の指定 が正しくありません。"}, a.Texts)
                        Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM dat_Risseki"))
                        Assert.Equal(0L, Scalar("SELECT bytKeisankukan FROM dat_KeisanJyoken"))
@@ -135,7 +133,7 @@ Public Class KeisanTests
                        SeedSteps1to5()
                        Exec("UPDATE dat_KeisanJyoken SET blnHenshin=-1")
                        Exec("INSERT INTO dat_Henshin (bytSekkeijyotai, lngJyunban, intKosyuID, intDoshituID, strHenshin) VALUES (0, 2, 2, 2, '1.5')")
-                       Dim a As FilterAnswers = RunK(Nothing, 0, DialogResult.Yes, DialogResult.OK)
+                       Dim a As MessageAnswers = RunK(Nothing, 0, DialogResult.Yes, DialogResult.OK)
                        Assert.Contains("曲線半径が入力されていません", a.Texts(1))
                        Assert.StartsWith("測点名：[No.1]", a.Texts(1))
                        Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM dat_Risseki"))
@@ -160,11 +158,10 @@ Public Class KeisanTests
                        MenuStep(23)
                        Exec("INSERT INTO dat_Danmenseki (bytSekkeijyotai, lngJyunban, intKosyuID, intDoshituID, strDanmenseki) VALUES (0, 1, 2, 2, '4.00'), (0, 2, 2, 2, '6.00')")
                        MenuStep(24)
-                       MdiChild(Forms.frmCalcScope1)
                        Forms.frmMainmenu.btnKeisan_kasen.PerformClick()
                        Assert.Equal("計算の実行", Forms.frmCalcScope1.Text)
                        Forms.frmCalcScope1.Option1_0.Checked = True
-                       Using New FilterAnswers(DialogResult.Yes)
+                       Using New MessageAnswers(DialogResult.Yes)
                            Forms.frmCalcScope1.Button1.PerformClick()
                        End Using
                        ' (4 + 6) / 2 × 50

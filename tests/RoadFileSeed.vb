@@ -13,8 +13,6 @@ Friend Module RoadFileSeed
         {"3,2", {2, 2, 0, 0, 0, 0, 0, 0, 0, 0}},
         {"20,2", {0, 0, 0, 0, 5, 10, 15, 12, 8, 4}}}
 
-    Friend Const Tankyo As Double = 20
-
     Friend Sub SeedSteps1to5()
         ' 1 初期設定
         Exec("UPDATE dat_Init SET intDataMode=0, bytRoadSyubetu=1, strRoadSyubetu='一般国道', intRosenNo=101, strRosen='国道101号', " &
@@ -52,23 +50,12 @@ Friend Module RoadFileSeed
 
     ''' <summary>Runs K 前計算 over the whole route as the user does: menu button K, 全区間, 計算開始, Yes.</summary>
     Friend Sub Calculate()
-        MdiChild(Forms.frmCalcScope1)
         Forms.frmMainmenu.btnMaeKeisan.PerformClick()
         Dim f As EW.frmCalcScope1 = Forms.frmCalcScope1
         f.Option1_0.Checked = True
-        Using New FilterAnswers(DialogResult.Yes)
+        Using New MessageAnswers(DialogResult.Yes)
             f.Button1.PerformClick()
         End Using
-    End Sub
-
-    ''' <summary>
-    ''' Mono workaround: a form that sets MdiParent in its Load gets its handle recreated (Load runs
-    ''' twice), and once closed it is sent WM_MOUSEMOVE over and over, each throwing
-    ''' ObjectDisposedException (Application.Exit under the test host). Setting the parent before
-    ''' the form is shown avoids it; Load sets the same parent again.
-    ''' </summary>
-    Friend Sub MdiChild(ByVal f As Form)
-        f.MdiParent = Forms.frmMother
     End Sub
 
     ''' <summary>A job's 終了 (setProcState … 1), then the main menu shown again, which moves the states on.</summary>
@@ -82,57 +69,3 @@ Friend Module RoadFileSeed
     End Sub
 
 End Module
-
-''' <summary>
-''' Answers the message boxes shown on this thread while it lives (the next reply of the queue) and
-''' hands every other modal form once to Dialogs (e.g. to click its OK button), from a message
-''' filter. While it lives the timers of MessageAnswers on this thread, OnUiThread's catch-all
-''' among them, are stopped: Mono fires due timers in the order they were started, so the
-''' catch-all would answer OK first whenever the thread was busy before a box.
-''' </summary>
-Friend Class FilterAnswers
-    Implements IMessageFilter, IDisposable
-
-    Private ReadOnly replies As Queue(Of DialogResult)
-    Private ReadOnly seen As New HashSet(Of Form)
-    Private ReadOnly stopped As New List(Of System.Windows.Forms.Timer)
-    Friend ReadOnly Texts As New List(Of String)
-    Friend Dialogs As Action(Of Form)
-
-    Friend Sub New(ByVal ParamArray answers() As DialogResult)
-        replies = New Queue(Of DialogResult)(answers)
-        Const flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.Instance
-        Dim queues As Hashtable = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("MessageQueues", flags).GetValue(Nothing)
-        Dim q As Object = queues(Threading.Thread.CurrentThread)
-        Dim timers As ArrayList = q.GetType().GetField("timer_list", flags).GetValue(q)
-        For Each t As System.Windows.Forms.Timer In timers.ToArray()
-            Dim tick As [Delegate] = GetType(System.Windows.Forms.Timer).GetField("Tick", flags).GetValue(t)
-            If tick IsNot Nothing AndAlso TypeOf tick.Target Is MessageAnswers Then
-                t.Stop()
-                stopped.Add(t)
-            End If
-        Next
-        Application.AddMessageFilter(Me)
-    End Sub
-
-    Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
-        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If Not f.Visible OrElse Not f.Modal OrElse f.DialogResult <> DialogResult.None OrElse seen.Contains(f) Then Continue For
-            If f.GetType().Name = "MessageBoxForm" Then
-                If replies.Count = 0 Then Continue For
-                Texts.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                f.DialogResult = replies.Dequeue()
-            ElseIf Dialogs IsNot Nothing Then
-                seen.Add(f)
-                Dialogs(f)
-            End If
-        Next
-        Return False
-    End Function
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Application.RemoveMessageFilter(Me)
-        stopped.ForEach(Sub(t) t.Start())
-    End Sub
-
-End Class
