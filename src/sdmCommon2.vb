@@ -386,7 +386,12 @@ Module sdmCommon2
         ' \\\\srv\\P1.
         Dim query As String = String.Format("SELECT * from Win32_Printer WHERE Name LIKE '%{0}'", Replace(Replace(printerName, "\", "\\"), "'", "\'"))
         Dim search As System.Management.ManagementObjectSearcher = New System.Management.ManagementObjectSearcher(query)
-        Dim info As System.Management.ManagementObjectCollection = search.Get()
+        Dim info As System.Management.ManagementObjectCollection
+        Try
+            info = search.Get()
+        Catch ex As NotImplementedException ' Mono has no WMI: the property stays unknown
+            Return value
+        End Try
 
         For Each LocalPrinter As System.Management.ManagementObject In info
             Dim data As System.Management.PropertyDataCollection = LocalPrinter.Properties

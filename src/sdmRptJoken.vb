@@ -689,7 +689,7 @@ IFX:
         Dim pic58    As New C1.C1Preview.RenderImage
         ' The image is read from the executable's folder, and Image.FromFile throws if the file is
         ' missing.
-        pic58.Image = Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\埋戻し.jpg")
+        pic58.Image = Drawing.Image.FromFile(IO.Path.Combine(My.Application.Info.DirectoryPath, "埋戻し.jpg"))
         pic58.Style.ImageAlign.KeepAspectRatio = True : pic58.Width = "93%"
         rna5a.Children.Add(pic58)
 
