@@ -321,6 +321,10 @@ Partial Class frmOpenFile
         Me.grdFileIchiran.PreviewInfo.ZoomFactor = 75.0R
         Me.grdFileIchiran.PrintInfo.PageSettings = CType(resources.GetObject("grdFileIchiran.PrintInfo.PageSettings"), System.Drawing.Printing.PageSettings)
         Me.grdFileIchiran.PropBag = resources.GetString("grdFileIchiran.PropBag")
+        ' The column layout the PropBag holds (the stub does not read it): stages are columns 6 to 9.
+        For Each c As String In New String() {"番号", "ファイル名", "年度", "道路種別", "路線名", "工区名", "当初", "変１", "変２", "清算", "更新日"}
+            Me.grdFileIchiran.Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn(c, GetType(String)))
+        Next
         Me.grdFileIchiran.RecordSelectors = False
         Me.grdFileIchiran.Size = New System.Drawing.Size(826, 399)
         Me.grdFileIchiran.TabIndex = 1

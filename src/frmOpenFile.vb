@@ -315,7 +315,8 @@ Friend Class frmOpenFile
 
                         gstrFullPath = APath & nowFile
 
-                        ' Same guard as in the Cancel branch.
+                        ' Same guard as in the Cancel branch. Mono does not close a disabled form (FileOpenChk disabled it).
+                        Me.Enabled = True
                         FormCloseMode = 1
                         Me.Close()
                         FormCloseMode = 0
