@@ -310,7 +310,7 @@ CALL_KIRIMORI:
 	'*  機能説明:                                                              *
 	'*  備考    :                                                              *
 	'*******************************************
-	Private Sub button_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShokiSettei.MouseHover, btnDoshitsuSentaku.MouseHover, btnKeisanJyoken.MouseHover, btnKoshuSentaku.MouseHover, btnHyoDanmen.MouseHover, btnSokuDanmen.MouseHover, btnHenshin.MouseHover, btnKiridoMorido.MouseHover, btnMaeKeisan.MouseHover, btnJyudanRyuyo.MouseHover, btnEWExit.MouseHover, btnShokiSettei_kasen.MouseHover, btnDoshitsuSentaku_kasen.MouseHover, btnKoshuSentaku_kasen.MouseHover, btnKeisan_kasen.MouseHover, btnKeisan_kasen.MouseHover
+	Private Sub button_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShokiSettei.MouseHover, btnDoshitsuSentaku.MouseHover, btnKeisanJyoken.MouseHover, btnKoshuSentaku.MouseHover, btnHyoDanmen.MouseHover, btnSokuDanmen.MouseHover, btnHenshin.MouseHover, btnKiridoMorido.MouseHover, btnMaeKeisan.MouseHover, btnJyudanRyuyo.MouseHover, btnEWExit.MouseHover, btnShokiSettei_kasen.MouseHover, btnDoshitsuSentaku_kasen.MouseHover, btnKoshuSentaku_kasen.MouseHover, btnHyoDanmen_kasen.MouseHover, btnKeisan_kasen.MouseHover
 
 		' The status guide text is chosen by the button's Name, so renaming a button changes which
 		' guide is shown.
@@ -326,7 +326,7 @@ CALL_KIRIMORI:
 	'*  機能説明:                                                              *
 	'*  備考    :                                                              *
 	'*******************************************
-	Private Sub button_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShokiSettei.MouseLeave, btnDoshitsuSentaku.MouseLeave, btnKeisanJyoken.MouseLeave, btnKoshuSentaku.MouseLeave, btnHyoDanmen.MouseLeave, btnSokuDanmen.MouseLeave, btnHenshin.MouseLeave, btnKiridoMorido.MouseLeave, btnMaeKeisan.MouseLeave, btnJyudanRyuyo.MouseLeave, btnEWExit.MouseLeave, btnShokiSettei_kasen.MouseLeave, btnDoshitsuSentaku_kasen.MouseLeave, btnKoshuSentaku_kasen.MouseLeave, btnKeisan_kasen.MouseLeave, btnKeisan_kasen.MouseLeave
+	Private Sub button_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShokiSettei.MouseLeave, btnDoshitsuSentaku.MouseLeave, btnKeisanJyoken.MouseLeave, btnKoshuSentaku.MouseLeave, btnHyoDanmen.MouseLeave, btnSokuDanmen.MouseLeave, btnHenshin.MouseLeave, btnKiridoMorido.MouseLeave, btnMaeKeisan.MouseLeave, btnJyudanRyuyo.MouseLeave, btnEWExit.MouseLeave, btnShokiSettei_kasen.MouseLeave, btnDoshitsuSentaku_kasen.MouseLeave, btnKoshuSentaku_kasen.MouseLeave, btnHyoDanmen_kasen.MouseLeave, btnKeisan_kasen.MouseLeave
 
 		' "0" clears the status guide, as Load and the form's MouseHover also do.
 		Call allStatusGuid(Me, "0")

@@ -33,24 +33,6 @@ Public Class SectionTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>All texts of a print document's render objects (texts, table cells, area children).</summary>
-    Friend Shared Function DocTexts(ByVal objs As IEnumerable(Of C1.C1Preview.RenderObject)) As List(Of String)
-        Dim l As New List(Of String)
-        For Each o In objs
-            If TypeOf o Is C1.C1Preview.RenderText Then l.Add(DirectCast(o, C1.C1Preview.RenderText).Text)
-            If TypeOf o Is C1.C1Preview.RenderArea Then l.AddRange(DocTexts(DirectCast(o, C1.C1Preview.RenderArea).Children))
-            If TypeOf o Is C1.C1Preview.RenderTable Then
-                Dim t = DirectCast(o, C1.C1Preview.RenderTable)
-                For r As Integer = 0 To 80
-                    For c As Integer = 0 To 40
-                        l.Add(t.Cells(r, c).Text)
-                    Next
-                Next
-            End If
-        Next
-        Return l
-    End Function
-
     <Fact>
     Public Sub AreasTypedInTableAreSavedAndPrinted()
         OnUiThread(Sub()
@@ -80,7 +62,7 @@ Public Class SectionTests
                        ' Back in the menu, steps 5 and 6 are 済.
                        Assert.Equal(2L, Scalar("SELECT COUNT(*) FROM dat_MenuState WHERE intMenuID IN (5,6) AND intProcess=3"))
                        ' The filled entry sheet shows the stations and the areas.
-                       Dim texts = DocTexts(EW.sdmRptNyuryoku.PrintDataNyuryoku(True).Body.Children)
+                       Dim texts = EW.sdmRptNyuryoku.PrintDataNyuryoku(True).GetBodyTexts()
                        Assert.Contains("No.1", texts)
                        Assert.Contains("12.3", texts)
                    End Sub)
