@@ -8,18 +8,6 @@ Public Class CalcConditionTests
              "(0,1,1,1,'砂','砂','1.20','0.95',-1,1),(0,1,2,3,'粘性土','粘性土','1.30','0.90',-1,2),(0,2,1,7,'軟岩Ⅰ','軟岩Ⅰ','1.30','1.15',-1,3)")
     End Sub
 
-    ''' <summary>Runs act on the first visible dialog of type T once it is shown (a modal dialog blocks the thread).</summary>
-    Private Shared Sub OnDialog(Of T As Form)(ByVal act As Action(Of T))
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                If f Is Nothing Then Return
-                                tm.Dispose()
-                                act(f)
-                            End Sub
-        tm.Start()
-    End Sub
-
     ''' <summary>Rows of a query, each as "a|b|c".</summary>
     Friend Shared Function Rows(ByVal sql As String) As String()
         Return Query(sql).Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
@@ -39,7 +27,7 @@ Public Class CalcConditionTests
                        SeedSoils()
                        Using a As New MessageAnswers(DialogResult.OK, DialogResult.Yes)
                            ' Shown asks for the ranks and opens the dialog listing 軟岩Ⅰ, 粘性土, 砂: rank 粘性土, 軟岩Ⅰ, 砂.
-                           OnDialog(Of frmCalcCondition2)(Sub(d)
+                           WhenShown(Of frmCalcCondition2)(Sub(d)
                                                               d.Lst選択土質名.SelectedIndex = 1
                                                               d.btn設定.PerformClick()
                                                               d.btn設定.PerformClick()
@@ -73,7 +61,7 @@ Public Class CalcConditionTests
                        NewFile(0)
                        SeedSoils()
                        Using a As New MessageAnswers(DialogResult.OK, DialogResult.OK, DialogResult.OK, DialogResult.Yes)
-                           OnDialog(Of frmCalcCondition2)(Sub(d)
+                           WhenShown(Of frmCalcCondition2)(Sub(d)
                                                               d.btn終了.PerformClick()
                                                               d.btn設定.PerformClick()
                                                               d.btn終了.PerformClick()

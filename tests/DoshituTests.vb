@@ -15,15 +15,6 @@ Public Class DoshituTests
         Return Forms.frmDOSHITUSENTAKU
     End Function
 
-    ''' <summary>Types text into a cell as a user does: start the edit, change the editor's text, leave the cell.</summary>
-    Private Shared Sub TypeInto(ByVal g As C1TrueDBGrid, ByVal row As Integer, ByVal col As Integer, ByVal text As String)
-        g.Row = row
-        g.Col = col
-        g.EditActive = True
-        g.Controls.OfType(Of DataGridView)().First().EditingControl.Text = text
-        g.EditActive = False
-    End Sub
-
     Private Shared Sub Raise(ByVal c As Control, ByVal name As String)
         GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
     End Sub
@@ -36,7 +27,7 @@ Public Class DoshituTests
                        ' 普通土: 粘性土 (3) from the list, then 砂 (1) typed in.
                        l.TDBGrid_普通土2.Row = 2
                        l.btn選択.PerformClick()
-                       TypeInto(f.TDBGrid_普通土, 1, 1, "1")
+                       TypeCell(f.TDBGrid_普通土, 1, 1, "1")
                        ' 岩: 軟岩Ⅱ (8) by double-click in the list.
                        Raise(f.TDBGrid_岩, "OnClick")
                        l.TDBGrid_岩2.Row = 1
@@ -53,7 +44,7 @@ Public Class DoshituTests
                        m.btn閉じる.PerformClick()
                        ' Change-rate L of 砂 (now row 0).
                        f.chk変化率.Checked = True
-                       TypeInto(f.TDBGrid_普通土, 0, 4, "1.50")
+                       TypeCell(f.TDBGrid_普通土, 0, 4, "1.50")
                        f.chk変化率.Checked = False
                        Using a As New MessageAnswers(DialogResult.Yes)
                            f.btn終了.PerformClick()
@@ -76,14 +67,14 @@ Public Class DoshituTests
                        Dim f = OpenForm()
                        Dim l = Forms.frmDOSHITUSENTAKU2
                        Using a As New MessageAnswers()
-                           TypeInto(f.TDBGrid_普通土, 0, 1, "50")
+                           TypeCell(f.TDBGrid_普通土, 0, 1, "50")
                            l.TDBGrid_普通土2.Row = 0
                            l.btn選択.PerformClick()
                            l.btn選択.PerformClick()
-                           TypeInto(f.TDBGrid_普通土, 1, 1, "1")
+                           TypeCell(f.TDBGrid_普通土, 1, 1, "1")
                            Raise(f.TDBGrid_岩, "OnClick")
-                           TypeInto(f.TDBGrid_岩, 0, 1, "8")
-                           TypeInto(f.TDBGrid_岩, 1, 1, "8")
+                           TypeCell(f.TDBGrid_岩, 0, 1, "8")
+                           TypeCell(f.TDBGrid_岩, 1, 1, "8")
                            Assert.Equal({"この土質番号に誤りがあります。", "この土質は、既に選択しています。", "この土質は、既に選択しています。", "この土質は、既に選択しています。"}, a.Texts)
                        End Using
                        Using New MessageAnswers(DialogResult.Yes)
@@ -115,7 +106,7 @@ Public Class DoshituTests
                            Assert.Equal("データが正しく入力されていません。確認してください。", a.Texts.Last())
                        End Using
                        Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM dat_Doshitu"))
-                       TypeInto(f.TDBGrid_普通土, 1, 1, "4")
+                       TypeCell(f.TDBGrid_普通土, 1, 1, "4")
                        Using New MessageAnswers(DialogResult.Yes)
                            f.btn終了.PerformClick()
                        End Using

@@ -19,11 +19,11 @@ Public Class KiridoMoridoTests
                        Forms.frmMainmenu.btnKiridoMorido.PerformClick()
                        Application.DoEvents()
                        Dim f = Forms.frmKiridoMorido
-                       SectionTests.TypeCell(f.TDBGrid_切土, 1, 2, "掘削")
-                       SectionTests.TypeCell(f.TDBGrid_切土, 1, 3, "100")
+                       TypeCell(f.TDBGrid_切土, 1, 2, "掘削")
+                       TypeCell(f.TDBGrid_切土, 1, 3, "100")
                        f.btn盛土.PerformClick()
-                       SectionTests.TypeCell(f.TDBGrid_盛土, 1, 4, "30")
-                       SectionTests.TypeCell(f.TDBGrid_盛土, 1, 3, "5")
+                       TypeCell(f.TDBGrid_盛土, 1, 4, "30")
+                       TypeCell(f.TDBGrid_盛土, 1, 3, "5")
                        Using a As New MessageAnswers(DialogResult.Yes)
                            f.btn終了.PerformClick()
                        End Using

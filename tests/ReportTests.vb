@@ -140,19 +140,6 @@ Public Class ReportTests
                    End Sub)
     End Sub
 
-    ''' <summary>Runs body once a visible form of type T shows (e.g. a modal dialog), from a timer on this thread.</summary>
-    Private Shared Function WhenShown(Of T As Form)(ByVal body As Action(Of T)) As System.Windows.Forms.Timer
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                If f Is Nothing Then Return
-                                tm.Stop()
-                                body(f)
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
     ''' <summary>frmPrint picks the builder by PrintID: each string against the title its document shows.</summary>
     <Fact>
     Public Sub PreviewBuildsReportOfPrintID()

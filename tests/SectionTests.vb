@@ -23,16 +23,6 @@ Public Class SectionTests
         Return Forms.frmSection
     End Function
 
-    ''' <summary>Types text into a cell as the user does: edit, then leave the edit (BeforeColUpdate runs).</summary>
-    Friend Shared Sub TypeCell(ByVal grid As C1TrueDBGrid, ByVal row As Integer, ByVal col As Integer, ByVal text As String)
-        grid.Row = row
-        grid.Col = col
-        grid.EditActive = True
-        DirectCast(grid.Controls(0), DataGridView).EditingControl.Text = text
-        grid.EditActive = False
-        Application.DoEvents()
-    End Sub
-
     <Fact>
     Public Sub AreasTypedInTableAreSavedAndPrinted()
         OnUiThread(Sub()

@@ -1,32 +1,19 @@
 ''' <summary>R1 初期設定: frmSYOKISETTEI with its route and municipality lists and the station generation.</summary>
 Public Class ShokiSetteiTests
 
-    ''' <summary>Runs act on the first visible form of type T (a modal dialog the code under test opens).</summary>
-    Private Shared Function OnDialog(Of T As Form)(ByVal act As Action(Of T)) As IDisposable
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                If f Is Nothing Then Return
-                                tm.Stop()
-                                act(f)
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
     <Fact>
     Public Sub RoadFirstSaveWritesInitAndStations()
         OnUiThread(Sub()
                        NewFile(0)
                        Forms.frmMainmenu.btnShokiSettei.PerformClick()
                        Dim f = Forms.frmSYOKISETTEI
-                       Using OnDialog(Of EW.frmSelRosen)(Sub(d)
+                       Using WhenShown(Of EW.frmSelRosen)(Sub(d)
                                                              d.C1TrueDBGrid1.Row = 1
                                                              d.btn選択.PerformClick()
                                                          End Sub)
                            f.btn路線名.PerformClick()
                        End Using
-                       Using OnDialog(Of EW.frmSelJititai)(Sub(d) d.btn選択.PerformClick())
+                       Using WhenShown(Of EW.frmSelJititai)(Sub(d) d.btn選択.PerformClick())
                            f.btn自治体.PerformClick()
                        End Using
                        f.txt年度.Text = "6"

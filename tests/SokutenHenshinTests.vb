@@ -26,12 +26,12 @@ Public Class SokutenHenshinTests
                        Application.DoEvents()
                        Dim f = Forms.frmSokutenD
                        Assert.Equal("5.0", f.TDBGrid1.Item(0, 4).ToString())
-                       SectionTests.TypeCell(f.TDBGrid1, 0, 4, "6.5")
+                       TypeCell(f.TDBGrid1, 0, 4, "6.5")
                        ScrollTo(f.Scr測点移動, 1)
-                       SectionTests.TypeCell(f.TDBGrid1, 0, 4, "3")
+                       TypeCell(f.TDBGrid1, 0, 4, "3")
                        ScrollTo(f.Scr測点移動, 0)
                        f.btn偏心距離.PerformClick()
-                       SectionTests.TypeCell(f.TDBGrid1, 0, 4, "20")
+                       TypeCell(f.TDBGrid1, 0, 4, "20")
                        Using a As New MessageAnswers(DialogResult.Yes)
                            f.btn終了.PerformClick()
                        End Using
@@ -54,7 +54,7 @@ Public Class SokutenHenshinTests
                        Forms.frmMainmenu.btnHenshin.PerformClick()
                        Application.DoEvents()
                        Dim f = Forms.frmHenshin
-                       SectionTests.TypeCell(f.TDBGrid0, 0, 4, "-15")
+                       TypeCell(f.TDBGrid0, 0, 4, "-15")
                        Using a As New MessageAnswers(DialogResult.Yes)
                            f.btn終了.PerformClick()
                        End Using

@@ -85,6 +85,29 @@ Friend Module TestEnv
         End Get
     End Property
 
+    ''' <summary>Types text into a cell as the user does: edit, then leave the edit (BeforeColUpdate runs).</summary>
+    Friend Sub TypeCell(ByVal grid As C1.Win.C1TrueDBGrid.C1TrueDBGrid, ByVal row As Integer, ByVal col As Integer, ByVal text As String)
+        grid.Row = row
+        grid.Col = col
+        grid.EditActive = True
+        DirectCast(grid.Controls(0), DataGridView).EditingControl.Text = text
+        grid.EditActive = False
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Runs act on the first visible form of type T once it is shown (a modal dialog the test drives).</summary>
+    Friend Function WhenShown(Of T As Form)(ByVal act As Action(Of T)) As System.Windows.Forms.Timer
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                If f Is Nothing Then Return
+                                tm.Stop()
+                                act(f)
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
     ''' <summary>Rows of a query on a database file in GPath (Tmp.ewj unless named).</summary>
     Friend Function Query(ByVal sql As String, Optional ByVal db As String = "Tmp.ewj") As DataTable
         Using cn As New SqliteConnection("Data Source=" & Path.Combine(GPath, db))
