@@ -95,12 +95,15 @@ Friend Module TestEnv
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Runs act on the first visible form of type T once it is shown (a modal dialog the test drives).</summary>
+    ''' <summary>
+    ''' Runs act on the first visible form of type T once it is shown (a modal dialog the test drives):
+    ''' not from a DoEvents inside a Load, where Mono shows the form before its Load has finished.
+    ''' </summary>
     Friend Function WhenShown(Of T As Form)(ByVal act As Action(Of T)) As System.Windows.Forms.Timer
         Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                If f Is Nothing Then Return
+                                If f Is Nothing OrElse New StackTrace().GetFrames().Any(Function(fr) fr.GetMethod().Name = "OnLoad") Then Return
                                 tm.Stop()
                                 act(f)
                             End Sub
