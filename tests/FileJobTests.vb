@@ -78,6 +78,38 @@ Public Class FileJobTests
     End Sub
 
     <Fact>
+    Public Sub DataFolderChangeIsSavedAndListsTheNewFolder()
+        OnUiThread(Sub()
+                       NewFile(0)
+                       SaveTmpAs(UseDataFolder(), "前.ewa")
+                       Dim other As String = Path.Combine(GPath, "other")
+                       Directory.CreateDirectory(other)
+                       SaveTmpAs(other, "後.ewa")
+                       Dim listed As String = Nothing
+                       RunOpenFile(Sub(o)
+                                       ' The user walks the folder tree from My Computer down to the new folder.
+                                       Using d As New OnShown(Function(f) f.GetType().Name = "DialogForm",
+                                                              Sub(f)
+                                                                  Dim tree As TreeView = f.Controls.OfType(Of TreeView)().Single()
+                                                                  Dim node As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "My Computer")
+                                                                  Do Until TypeOf node.Tag Is String AndAlso CStr(node.Tag) = other
+                                                                      node.Expand()
+                                                                      node = node.Nodes.Cast(Of TreeNode)().First(Function(n) TypeOf n.Tag Is String AndAlso (other & "/").StartsWith(CStr(n.Tag).TrimEnd("/"c) & "/"))
+                                                                  Loop
+                                                                  tree.SelectedNode = node
+                                                                  CType(f.AcceptButton, Button).PerformClick()
+                                                              End Sub)
+                                           o.btnFolder.PerformClick()
+                                       End Using
+                                       listed = o.Text1.Text & "|" & o.grdFileIchiran(0, 1).ToString()
+                                       o.btnCancel.PerformClick()
+                                   End Sub)
+                       Assert.Equal(other, Scalar("SELECT memString FROM TOption WHERE lID=1", "System.ewj"))
+                       Assert.Equal(other & "\|後.ewa", listed)
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CreateNextStageCopiesThePreviousStage()
         OnUiThread(Sub()
                        NewFile(0)
@@ -120,7 +152,7 @@ Public Class FileJobTests
         OnUiThread(Sub()
                        NewFile(0)
                        Exec("UPDATE dat_SysInfo SET mValue='1804' WHERE lID=1")
-                       Exec("UPDATE dat_Init SET bytSekkeisyo1=2, dtmKoujiNendo='2021-04-01 00:00:00'")
+                       Exec("UPDATE dat_Init SET bytSekkeisyo1=2, dtmKoujiNendo='2021-04-01 00:00:00', strKoku=''")
                        Exec("INSERT INTO dat_Kosyu (bytSekkeijyotai, intKosyuJyun, intKosyuID, strKosyuName) VALUES (0, 1, 248, '旧工種')")
                        Exec("INSERT INTO dat_Danmenseki VALUES (0, 1, 248, 1, '1.5', ''), (0, 1, 249, 1, '2.25', '')")
                        SaveTmpAs(UseDataFolder(), "旧.ewa")

@@ -20,13 +20,17 @@ Friend Module TestEnv
     Friend Sub OnUiThread(ByVal body As Action)
         Dim err As Exception = Nothing
         Dim unexpected As MessageAnswers = Nothing
+        ' An exception in an event handler reaches Application.ThreadException, not body: it fails the test too.
+        Dim uiError As New Threading.ThreadExceptionEventHandler(Sub(s, e) If err Is Nothing Then err = e.Exception)
         Dim t As New Thread(Sub()
                                 Try
+                                    AddHandler Application.ThreadException, uiError
                                     unexpected = New MessageAnswers()
                                     body()
                                 Catch ex As Exception
-                                    err = ex
+                                    If err Is Nothing Then err = ex
                                 Finally
+                                    RemoveHandler Application.ThreadException, uiError
                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                         Try
                                             f.Dispose()
