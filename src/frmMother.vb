@@ -5,6 +5,16 @@ Friend Class frmMother
         End
     End Sub
 
+    Private Sub frmMother_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' After the licence check (isAbort) Application.Exit must end the program through FormClosed
+        ' above; Mono's Application.Exit raises only FormClosing, so the program ends here.
+        If eventArgs.CloseReason = CloseReason.ApplicationExitCall AndAlso isAbort Then
+            Me.Hide()
+            Application.DoEvents()
+            End
+        End If
+    End Sub
+
 
     Private Sub mnuAbout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAbout.Click
 

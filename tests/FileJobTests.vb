@@ -236,6 +236,8 @@ Public Class FileJobTests
                        End Using
                        Assert.True(EW.sdmCommon2.isAbort)
                        Assert.Equal(CloseReason.ApplicationExitCall, reason)
+                       ' isAbort is shared: with it set, frmMother would end the test run at the next Application.Exit.
+                       EW.sdmCommon2.isAbort = False
                    End Sub)
     End Sub
 
