@@ -11,11 +11,10 @@ Public Class FileJobTests
                        Dim dir As String = UseDataFolder()
                        EW.sdmCommon.strBufIdC = "EW-0001"
                        Exec("CREATE TABLE dat_Kosyu_Tmp (x)")
-                       Using d As New OnShown(Function(f) f.GetType().Name = "DialogForm",
-                                              Sub(f)
-                                                  f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = Path.Combine(dir, "道路A")
-                                                  CType(f.AcceptButton, Button).PerformClick()
-                                              End Sub)
+                       Using WhenShown(Of Form)(Sub(f)
+                                                    f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = Path.Combine(dir, "道路A")
+                                                    CType(f.AcceptButton, Button).PerformClick()
+                                                End Sub, AddressOf IsCommonDialog)
                            Assert.Equal(0S, EW.sdmCommon2.nameWrite(True))
                        End Using
                        Dim saved As String = Path.Combine(dir, "道路A.ewa")
@@ -58,16 +57,10 @@ Public Class FileJobTests
                        SaveTmpAs(UseDataFolder(), "開く.ewa")
                        Exec("DELETE FROM dat_Danmenseki")
                        Dim row As String = Nothing
-                       Using a As New MessageAnswers(DialogResult.Yes)
-                           Using d As New OnShown(Function(f) TypeOf f Is EW.frmOpenFile,
-                                                  Sub(f)
-                                                      Dim o As EW.frmOpenFile = CType(f, EW.frmOpenFile)
-                                                      row = String.Join("|", Enumerable.Range(1, 9).Select(Function(c) o.grdFileIchiran(0, c).ToString()))
-                                                      o.btn_S_Hen1.PerformClick()
-                                                  End Sub)
-                               Forms.frmOpenFile.ShowDialog(Forms.frmMother)
-                           End Using
-                       End Using
+                       RunOpenFile(Sub(o)
+                                       row = String.Join("|", Enumerable.Range(1, 9).Select(Function(c) o.grdFileIchiran(0, c).ToString()))
+                                       o.btn_S_Hen1.PerformClick()
+                                   End Sub, DialogResult.Yes)
                        Assert.Equal("開く.ewa|||国道101号|第1工区|済|未||", row)
                        Assert.Equal("12.5", Scalar("SELECT strDanmenseki FROM dat_Danmenseki WHERE bytSekkeijyotai=1"))
                        Assert.Equal(1S, EW.sdmCommon.planMode)
@@ -88,17 +81,16 @@ Public Class FileJobTests
                        Dim listed As String = Nothing
                        RunOpenFile(Sub(o)
                                        ' The user walks the folder tree from My Computer down to the new folder.
-                                       Using d As New OnShown(Function(f) f.GetType().Name = "DialogForm",
-                                                              Sub(f)
-                                                                  Dim tree As TreeView = f.Controls.OfType(Of TreeView)().Single()
-                                                                  Dim node As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "My Computer")
-                                                                  Do Until TypeOf node.Tag Is String AndAlso CStr(node.Tag) = other
-                                                                      node.Expand()
-                                                                      node = node.Nodes.Cast(Of TreeNode)().First(Function(n) TypeOf n.Tag Is String AndAlso (other & "/").StartsWith(CStr(n.Tag).TrimEnd("/"c) & "/"))
-                                                                  Loop
-                                                                  tree.SelectedNode = node
-                                                                  CType(f.AcceptButton, Button).PerformClick()
-                                                              End Sub)
+                                       Using WhenShown(Of Form)(Sub(f)
+                                                                    Dim tree As TreeView = f.Controls.OfType(Of TreeView)().Single()
+                                                                    Dim node As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "My Computer")
+                                                                    Do Until TypeOf node.Tag Is String AndAlso CStr(node.Tag) = other
+                                                                        node.Expand()
+                                                                        node = node.Nodes.Cast(Of TreeNode)().First(Function(n) TypeOf n.Tag Is String AndAlso (other & "/").StartsWith(CStr(n.Tag).TrimEnd("/"c) & "/"))
+                                                                    Loop
+                                                                    tree.SelectedNode = node
+                                                                    CType(f.AcceptButton, Button).PerformClick()
+                                                                End Sub, AddressOf IsCommonDialog)
                                            o.btnFolder.PerformClick()
                                        End Using
                                        listed = o.Text1.Text & "|" & o.grdFileIchiran(0, 1).ToString()
@@ -157,11 +149,10 @@ Public Class FileJobTests
                        Exec("INSERT INTO dat_Danmenseki VALUES (0, 1, 248, 1, '1.5', ''), (0, 1, 249, 1, '2.25', '')")
                        SaveTmpAs(UseDataFolder(), "旧.ewa")
                        Dim shown As String = Nothing
-                       Using d As New OnShown(Function(f) TypeOf f Is EW.frmOpenFileConf,
-                                              Sub(f)
-                                                  shown = f.Controls("TextBox1").Text
-                                                  CType(f, EW.frmOpenFileConf).btnYes.PerformClick()
-                                              End Sub)
+                       Using WhenShown(Of EW.frmOpenFileConf)(Sub(f)
+                                                                  shown = f.Controls("TextBox1").Text
+                                                                  f.btnYes.PerformClick()
+                                                              End Sub)
                            RunOpenFile(Sub(o) o.btn_S_Tosho.PerformClick(), DialogResult.Yes, DialogResult.Yes)
                        End Using
                        Assert.Contains("旧工種", shown)
@@ -267,35 +258,16 @@ Public Class FileJobTests
     ' Opens frmOpenFile as the File menu does and runs act on it once it is shown.
     Private Shared Sub RunOpenFile(ByVal act As Action(Of EW.frmOpenFile), ByVal ParamArray answers() As DialogResult)
         Using a As New MessageAnswers(answers)
-            Using d As New OnShown(Function(f) TypeOf f Is EW.frmOpenFile, Sub(f) act(CType(f, EW.frmOpenFile)))
+            Using WhenShown(act)
                 Forms.frmOpenFile.ShowDialog(Forms.frmMother)
                 Forms.frmOpenFile.Dispose()
             End Using
         End Using
     End Sub
 
-    ''' <summary>Runs an action once on the first visible form that matches (a modal dialog).</summary>
-    Private Class OnShown
-        Implements IDisposable
-        Private ReadOnly t As New Timer With {.Interval = 50}
-
-        Friend Sub New(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
-            AddHandler t.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If f.Visible AndAlso match(f) Then
-                                           t.Stop()
-                                           ' Run from the message loop, not inside the tick: modal boxes it opens are answered.
-                                           f.BeginInvoke(New Action(Sub() act(f)))
-                                           Return
-                                       End If
-                                   Next
-                               End Sub
-            t.Start()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            t.Dispose()
-        End Sub
-    End Class
+    ' The file and folder dialogs (Mono's CommonDialog.DialogForm, not a public type).
+    Private Shared Function IsCommonDialog(ByVal f As Form) As Boolean
+        Return f.GetType().Name = "DialogForm"
+    End Function
 
 End Class

@@ -100,16 +100,17 @@ Friend Module TestEnv
     End Sub
 
     ''' <summary>
-    ''' Runs act on the first visible form of type T once it is shown (a modal dialog the test drives):
-    ''' not from a DoEvents inside a Load, where Mono shows the form before its Load has finished.
+    ''' Runs act once on the first visible form of type T (that match accepts) once it is shown: a modal
+    ''' dialog the test drives. Not from a DoEvents inside a Load, where Mono shows the form before its
+    ''' Load has finished; and from the message loop, not inside the tick, so modal boxes it opens are answered.
     ''' </summary>
-    Friend Function WhenShown(Of T As Form)(ByVal act As Action(Of T)) As System.Windows.Forms.Timer
+    Friend Function WhenShown(Of T As Form)(ByVal act As Action(Of T), Optional ByVal match As Func(Of T, Boolean) = Nothing) As System.Windows.Forms.Timer
         Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
-                                Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (match Is Nothing OrElse match(x)))
                                 If f Is Nothing OrElse New StackTrace().GetFrames().Any(Function(fr) fr.GetMethod().Name = "OnLoad") Then Return
                                 tm.Stop()
-                                act(f)
+                                f.BeginInvoke(New Action(Sub() act(f)))
                             End Sub
         tm.Start()
         Return tm
