@@ -15,7 +15,7 @@ for p in mono-complete libmono-sqlite4.0-cil xvfb sqlite3 cups printer-driver-cu
 done
 if [ -n "$MISSING" ]; then
   $SUDO apt-get update
-  $SUDO DEBIAN_FRONTEND=noninteractive apt-get install -y $MISSING
+  $SUDO env DEBIAN_FRONTEND=noninteractive apt-get install -y $MISSING
 fi
 
 [ -f "$OUT/EW.exe" ] || dotnet build src/EW.vbproj -c Debug
