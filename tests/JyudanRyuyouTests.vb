@@ -72,6 +72,26 @@ Public Class JyudanRyuyouTests
     End Sub
 
     <Fact>
+    Public Sub LinkOverTheFillFromStep8IsWrittenByTheAfterCalculation()
+        OnUiThread(Sub()
+                       NewFile(0)
+                       SeedCutAndFillVolumes()
+                       Calculate()
+                       Forms.frmMainmenu.btnJyudanRyuyo.PerformClick()
+                       Dim f As EW.frmJyudanRyuyou = Forms.frmJyudanRyuyou
+                       Using a As FilterAnswers = Answers(True, DialogResult.Yes, DialogResult.Yes)
+                           f.PointClick(0)
+                           f.btnRR.PerformClick()
+                           f.btnEnd.PerformClick()
+                           ' cut and fill agree now (549 + the 151 short = 700), so no check table comes up
+                           Assert.Equal(2, a.Texts.Count)
+                       End Using
+                       ' No.0 → where the curve is back at 0 (134.9 m): DT, all the cut (砂質土 396, 粘性土 153); 151 m³ short
+                       Assert.Equal({"2 1 72.7 396 153 0", "4 0 0 151 0 0"}, Query("SELECT bytRyuyoKubun, bytRyuyoBango, ROUND(sngUnpanKyori, 1), sngDoryo11, sngDoryo12, sngDoryo13 FROM dat_RyuyoKankeiItiran ORDER BY bytRyuyoKubun").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(" ", r.ItemArray)))
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LinkWithinBulldozerRangeIsBdAndAPointLinksOnce()
         OnUiThread(Sub()
                        Dim f As EW.frmJyudanRyuyou = OpenAfterK()

@@ -71,6 +71,19 @@ Public Class KeisanTests
     End Sub
 
     <Fact>
+    Public Sub FillFromStep8FallsThroughZeroOnTheMassCurve()
+        OnUiThread(Sub()
+                       NewFile(0)
+                       SeedCutAndFillVolumes()
+                       Calculate()
+                       ' cut × C 0.90 rises to 549 at No.4, the 700 m³ of fill (31, soil 0) bring it down to −151
+                       Dim curve = Query("SELECT CAST(sglDoryo AS REAL) FROM dat_DosekiCyosyo WHERE strCyoshoBunrui='38' ORDER BY lngJyunban").Rows.Cast(Of DataRow)().Select(Function(r) Math.Round(CDbl(r(0)), 1))
+                       Assert.Equal({135.0, 297.0, 459.0, 549.0, 399.0, 149.0, -51.0, -151.0}, curve)
+                       Assert.Equal(250.0, Cyosyo("24", 7, 0), 2)
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SectionIsCalculatedAloneAndShownAgain()
         OnUiThread(Sub()
                        NewFile(0)

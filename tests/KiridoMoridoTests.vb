@@ -5,7 +5,7 @@ Public Class KiridoMoridoTests
     Private Shared Sub SeedSteps1To7(ByVal with3031 As Boolean)
         SectionTests.SeedSteps1To4()
         Exec("UPDATE dat_KeisanJyoken SET blnKiridoMorido=-1")
-        If with3031 Then Exec("INSERT INTO dat_Kosyu VALUES (0,2,30,'S0030','切土工','切土','','土質名','m3','1','1','0','0','0','0','0','0',10,-1,'','1'),(0,3,31,'S0031','盛土工','盛土','','盛土','m3','1','2','0','0','0','0','0','0',20,-1,'','5')")
+        If with3031 Then Exec("INSERT INTO dat_Kosyu VALUES (0,2,30,'S0030','切土工','切土','','土質名','m3','1','1','0','0','0','0','0','0',10,-1,'','1'),(0,3,31,'S0031','盛土工','盛土','','盛土','m3','1','2','0','0','0','0','0','0',20,-1,'','19')")
         Exec("UPDATE dat_MenuState SET intProcess=3 WHERE intMenuID IN (5,6)")
         Exec("UPDATE dat_MenuState SET intEnable=1 WHERE intMenuID=8")
     End Sub

@@ -21,7 +21,7 @@ Public Class ReportTests
         Exec("UPDATE dat_Kosyu SET blnHenshinFlg=-1 WHERE intKosyuID=2")
         Exec("UPDATE dat_Sokuten SET intHankei=100 WHERE lngJyunban IN (3, 4, 5)")
         Exec("INSERT INTO dat_Henshin (bytSekkeijyotai, lngJyunban, intKosyuID, intDoshituID, strHenshin) VALUES (0, 3, 2, 2, '4.5'), (0, 4, 2, 2, '3.0')")
-        Exec("INSERT INTO dat_Kosyu VALUES (0,4,30,'S0030','切土工','切土','','土質名','m3','1','1','0','0','0','0','0','0',10,0,'','1'),(0,5,31,'S0031','盛土工','盛土','','盛土','m3','1','2','0','0','0','0','0','0',20,0,'','5')")
+        Exec("INSERT INTO dat_Kosyu VALUES (0,4,30,'S0030','切土工','切土','','土質名','m3','1','1','0','0','0','0','0','0',10,0,'','1'),(0,5,31,'S0031','盛土工','盛土','','盛土','m3','1','2','0','0','0','0','0','0',20,0,'','19')")
         Exec("INSERT INTO dat_Danmenseki VALUES (0, 2, 30, 2, '100.0', ''), (0, 2, 31, 0, '25.0', '')")
         Exec("INSERT INTO dat_MoridoRyo (bytSekkeijyotai, lngJyunban, strMorido, strRotai1, strTotal) VALUES (0, 2, '5.0', '30.0', '25.0')")
         Exec("UPDATE dat_Sokuten SET strKosyumei='掘削' WHERE lngJyunban=2")
@@ -125,11 +125,11 @@ Public Class ReportTests
     <InlineData("切土・盛土土工総括表", "岩掘削制約有り", "〃", "〃", "SQ001", "－", "－", "－", "－", "240.0")>
     <InlineData("切土土工内訳書", "SQ001", "60.0", "土量計算書より")>
     <InlineData("盛土土工内訳書", "SQZ003", "-220.0", "-253.0 × １／1.15")>
-    <InlineData("敷均し転圧総括表", "盛土全体合計", "1,065.0")>
-    <InlineData("縦断流用関係一覧表", "残土処理", "1", "1,112.4", "859.4", "253.0")>
-    <InlineData("土積図", "0.0", "1112.4", "No.0")>
-    <InlineData("本工事費内訳書", "S0031", "盛土工", "砂質土", "954.9", "m3")>
-    <InlineData("全体数量計算チェック表", "⑦残 土 量", "f=1", "954.8", "220.0")>
+    <InlineData("敷均し転圧総括表", "盛土全体合計", "554.7", "510.3", "1,065.0")>
+    <InlineData("縦断流用関係一覧表", "残土処理", "1", "1,087.4", "834.4", "253.0")>
+    <InlineData("土積図", "0.0", "1087.4", "No.0")>
+    <InlineData("本工事費内訳書", "S0032", "残土処理", "1,147.1", "m3")>
+    <InlineData("全体数量計算チェック表", "⑦残 土 量", "f=1", "927.1", "220.0")>
     Public Sub ReportShowsFileValues(ByVal report As String, ByVal ParamArray run() As String)
         OnUiThread(Sub()
                        SeedCalculated()

@@ -48,6 +48,37 @@ Friend Module RoadFileSeed
         MenuStep(5, 6)
     End Sub
 
+    ''' <summary>
+    ''' Steps 1–8 of a road file with 発生量入力: 9 stations No.0–No.8 (20 m apart), soils 2 砂質土 and 3 粘性土
+    ''' (C 0.90), work types 30, 31 and 2 with the master's codes as step 4 copies them, and step 8's volumes as
+    ''' frmKiridoMorido stores them: cut under 30 per soil at No.1–No.4, fill (路体) under 31 with soil 0 at No.5–No.8.
+    ''' </summary>
+    Friend Sub SeedCutAndFillVolumes()
+        Exec("UPDATE dat_Init SET intDataMode=0, bytRoadSyubetu=1, strRoadSyubetu='一般国道', intRosenNo=101, strRosen='国道101号', " &
+             "strGenba='試験地区', strKoku='第1工区', lngSokutenBeg=0, lngSokutenEnd=8, sngHyojyunTankyo=20, intSekkeiSyubetu=0")
+        For i As Integer = 1 To 9
+            Exec(String.Format("INSERT INTO dat_Sokuten (bytSekkeijyotai, lngJyunban, strSokutenmei, strTankyo, intHankei, strKosyumei) VALUES (0, {0}, 'No.{1}', '{2}', 0, '')",
+                               i, i - 1, If(i = 1, "0.00", "20.00")))
+        Next
+        MenuStep(1)
+        Exec("INSERT INTO dat_Doshitu VALUES (0, 1, 1, 2, '砂質土', '砂質土', '1.25', '0.90', -1, 1, 2, 0), (0, 1, 2, 3, '粘性土', '粘性土', '1.30', '0.90', -1, 2, 4, 0)")
+        MenuStep(2)
+        Exec("INSERT INTO dat_KeisanJyoken (bytSekkeijyotai, bytYuusen, blnDosekiKeisan, blnShikigaiMorido, blnKiridoMorido, blnHenshin, intBDmax, intBDave, " &
+             "strZandoBasyo1, strZandoKyori1, strZandoMemo1, strZandoBasyo2, strZandoKyori2, strZandoMemo2, blnFusokudo, strFusokudoKyori, strFusokudoMemo) " &
+             "VALUES (0, 0, -1, 0, -1, 0, 100, 20, '残土場A', '5.0', '', '', '', '', -1, '10.0', '')")
+        MenuStep(3)
+        Exec("ATTACH DATABASE '" & Path.Combine(GPath, "SysConf320.ewj") & "' AS m; " &
+             "INSERT INTO dat_Kosyu (bytSekkeijyotai, intKosyuJyun, intKosyuID, strSCode, strKosyuName, strKosyuShort1, strKosyuShort2, strKosyuShort3, strTanni, strSeido, strS1, strS2, intSeqNo, blnHenshinFlg, strSekisanBunrui, strCyoshoBunrui) " &
+             "SELECT 0, intSeqNo, intKosyuID, strSCode, strKosyuName, strKosyuShort1, strKosyuShort2, strKosyuShort3, strTanni, strSeido, strS2, strS3, intSeqNo, blnHenshinFlg, strSekisanBunrui, strCyoshoBunrui FROM m.mst_Kosyu WHERE intKosyuID IN (30, 31, 2)")
+        MenuStep(4)
+        MenuStep(5, 6)
+        Dim sand() As Integer = {100, 120, 140, 80}, clay() As Integer = {50, 60, 40, 20}, fill() As Integer = {150, 250, 200, 100}
+        For i As Integer = 0 To 3
+            Exec(String.Format("INSERT INTO dat_Danmenseki VALUES (0, {0}, 30, 2, '{1}.0', ''), (0, {0}, 30, 3, '{2}.0', ''), (0, {3}, 31, 0, '{4}.0', '')", i + 2, sand(i), clay(i), i + 6, fill(i)))
+        Next
+        MenuStep(8)
+    End Sub
+
     ''' <summary>Runs K 前計算 over the whole route as the user does: menu button K, 全区間, 計算開始, Yes.</summary>
     Friend Sub Calculate()
         Forms.frmMainmenu.btnMaeKeisan.PerformClick()
