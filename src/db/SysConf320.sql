@@ -129,6 +129,7 @@ INSERT INTO mst_City VALUES
 -- 本工事費内訳書 layout, printed in SEQ order. SansyutuID: 0 heading (CODE 'Y2E010G00' adds the 不足土 rows),
 -- 1-5 and 8 dat_DosekiCyosyo codes in strCyosyoBunrui (an SQL list), 6 dat_Risseki of intKosyuID, 7 dat_Tenatu line
 -- number in strCyosyoBunrui, 99 the other work types. intDoshituBunrui: 1 soils 9-10, 2 soils 7-8, 3 below 7, 4 above 6.
+-- The classes the calculation writes: 25-30 cut used on the spot, 39/40 BD/DT reuse along a link, 41 残土 (C line).
 CREATE TABLE mst_Honkouji (
   SEQ INTEGER NOT NULL DEFAULT 0 PRIMARY KEY,
   SansyutuID SMALLINT DEFAULT 0,
