@@ -140,6 +140,43 @@ Public Class ReportTests
                    End Sub)
     End Sub
 
+    ''' <summary>
+    ''' River file, stations 001K 010.00 … 001K 100.00, three soils under one work type, 計算の実行: the
+    ''' 土量計算書's 合計 stands with its figures on the page of the stations (the names fit their column).
+    ''' </summary>
+    <Fact>
+    Public Sub RiverDoryoTotalStandsWithItsFigures()
+        OnUiThread(Sub()
+                       NewFile(1)
+                       Exec("UPDATE dat_Init SET strRoadSyubetu='一級河川', strRosen='試験川', strKoku='第1工区'")
+                       Dim names() As String = {"010.00", "020.00", "050.00", "080.00", "100.00"}, lengths() As String = {"0.00", "10.00", "30.00", "30.00", "20.00"}
+                       For i As Integer = 1 To 5
+                           Exec(String.Format("INSERT INTO dat_Sokuten (bytSekkeijyotai, lngJyunban, strSokutenmei, strTankyo) VALUES (0, {0}, '001K {1}', '{2}')", i, names(i - 1), lengths(i - 1)))
+                       Next
+                       MenuStep(21)
+                       Exec("INSERT INTO dat_Doshitu (bytSekkeijyotai, bytDkbn, bytDoshituJyun, bytDoshituID, strDoshituName, strDoshituNameS, strHenkaL, strHenkaC) VALUES " &
+                            "(0, 1, 1, 2, '砂質土', '砂質土', '1.25', '0.90'), (0, 1, 2, 3, '粘性土', '粘性土', '1.25', '0.90'), (0, 2, 3, 7, '軟岩Ⅰ', '軟岩Ⅰ', '1.30', '1.15')")
+                       MenuStep(22)
+                       Exec("INSERT INTO dat_Kosyu (bytSekkeijyotai, intKosyuJyun, intKosyuID, strKosyuName, strKosyuShort1, strKosyuShort3, strTanni, strSeido, strS1, strCyoshoBunrui) VALUES (0, 1, 2, '掘削工', '掘削', '土質名', 'm3', '1', '1', '1')")
+                       MenuStep(23)
+                       For i As Integer = 1 To 5
+                           Exec(String.Format("INSERT INTO dat_Danmenseki (bytSekkeijyotai, lngJyunban, intKosyuID, intDoshituID, strDanmenseki) VALUES (0, {0}, 2, 2, '{1}'), (0, {0}, 2, 3, '{2}'), (0, {0}, 2, 7, '3')", i, 20 + i * 5, 2 + i))
+                       Next
+                       MenuStep(24)
+                       Forms.frmMainmenu.btnKeisan_kasen.PerformClick()
+                       Forms.frmCalcScope1.Option1_0.Checked = True
+                       Using New MessageAnswers(DialogResult.Yes)
+                           Forms.frmCalcScope1.Button1.PerformClick()
+                       End Using
+                       Using doc As C1PrintDocument = EW.ModPrt.PrintDoryo()
+                           Dim page As List(Of String) = doc.GetPageTexts().Single(Function(p) p.Contains("合計"))
+                           ' (27.5 × 10 + 32.5 × 30 + 37.5 × 30 + 42.5 × 20, the same for 粘性土 and 軟岩Ⅰ)
+                           Assert.True(HasRun(page, {"合計", "3225.0", "465.0", "270.0"}), String.Join(" | ", page))
+                           Assert.Contains("001K 010.00", page)
+                       End Using
+                   End Sub)
+    End Sub
+
     ''' <summary>frmPrint picks the builder by PrintID: each string against the title its document shows.</summary>
     <Fact>
     Public Sub PreviewBuildsReportOfPrintID()

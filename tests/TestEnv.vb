@@ -13,6 +13,11 @@ Friend Module TestEnv
     ''' <summary>The program's folder: EW.exe with its built .ewj files.</summary>
     Friend ReadOnly AppDir As String = Path.GetDirectoryName(GetType(EW.frmMother).Assembly.Location)
 
+    ''' <summary>The fonts run.sh gives the program (fonts.conf), set before System.Drawing first reads them.</summary>
+    Sub New()
+        Environment.SetEnvironmentVariable("FONTCONFIG_FILE", Path.Combine(AppDir, "fonts.conf"))
+    End Sub
+
     ''' <summary>
     ''' Runs body on a new STA thread (fresh default form instances, as at a program start) and
     ''' rethrows what it threw.

@@ -59,7 +59,7 @@ Namespace Global.C1.C1Preview
             For Each size As PaperSize In pd.PrinterSettings.PaperSizes
                 If size.Kind = ps.PaperKind Then pd.DefaultPageSettings.PaperSize = size : Exit For
             Next
-            If preview AndAlso ps.Landscape Then ' Mono's preview ignores Landscape: turn the paper instead
+            If ps.Landscape Then ' Mono's preview ignores Landscape, and its print turns only the first page: turn the paper instead
                 Dim size As PaperSize = pd.DefaultPageSettings.PaperSize
                 pd.DefaultPageSettings.PaperSize = New PaperSize(size.PaperName, size.Height, size.Width)
                 pd.DefaultPageSettings.Landscape = False
@@ -154,10 +154,13 @@ Namespace Global.C1.C1Preview
             Return Graphics.FromImage(New Bitmap(1, 1))
         End Function
 
-        ''' <summary>Width in points of one line (measured in 96-dpi pixels: Mono's MeasureString ignores PageUnit).</summary>
+        ''' <summary>Width in points of one line, measured at 100 times the size: Mono's MeasureString ignores PageUnit
+        ''' and counts each glyph in whole 96-dpi pixels, which at 10pt makes a line up to 5% too wide.</summary>
         Friend Shared Function TextWidth(ByVal text As String, ByVal f As Font) As Double
             SyncLock measure
-                Return measure.MeasureString(text, f, PointF.Empty, StringFormat.GenericTypographic).Width * 0.75
+                Using big As New Font(f.FontFamily, f.SizeInPoints * 100, f.Style, GraphicsUnit.Point)
+                    Return measure.MeasureString(text, big, PointF.Empty, StringFormat.GenericTypographic).Width * 0.0075
+                End Using
             End SyncLock
         End Function
 
