@@ -59,7 +59,7 @@ Namespace Global.C1.C1Preview
             For Each size As PaperSize In pd.PrinterSettings.PaperSizes
                 If size.Kind = ps.PaperKind Then pd.DefaultPageSettings.PaperSize = size : Exit For
             Next
-            If ps.Landscape Then ' Mono's preview ignores Landscape, and its print turns only the first page: turn the paper instead
+            If ps.Landscape Then ' Mono's preview ignores Landscape, and a print has only its first page landscape: turn the paper instead
                 Dim size As PaperSize = pd.DefaultPageSettings.PaperSize
                 pd.DefaultPageSettings.PaperSize = New PaperSize(size.PaperName, size.Height, size.Width)
                 pd.DefaultPageSettings.Landscape = False
