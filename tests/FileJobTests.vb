@@ -70,6 +70,25 @@ Public Class FileJobTests
                    End Sub)
     End Sub
 
+    ''' <summary>The shipped road sample is a file after 1 初期設定: listed and opened with its settings.</summary>
+    <Fact>
+    Public Sub SampleOpensWithItsInitialSettings()
+        OnUiThread(Sub()
+                       NewFile(0)
+                       File.Copy(Path.Combine(AppDir, "さんぷる.ewa"), Path.Combine(UseDataFolder(), "さんぷる.ewa"))
+                       Dim row As String = Nothing
+                       RunOpenFile(Sub(o)
+                                       row = String.Join("|", Enumerable.Range(1, 9).Select(Function(c) o.grdFileIchiran(0, c).ToString()))
+                                       o.btn_S_Tosho.PerformClick()
+                                   End Sub, DialogResult.Yes)
+                       Assert.Equal("さんぷる.ewa|令和6|一般国道|国道101号|第1工区|未|||", row)
+                       Assert.Equal("令和:6:一般国道:国道101号:さんぷる市:第1工区:0:10", Rows("SELECT txtGengoKohji, intNendoKohji, strRoadSyubetu, strRosen, strGenba, strKoku, lngSokutenBeg, lngSokutenEnd FROM dat_Init"))
+                       Assert.Equal(11L, Scalar("SELECT COUNT(*) FROM dat_Sokuten"))
+                       Assert.Equal("済", Forms.frmMainmenu.lbl_I_ShokiSettei.Text)
+                       Assert.True(Forms.frmMainmenu.btnDoshitsuSentaku.Enabled)
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub DataFolderChangeIsSavedAndListsTheNewFolder()
         OnUiThread(Sub()
