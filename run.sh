@@ -22,7 +22,7 @@ fi
 
 # The installer's job: the system databases in GPath, never overwriting the user's copies.
 $SUDO install -d -o "$(id -u)" -g "$(id -g)" "$GPATH"
-for f in System SysConf320 SysConf200; do
+for f in System SysConf320; do
   [ -e "$GPATH/$f.ewj" ] || cp "$OUT/$f.ewj" "$GPATH/"
 done
 

@@ -472,8 +472,8 @@ Friend Class frmRosenItiran
                 ' be cleared.
                 cmC.Parameters.Clear()
 
-                ' Rows added from the grid by loDataMerge have no dtmSelected, so they take this
-                ' form and leave the column out.
+                ' Rows without a dtmSelected (routes added in the grid) take this form and leave
+                ' the column out.
                 If IsDBNull(Me.loDT.Rows(i)("dtmSelected")) = True OrElse Me.loDT.Rows(i)("dtmSelected").ToString = "" Then
 
                     Sqlstr = "INSERT INTO mst_Rosen_Tmp " &
@@ -618,14 +618,15 @@ Friend Class frmRosenItiran
         '''''''''''''''''''''''''''''''''''''''''''''''
         For i = 0 To Me.TDBGrid.RowCount - 1
 
-            ' Only rows with a route number are carried into loDT. dtmSelected is left unset on
-            ' these rows.
+            ' Only rows with a route number are carried into loDT, with the hidden 更新日付 as their
+            ' dtmSelected; rows added in the grid have none.
             If IsDBNull(Me.TDBGrid.Item(i, 1)) = False AndAlso Me.TDBGrid.Item(i, 1).ToString <> "" Then
 
                 Me.loDT.Rows.Add()
                 Me.loDT.Rows(Me.loDT.Rows.Count - 1)("bytRoadKubun") = wk道路種別
                 Me.loDT.Rows(Me.loDT.Rows.Count - 1)("intRosenNo") = Me.TDBGrid.Item(i, 1)
                 Me.loDT.Rows(Me.loDT.Rows.Count - 1)("strRosenMei") = Me.TDBGrid.Item(i, "路線名")
+                If IsDBNull(Me.TDBGrid.Item(i, "更新日付")) = False Then Me.loDT.Rows(Me.loDT.Rows.Count - 1)("dtmSelected") = Me.TDBGrid.Item(i, "更新日付")
 
             End If
         Next

@@ -41,7 +41,7 @@ Module sdmRptDoshitsu
 
 
 		'データベースオープン（ SysConf.ewj  ）
-		cnSysConf200 = sdmCommon.OpenDatabase("SysConf200.ewj", sdmCommon.GPath)
+		cnSysConf200 = sdmCommon.OpenDatabase(sdmCommon.DBSysVer, sdmCommon.GPath)
 
 		'レコードセットオープン(土質マスタテーブル)
 

@@ -34,7 +34,7 @@ Module sdmRptRosen
         ReDim koumokuCd(20)
 
         ' データベースのオープン
-        adoDB = OpenDatabase("SysConf200.ewj", GPath)
+        adoDB = OpenDatabase(DBSysVer, GPath)
 
         adoRec = OpenRecordset("SELECT *" & _
                                 " FROM mst_RosenKubun ORDER BY bytRoadKubun", adoDB)

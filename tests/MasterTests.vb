@@ -182,17 +182,47 @@ Public Class MasterTests
                        NewFile(0)
                        Exec("INSERT INTO mst_Kosyu (intKosyuID, strKosyuName, intSeqNo) VALUES (500, 'ユーザ工種A', 600)", Conf)
                        Exec("INSERT INTO mst_City (bytCityKubun, intCityID, strCityName) VALUES (2, 5, 'ためし町')", Conf)
-                       Exec("INSERT INTO mst_Rosen (bytRoadKubun, intRosenNo, strRosenMei) VALUES (1, 301, '国道301号')", "SysConf200.ewj")
+                       Exec("UPDATE mst_Doshitu SET strDoshituName='ためし砂' WHERE bytDoshituID=1", Conf)
                        Forms.frmMainmenu.DoshitsuIchiran.PerformClick()
                        Dim d As EW.frmDoshituItiran = Forms.frmDoshituItiran
                        Assert.Equal(CInt(CLng(Scalar("SELECT COUNT(*) FROM mst_Doshitu WHERE bytDkbn=1", Conf))), d.TDBGrid1.RowCount)
-                       Assert.Contains(PrintTexts(d.btn印刷), Function(s) s.Contains(CStr(Scalar("SELECT strDoshituName FROM mst_Doshitu WHERE bytDoshituID=1", "SysConf200.ewj"))))
+                       Assert.Contains(PrintTexts(d.btn印刷), Function(s) s.Contains("ためし砂"))
                        Forms.frmMainmenu.KoshuEdit.PerformClick()
                        Assert.Contains(PrintTexts(Forms.frmKosyuItiran.btn印刷), Function(s) s.Contains("ユーザ工種A"))
-                       Forms.frmMainmenu.RosenEdit.PerformClick()
-                       Assert.Contains(PrintTexts(Forms.frmRosenItiran.btn印刷), Function(s) s.Contains("国道301号"))
                        Forms.frmMainmenu.JichitaiEdit.PerformClick()
                        Assert.Contains(PrintTexts(Forms.frmJititaiItiran.btn印刷), Function(s) s.Contains("ためし町"))
+                   End Sub)
+    End Sub
+
+    ''' <summary>Routes added in 登録路線名追加・修正 are in its 印刷 (the list the editor saves).</summary>
+    <Fact>
+    Public Sub RosenEditShowsInItsPrint()
+        OnUiThread(Sub()
+                       NewFile(0)
+                       Forms.frmMainmenu.RosenEdit.PerformClick()
+                       Dim f As EW.frmRosenItiran = Forms.frmRosenItiran
+                       f.chk追加修正.Checked = True
+                       Commit(f.cbo道路種別, 2)
+                       AddRow(f.TDBGrid, 22, "県道22号線")
+                       Using New MessageAnswers(DialogResult.Yes)
+                           f.btn終了.PerformClick()
+                       End Using
+                       Forms.frmMainmenu.RosenEdit.PerformClick()
+                       Assert.Contains(PrintTexts(Forms.frmRosenItiran.btn印刷), Function(s) s.Contains("県道22号線"))
+                   End Sub)
+    End Sub
+
+    ''' <summary>The editor's 終了 keeps the stamp 初期設定 puts on a chosen route.</summary>
+    <Fact>
+    Public Sub RosenEditKeepsSelectedStamp()
+        OnUiThread(Sub()
+                       NewFile(0)
+                       Exec("UPDATE mst_Rosen SET dtmSelected='2024-04-01 10:00:00' WHERE intRosenNo=102", Conf)
+                       Forms.frmMainmenu.RosenEdit.PerformClick()
+                       Using New MessageAnswers(DialogResult.Yes)
+                           Forms.frmRosenItiran.btn終了.PerformClick()
+                       End Using
+                       Assert.Equal(New Date(2024, 4, 1, 10, 0, 0), CDate(Scalar("SELECT dtmSelected FROM mst_Rosen WHERE intRosenNo=102", Conf)))
                    End Sub)
     End Sub
 

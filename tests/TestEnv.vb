@@ -52,7 +52,7 @@ Friend Module TestEnv
     Friend Sub StartProgram()
         Dim installed As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "OBVATRA", "The Earth Works 1904")
         Directory.CreateDirectory(installed)
-        For Each f As String In {"System.ewj", "SysConf320.ewj", "SysConf200.ewj"}
+        For Each f As String In {"System.ewj", "SysConf320.ewj"}
             If Not File.Exists(Path.Combine(installed, f)) Then File.Copy(Path.Combine(AppDir, f), Path.Combine(installed, f))
         Next
         Forms.frmMother.Show()
@@ -66,7 +66,7 @@ Friend Module TestEnv
         StartProgram()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "ewtests", Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
-        For Each f As String In {"System.ewj", "SysConf320.ewj", "SysConf200.ewj"}
+        For Each f As String In {"System.ewj", "SysConf320.ewj"}
             File.Copy(Path.Combine(AppDir, f), Path.Combine(dir, f))
         Next
         EW.sdmCommon.GPath = dir
