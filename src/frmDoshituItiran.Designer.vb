@@ -76,7 +76,7 @@ Partial Class frmDoshituItiran
         Me.btn印刷.BackColor = System.Drawing.SystemColors.Control
         Me.btn印刷.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.btn印刷.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.btn印刷.Location = New System.Drawing.Point(90, 267)
+        Me.btn印刷.Location = New System.Drawing.Point(90, 306)
         Me.btn印刷.Name = "btn印刷"
         Me.btn印刷.Size = New System.Drawing.Size(105, 25)
         Me.btn印刷.TabIndex = 1
@@ -88,7 +88,7 @@ Partial Class frmDoshituItiran
         Me.btn終了.BackColor = System.Drawing.SystemColors.Control
         Me.btn終了.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.btn終了.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.btn終了.Location = New System.Drawing.Point(222, 267)
+        Me.btn終了.Location = New System.Drawing.Point(222, 306)
         Me.btn終了.Name = "btn終了"
         Me.btn終了.Size = New System.Drawing.Size(105, 25)
         Me.btn終了.TabIndex = 0
@@ -109,7 +109,8 @@ Partial Class frmDoshituItiran
         Me.TDBGrid2.FlatStyle = C1.Win.C1TrueDBGrid.FlatModeEnum.Standard
         Me.TDBGrid2.Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.TDBGrid2.Images.Add(CType(resources.GetObject("TDBGrid2.Images"), System.Drawing.Image))
-        Me.TDBGrid2.Location = New System.Drawing.Point(5, 145)
+        ' Below TDBGrid1 (67 + 115), which covered its headings and first row at 145.
+        Me.TDBGrid2.Location = New System.Drawing.Point(5, 184)
         Me.TDBGrid2.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.NoMarquee
         Me.TDBGrid2.Name = "TDBGrid2"
         Me.TDBGrid2.PreviewInfo.Caption = "印刷プレビューウィンドウ"
@@ -129,7 +130,7 @@ Partial Class frmDoshituItiran
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.ClientSize = New System.Drawing.Size(417, 310)
+        Me.ClientSize = New System.Drawing.Size(417, 349)
         Me.ControlBox = False
         Me.Controls.Add(Me.TDBGrid1)
         Me.Controls.Add(Me.TDBGrid2)

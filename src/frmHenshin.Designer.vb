@@ -228,6 +228,8 @@ Partial Class frmHenshin
         Me.TDBGrid0.Splits(0).DisplayColumns(1).Width = 100
         Me.TDBGrid0.Splits(0).DisplayColumns(2).Width = 62
         Me.TDBGrid0.Splits(0).DisplayColumns(3).Width = 20
+        ' Headings end where the caption grid TDBGrid1 (66 high, borders included) ends.
+        Me.TDBGrid0.Splits(0).ColumnCaptionHeight = 64
         Me.TDBGrid0.RecordSelectors = False
         Me.TDBGrid0.ScrollTrack = False
         Me.TDBGrid0.Size = New System.Drawing.Size(910, 407)

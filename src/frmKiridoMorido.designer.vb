@@ -132,6 +132,12 @@ Partial Class frmKiridoMorido
         For Each c As String In New String() {"順番", "測点名", "工種名", "", "", "", "", "", "", "", ""}
           Me.TDBGrid_切土.Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn(c, GetType(String)))
         Next
+        ' Widths and heading height under the soil labels laid over the grid (lbl土質名, lbl土質_0 to _6).
+        Dim w As Integer() = {0, 100, 209, 60, 61, 61, 61, 61, 61, 57, 60}
+        For i As Integer = 1 To w.Length - 1
+          Me.TDBGrid_切土.Splits(0).DisplayColumns(i).Width = w(i)
+        Next
+        Me.TDBGrid_切土.Splits(0).ColumnCaptionHeight = 44
         Me.TDBGrid_切土.RecordSelectors = False
         Me.TDBGrid_切土.RowHeight = 16
         Me.TDBGrid_切土.Size = New System.Drawing.Size(897, 381)
@@ -496,6 +502,12 @@ Partial Class frmKiridoMorido
         For Each c As String In New String() {"順番", "測点名", "工種名", "盛土発生(－)", "W<1.0", "1≦W<2.5", "2.5≦W<4", "4.0≦W", "W<1.0", "1≦W<2.5", "2.5≦W<4", "4.0≦W", ""}
           Me.TDBGrid_盛土.Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn(c, GetType(String)))
         Next
+        ' Widths and heading height under the labels laid over the grid (lbl路体盛土, lbl路床盛土, lbl盛土_0 to _7).
+        w = New Integer() {0, 100, 209, 57, 56, 57, 57, 57, 57, 57, 57, 59, 60}
+        For i As Integer = 1 To w.Length - 1
+          Me.TDBGrid_盛土.Splits(0).DisplayColumns(i).Width = w(i)
+        Next
+        Me.TDBGrid_盛土.Splits(0).ColumnCaptionHeight = 44
         Me.TDBGrid_盛土.RecordSelectors = False
         Me.TDBGrid_盛土.RowHeight = 16
         Me.TDBGrid_盛土.Size = New System.Drawing.Size(897, 381)

@@ -69,6 +69,9 @@ Friend Class frmKiridoMorido
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
+        ' Mono scales the form's controls to its font but leaves the splitter: the grid's headings
+        ' start again just above the labels laid over them (lbl土質名 at 116, the splitter at 114).
+        SplitContainer1.SplitterDistance = lbl土質名.Top - 2
         Call drowPlanMode(Me.lblMode)
         Call allStatusGuid(Me, "0")
 

@@ -397,8 +397,9 @@ Partial Class frmSokutenD
         For Each c As String In New String() {"順番", "工種番号", "精度", "工種名", "", "", "", "", "", "", "", "", "曲線半径"}
           Me.TDBGrid1.Columns.Add(New C1.Win.C1TrueDBGrid.C1DataColumn(c, GetType(String)))
         Next
-        Me.TDBGrid1.Splits(0).DisplayColumns(0).Width = 40
-        Me.TDBGrid1.Splits(0).DisplayColumns(3).Width = 357
+        ' 34 + 306 = 340: the area columns start under the caption grid TDBGrid2.
+        Me.TDBGrid1.Splits(0).DisplayColumns(0).Width = 34
+        Me.TDBGrid1.Splits(0).DisplayColumns(3).Width = 306
         Me.TDBGrid1.Splits(0).ColumnCaptionHeight = 44
         Me.TDBGrid1.RecordSelectors = False
         Me.TDBGrid1.RowHeight = 16

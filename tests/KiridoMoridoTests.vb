@@ -37,6 +37,27 @@ Public Class KiridoMoridoTests
     End Sub
 
     <Fact>
+    Public Sub FillLabelsStandOverTheirColumns()
+        OnUiThread(Sub()
+                       NewFile(0)
+                       SeedSteps1To7(True)
+                       Forms.frmMainmenu.btnKiridoMorido.Enabled = True
+                       Forms.frmMainmenu.btnKiridoMorido.PerformClick()
+                       Dim f = Forms.frmKiridoMorido
+                       f.btn盛土.PerformClick()
+                       Dim v = DirectCast(f.TDBGrid_盛土.Controls(0), DataGridView)
+                       ' Each width label lbl盛土_0 to _7 stands over grid column 4 to 11, and a click at
+                       ' the top of the first station's cell under it reaches the grid.
+                       For i As Integer = 0 To 7
+                           Dim l = DirectCast(f.Controls("lbl盛土_" & i), Label)
+                           Dim r = v.RectangleToScreen(v.GetCellDisplayRectangle(4 + i, 0, False))
+                           Assert.InRange(l.PointToScreen(New Drawing.Point(l.Width \ 2, 0)).X, r.Left, r.Right)
+                           Assert.Same(v, ControlAt(f, CellTop(f.TDBGrid_盛土, 0, 4 + i)))
+                       Next
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MenuRefusesWithoutWorkTypes30And31()
         OnUiThread(Sub()
                        NewFile(0)

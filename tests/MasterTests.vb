@@ -196,6 +196,17 @@ Public Class MasterTests
                    End Sub)
     End Sub
 
+    <Fact>
+    Public Sub SoilListShowsTheFirstRock()
+        OnUiThread(Sub()
+                       NewFile(0)
+                       Forms.frmMainmenu.DoshitsuIchiran.PerformClick()
+                       Dim d As EW.frmDoshituItiran = Forms.frmDoshituItiran
+                       ' A click on the rock list's first row (軟岩Ⅰ) reaches that list, not the soil list above.
+                       Assert.Same(d.TDBGrid2.Controls(0), ControlAt(d, CellTop(d.TDBGrid2, 0, 1)))
+                   End Sub)
+    End Sub
+
     ' The body texts of the document frmPrint shows when the button opens it (it is closed again).
     Private Shared Function PrintTexts(ByVal button As Button) As List(Of String)
         Dim texts As New List(Of String)

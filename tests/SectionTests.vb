@@ -59,6 +59,21 @@ Public Class SectionTests
     End Sub
 
     <Fact>
+    Public Sub FirstStationIsClickedUnderTheAreaCaptions()
+        OnUiThread(Sub()
+                       NewFile(0)
+                       SeedSteps1To4()
+                       Dim f = OpenSection()
+                       Dim v = DirectCast(f.TDBGrid0.Controls(0), DataGridView)
+                       ' A click at the top of No.0's area cell reaches that cell, and the caption strip's
+                       ' column (its first shown row is 3) stands over that area column.
+                       Assert.Same(v, ControlAt(f, CellTop(f.TDBGrid0, 0, 4)))
+                       Dim r = v.RectangleToScreen(v.GetCellDisplayRectangle(4, 0, False))
+                       Assert.InRange(CellTop(f.TDBGrid1, 3, 0).X, r.Left, r.Right)
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StationNamesAreNormalizedOrRefused()
         OnUiThread(Sub()
                        NewFile(0)

@@ -99,6 +99,24 @@ Friend Module TestEnv
         Application.DoEvents()
     End Sub
 
+    ''' <summary>A screen point just below the top edge of a shown grid cell, in the middle of its width.</summary>
+    Friend Function CellTop(ByVal grid As C1.Win.C1TrueDBGrid.C1TrueDBGrid, ByVal row As Integer, ByVal col As Integer) As Drawing.Point
+        Application.DoEvents()
+        Dim v As DataGridView = DirectCast(grid.Controls(0), DataGridView)
+        Dim r As Drawing.Rectangle = v.GetCellDisplayRectangle(col, row, False)
+        Return v.PointToScreen(New Drawing.Point(r.X + r.Width \ 2, r.Y + 2))
+    End Function
+
+    ''' <summary>The control a click at a screen point on a form reaches: the innermost visible one there.</summary>
+    Friend Function ControlAt(ByVal f As Form, ByVal p As Drawing.Point) As Control
+        Dim c As Control = f
+        Do
+            Dim n As Control = c.GetChildAtPoint(c.PointToClient(p), GetChildAtPointSkip.Invisible)
+            If n Is Nothing Then Return c
+            c = n
+        Loop
+    End Function
+
     ''' <summary>
     ''' Runs act once on the first visible form of type T (that match accepts) once it is shown: a modal
     ''' dialog the test drives. Not from a DoEvents inside a Load, where Mono shows the form before its

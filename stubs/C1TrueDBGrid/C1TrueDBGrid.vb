@@ -76,6 +76,7 @@ Namespace Global.C1.Win.C1TrueDBGrid
         Private _allowAddNew, _allowUpdate As Boolean
         Private _alternatingRows, _recordSelectors, _columnHeaders As Boolean
         Private _rowHeight As Integer = 16
+        Friend DefColWidth As Integer = 80
         Private _marquee As MarqueeEnum = MarqueeEnum.HighlightRow
 
         ' The rows: table and view; rowList caches the rows in grid order.
@@ -727,6 +728,24 @@ Namespace Global.C1.Win.C1TrueDBGrid
         Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
             MyBase.OnHandleCreated(e)
             LayoutChanged()
+        End Sub
+
+        ' The form scales its controls to its font (here larger than the one the forms were laid out
+        ' with): the grid's own pixel sizes given so far scale once with its location (Mono scales a
+        ' grid's size in a second call, or not at all inside a SplitContainer), so its columns and rows
+        ' stay in line with the controls the designer placed beside and over it.
+        Protected Overrides Sub ScaleControl(ByVal factor As SizeF, ByVal specified As BoundsSpecified)
+            MyBase.ScaleControl(factor, specified)
+            If (specified And BoundsSpecified.Location) = 0 Then Return
+            For s As Integer = 0 To Splits.Count - 1
+                For Each d As C1DisplayColumn In Splits(s).DisplayColumns
+                    d.Width = CInt(d.Width * factor.Width)
+                Next
+                Splits(s).ColumnCaptionHeight = CInt(Splits(s).ColumnCaptionHeight * factor.Height)
+            Next
+            DefColWidth = CInt(DefColWidth * factor.Width)
+            RowHeight = CInt(_rowHeight * factor.Height)
+            CaptionHeight = CInt(CaptionHeight * factor.Height)
         End Sub
 
         Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)

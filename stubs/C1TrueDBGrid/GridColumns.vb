@@ -156,7 +156,7 @@ Namespace Global.C1.Win.C1TrueDBGrid
         Private ReadOnly owner As C1TrueDBGrid
         Public ReadOnly DataColumn As C1DataColumn
         Private _visible As Boolean = True
-        Private _width As Integer = 80
+        Private _width As Integer
         Private _locked As Boolean
         Public AllowSizing As Boolean = True
         Public AllowFocus As Boolean = True
@@ -170,6 +170,7 @@ Namespace Global.C1.Win.C1TrueDBGrid
         Friend Sub New(ByVal owner As C1TrueDBGrid, ByVal column As C1DataColumn)
             Me.owner = owner
             DataColumn = column
+            _width = owner.DefColWidth
         End Sub
 
         Public Property Visible() As Boolean
