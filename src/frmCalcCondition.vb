@@ -573,9 +573,9 @@ Partial Friend Class frmCalcCondition
         Doshitu.DosekiKeisan = opt土積調査計算_する.Checked
         Doshitu.KiridoMorido = opt発生量入力_する.Checked
         Doshitu.Henshin = opt偏心距離_考慮する.Checked
-        ' CInt throws on empty or non-numeric text and rounds fractions, so 2.5 becomes 2.
-        Doshitu.BDMax = CInt(txt縦断流用.Text)
-        Doshitu.BDave = CInt(txt横断流用.Text)
+        ' Val reads empty text as 0, which btn終了_Click then refuses with its own message.
+        Doshitu.BDMax = Val(txt縦断流用.Text)
+        Doshitu.BDave = Val(txt横断流用.Text)
 
         Doshitu.ZandoBasyo1 = txt第一捨土指定場所.Text
         Doshitu.ZandoKyori1 = txt残土運搬距離1.Text

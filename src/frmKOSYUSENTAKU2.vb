@@ -230,12 +230,12 @@ Friend Class frmKOSYUSENTAKU2
         End If
 
         grid2.SuspendBinding()
-        ' When the cursor is on the position past the last row, a new row is appended and numbered
-        ' from 1. For example, gRow2 = 4 gives 順番 5.
+        ' When the cursor is on the position past the last row, a new row is appended. The row is
+        ' numbered from 1 either way, as a row left by a refused number has none: gRow2 = 4 gives 順番 5.
         If grid2.RowCount = gRow2 Then
             grid2.Rows.Add()
-            grid2(gRow2, "順番") = gRow2 + 1
         End If
+        grid2(gRow2, "順番") = gRow2 + 1
         grid2(gRow2, "設計状態") = planMode
         grid2(gRow2, "工種番号") = TDBGrid(gRow1, 0) '工種番号は数字型で、出てくると困る
         grid2(gRow2, "土積調書") = TDBGrid(gRow1, 1)

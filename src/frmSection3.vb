@@ -159,9 +159,15 @@ Friend Class frmSection3
             ' Delete from the highest index down, because each deleteArray call shifts later
             ' columns left. Going upward would skip rows and remove the wrong ones.
             For i = jj To ii Step -1
+                msg = .DataArray(1, i)
                 deleteArray(.DataArray, i)
                 deleteArray(.NameArray, i)
                 deleteArray(.MaeData, i)
+                ' A shortened K name that follows the range takes the km head of the nearest deleted
+                ' full name, as saving would have given it: "     025.00" after "001K 010.00".
+                If dataMode = 1 And .intSokuKeisiki = 1 And InStr(msg, "K") <> 0 And i <= .DataArray.GetUpperBound(1) Then
+                    If InStr(.DataArray(1, i), "K") = 0 And Trim(.DataArray(1, i)) <> "" Then .DataArray(1, i) = Mid(msg, 1, InStr(msg, "K") + 1) & Trim(.DataArray(1, i))
+                End If
             Next
 
 
@@ -194,6 +200,7 @@ Friend Class frmSection3
             For i = ii To .TDBGrid0.RowCount - 1
                 .DataArray(0, i) = i + 1
                 .TDBGrid0(i, 0) = i + 1
+                .TDBGrid0(i, 1) = .DataArray(1, i)
             Next
 
 

@@ -96,6 +96,23 @@ Public Class CalcConditionTests
                    End Sub)
     End Sub
 
+    <Fact>
+    Public Sub EmptyBulldozerDistanceGetsItsMessageNotAnException()
+        OnUiThread(Sub()
+                       NewFile(0)
+                       SeedSoils()
+                       Exec("UPDATE dat_RyuyoJyun SET bytRyuyoJyun = bytDoshituID WHERE bytDoshituID IN (1,3,7)")
+                       Using a As New MessageAnswers(DialogResult.Yes, DialogResult.OK, DialogResult.No)
+                           Dim f As frmCalcCondition = OpenStep3()
+                           f.txt縦断流用.Text = ""
+                           f.btn終了.PerformClick()
+                           f.btnキャンセル.PerformClick()
+                           Assert.Equal({"ブルドーザの最大運搬距離(縦断流用) を入力してください。", "計算条件の設定の変更をキャンセルします。よろしいですか？"}, a.Texts.Skip(1))
+                           Assert.True(f.Visible)
+                       End Using
+                   End Sub)
+    End Sub
+
     ''' <summary>
     ''' Steps 7 and 8 exist only when their switches are on: after a finished pre-calculation
     ''' (steps 1 to 10 enabled and done), step 3 is run again with the given switches.

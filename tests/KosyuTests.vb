@@ -63,6 +63,20 @@ Public Class KosyuTests
     End Sub
 
     <Fact>
+    Public Sub PickIntoARowLeftByARefusedNumberSavesItsOrder()
+        OnUiThread(Sub()
+                       Dim f As frmKOSYUSENTAKU = OpenStep4()
+                       Using a As New MessageAnswers(DialogResult.OK, DialogResult.Yes)
+                           TypeInto(f.TDBGrid工種名選択, 0, "9999")
+                           Pick(0)
+                           f.btn終了.PerformClick()
+                           Assert.Equal("この工種番号はありません。", a.Texts(0))
+                       End Using
+                       Assert.Equal({"1|30"}, CalcConditionTests.Rows("SELECT intKosyuJyun, intKosyuID FROM dat_Kosyu WHERE bytSekkeijyotai=0"))
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub WorkTypeChosenTwiceIsRefused()
         OnUiThread(Sub()
                        Dim g = OpenStep4().TDBGrid工種名選択

@@ -97,6 +97,29 @@ Public Class SectionTests
     End Sub
 
     <Fact>
+    Public Sub DeletingTheFirstKmStationKeepsTheKmOfTheOthers()
+        OnUiThread(Sub()
+                       NewFile(1)
+                       Exec("UPDATE dat_Init SET sngHyojyunTankyo=20, intSokuKeisiki=1")
+                       Exec("INSERT INTO dat_Sokuten VALUES (0,1,'001K 010.00','0',0,''),(0,2,'001K 025.00','15',0,''),(0,3,'001K 040.00','15',0,'')")
+                       Exec("INSERT INTO dat_Doshitu VALUES (0,1,1,2,'砂質土','砂質土','1.25','0.90',0,0,0,0)")
+                       Exec("INSERT INTO dat_Kosyu VALUES (0,1,2,'S0002','工種2','工種','2','土質名','m3','1','1','0','0','0','0','0','0',102,0,'','')")
+                       Forms.frmMainmenu.btnHyoDanmen_kasen.Enabled = True
+                       Forms.frmMainmenu.btnHyoDanmen_kasen.PerformClick()
+                       Forms.frmMother.Timer1.Enabled = False
+                       Dim f = Forms.frmSection
+                       Assert.Equal("     025.00", f.TDBGrid0.Item(1, 1).ToString())
+                       f.TDBGrid0.Row = 0
+                       Using a As New MessageAnswers(DialogResult.Yes, DialogResult.Yes)
+                           WhenShown(Of frmSection3)(Sub(d) d.btnJikko.PerformClick())
+                           f.btn測点削除.PerformClick()
+                           f.btn終了.PerformClick()
+                       End Using
+                       Assert.Equal({"1|001K 025.00", "2|001K 040.00"}, CalcConditionTests.Rows("SELECT lngJyunban, strSokutenmei FROM dat_Sokuten WHERE bytSekkeijyotai=0 ORDER BY lngJyunban"))
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub EndWithoutStationSavesNothing()
         OnUiThread(Sub()
                        NewFile(0)
