@@ -82,34 +82,20 @@ Public Class CalcConditionTests
                        NewFile(0)
                        SeedSoils()
                        Exec("UPDATE dat_RyuyoJyun SET bytRyuyoJyun = bytDoshituID WHERE bytDoshituID IN (1,3,7)")
-                       Using a As New MessageAnswers(DialogResult.Yes, DialogResult.OK, DialogResult.Yes)
-                           Dim f As frmCalcCondition = OpenStep3()
-                           f.txt縦断流用.Text = "0"
-                           f.btn終了.PerformClick()
-                           f.txt縦断流用.Text = "80"
-                           f.txt横断流用.Text = "0"
-                           f.btn終了.PerformClick()
-                           Assert.Equal({"ブルドーザの最大運搬距離(縦断流用) を入力してください。", "ブルドーザの平均運搬距離(横断流用) を入力してください。"}, {a.Texts(1), a.Texts(3)})
-                       End Using
-                       Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM dat_KeisanJyoken"))
-                       Assert.Equal(2S, Scalar("SELECT intProcess FROM dat_MenuState WHERE intMenuID=3"))
-                   End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub EmptyBulldozerDistanceGetsItsMessageNotAnException()
-        OnUiThread(Sub()
-                       NewFile(0)
-                       SeedSoils()
-                       Exec("UPDATE dat_RyuyoJyun SET bytRyuyoJyun = bytDoshituID WHERE bytDoshituID IN (1,3,7)")
-                       Using a As New MessageAnswers(DialogResult.Yes, DialogResult.OK, DialogResult.No)
+                       Using a As New MessageAnswers(DialogResult.Yes, DialogResult.OK, DialogResult.Yes, DialogResult.OK, DialogResult.No)
+                           ' Empty boxes get the form's own messages; キャンセル reads them too and asks.
                            Dim f As frmCalcCondition = OpenStep3()
                            f.txt縦断流用.Text = ""
                            f.btn終了.PerformClick()
+                           f.txt縦断流用.Text = "80"
+                           f.txt横断流用.Text = ""
+                           f.btn終了.PerformClick()
                            f.btnキャンセル.PerformClick()
-                           Assert.Equal({"ブルドーザの最大運搬距離(縦断流用) を入力してください。", "計算条件の設定の変更をキャンセルします。よろしいですか？"}, a.Texts.Skip(1))
+                           Assert.Equal({"ブルドーザの最大運搬距離(縦断流用) を入力してください。", "ブルドーザの平均運搬距離(横断流用) を入力してください。", "計算条件の設定の変更をキャンセルします。よろしいですか？"}, {a.Texts(1), a.Texts(3), a.Texts(4)})
                            Assert.True(f.Visible)
                        End Using
+                       Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM dat_KeisanJyoken"))
+                       Assert.Equal(2S, Scalar("SELECT intProcess FROM dat_MenuState WHERE intMenuID=3"))
                    End Sub)
     End Sub
 
