@@ -58,7 +58,7 @@ Public Class FileJobTests
                        Exec("DELETE FROM dat_Danmenseki")
                        Dim row As String = Nothing
                        RunOpenFile(Sub(o)
-                                       row = String.Join("|", Enumerable.Range(1, 9).Select(Function(c) o.grdFileIchiran(0, c).ToString()))
+                                       row = FirstListRow(o)
                                        o.btn_S_Hen1.PerformClick()
                                    End Sub, DialogResult.Yes)
                        Assert.Equal("開く.ewa|||国道101号|第1工区|済|未||", row)
@@ -78,7 +78,7 @@ Public Class FileJobTests
                        File.Copy(Path.Combine(AppDir, "さんぷる.ewa"), Path.Combine(UseDataFolder(), "さんぷる.ewa"))
                        Dim row As String = Nothing
                        RunOpenFile(Sub(o)
-                                       row = String.Join("|", Enumerable.Range(1, 9).Select(Function(c) o.grdFileIchiran(0, c).ToString()))
+                                       row = FirstListRow(o)
                                        o.btn_S_Tosho.PerformClick()
                                    End Sub, DialogResult.Yes)
                        Assert.Equal("さんぷる.ewa|令和6|一般国道|国道101号|第1工区|未|||", row)
@@ -283,6 +283,11 @@ Public Class FileJobTests
             End Using
         End Using
     End Sub
+
+    ' The first file row of frmOpenFile's list: file, year, kind, route, section and the four stages.
+    Private Shared Function FirstListRow(ByVal o As EW.frmOpenFile) As String
+        Return String.Join("|", Enumerable.Range(1, 9).Select(Function(c) o.grdFileIchiran(0, c).ToString()))
+    End Function
 
     ' The file and folder dialogs (Mono's CommonDialog.DialogForm, not a public type).
     Private Shared Function IsCommonDialog(ByVal f As Form) As Boolean

@@ -10,15 +10,20 @@ Public Class KiridoMoridoTests
         Exec("UPDATE dat_MenuState SET intEnable=1 WHERE intMenuID=8")
     End Sub
 
+    ''' <summary>Opens step 8 from the road menu.</summary>
+    Private Shared Function OpenStep8() As EW.frmKiridoMorido
+        Forms.frmMainmenu.btnKiridoMorido.Enabled = True
+        Forms.frmMainmenu.btnKiridoMorido.PerformClick()
+        Return Forms.frmKiridoMorido
+    End Function
+
     <Fact>
     Public Sub CutAndFillVolumesAreSaved()
         OnUiThread(Sub()
                        NewFile(0)
                        SeedSteps1To7(True)
-                       Forms.frmMainmenu.btnKiridoMorido.Enabled = True
-                       Forms.frmMainmenu.btnKiridoMorido.PerformClick()
+                       Dim f = OpenStep8()
                        Application.DoEvents()
-                       Dim f = Forms.frmKiridoMorido
                        TypeCell(f.TDBGrid_切土, 1, 2, "掘削")
                        TypeCell(f.TDBGrid_切土, 1, 3, "100")
                        f.btn盛土.PerformClick()
@@ -41,9 +46,7 @@ Public Class KiridoMoridoTests
         OnUiThread(Sub()
                        NewFile(0)
                        SeedSteps1To7(True)
-                       Forms.frmMainmenu.btnKiridoMorido.Enabled = True
-                       Forms.frmMainmenu.btnKiridoMorido.PerformClick()
-                       Dim f = Forms.frmKiridoMorido
+                       Dim f = OpenStep8()
                        f.btn盛土.PerformClick()
                        Dim v = DirectCast(f.TDBGrid_盛土.Controls(0), DataGridView)
                        ' Each width label lbl盛土_0 to _7 stands over grid column 4 to 11, and a click at

@@ -13,15 +13,20 @@ Friend Module RoadFileSeed
         {"3,2", {2, 2, 0, 0, 0, 0, 0, 0, 0, 0}},
         {"20,2", {0, 0, 0, 0, 5, 10, 15, 12, 8, 4}}}
 
+    ''' <summary>Stations No.0 … No.(count - 1), 20 m apart, as 初期設定 writes them.</summary>
+    Private Sub SeedStations(ByVal count As Integer)
+        For i As Integer = 1 To count
+            Exec(String.Format("INSERT INTO dat_Sokuten (bytSekkeijyotai, lngJyunban, strSokutenmei, strTankyo, intHankei, strKosyumei) VALUES (0, {0}, 'No.{1}', '{2}', 0, '')",
+                               i, i - 1, If(i = 1, "0.00", "20.00")))
+        Next
+    End Sub
+
     Friend Sub SeedSteps1to5()
         ' 1 初期設定
         Exec("UPDATE dat_Init SET intDataMode=0, bytRoadSyubetu=1, strRoadSyubetu='一般国道', intRosenNo=101, strRosen='国道101号', " &
              "strGenba='試験地区', strKoku='第1工区', lngSokutenBeg=0, lngSokutenEnd=9, sngHyojyunTankyo=20, intSekkeiSyubetu=0, " &
              "txtGengoKohji='令和', intNendoKohji=6, txtGengo0='令和', txtDate0='6年4月1日'")
-        For i As Integer = 1 To 10
-            Exec(String.Format("INSERT INTO dat_Sokuten (bytSekkeijyotai, lngJyunban, strSokutenmei, strTankyo, intHankei, strKosyumei) VALUES (0, {0}, 'No.{1}', '{2}', 0, '')",
-                               i, i - 1, If(i = 1, "0.00", "20.00")))
-        Next
+        SeedStations(10)
         MenuStep(1)
         ' 2 土質名選択 (from mst_Doshitu), 3 計算条件: both soils reused, 土積計算 on
         Exec("INSERT INTO dat_Doshitu VALUES (0, 1, 1, 2, '砂質土', '砂質土', '1.25', '0.90', -1, 1, 2, 0), " &
@@ -56,10 +61,7 @@ Friend Module RoadFileSeed
     Friend Sub SeedCutAndFillVolumes()
         Exec("UPDATE dat_Init SET intDataMode=0, bytRoadSyubetu=1, strRoadSyubetu='一般国道', intRosenNo=101, strRosen='国道101号', " &
              "strGenba='試験地区', strKoku='第1工区', lngSokutenBeg=0, lngSokutenEnd=8, sngHyojyunTankyo=20, intSekkeiSyubetu=0")
-        For i As Integer = 1 To 9
-            Exec(String.Format("INSERT INTO dat_Sokuten (bytSekkeijyotai, lngJyunban, strSokutenmei, strTankyo, intHankei, strKosyumei) VALUES (0, {0}, 'No.{1}', '{2}', 0, '')",
-                               i, i - 1, If(i = 1, "0.00", "20.00")))
-        Next
+        SeedStations(9)
         MenuStep(1)
         Exec("INSERT INTO dat_Doshitu VALUES (0, 1, 1, 2, '砂質土', '砂質土', '1.25', '0.90', -1, 1, 2, 0), (0, 1, 2, 3, '粘性土', '粘性土', '1.30', '0.90', -1, 2, 4, 0)")
         MenuStep(2)
