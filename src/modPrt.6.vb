@@ -290,7 +290,7 @@ Partial Module ModPrt
 
                 DrawArea.Children.Add(New C1.C1Preview.RenderLine(New C1.C1Preview.Unit(PintPointX - lngPxStart, C1.C1Preview.UnitTypeEnum.Twip),
                 New C1.C1Preview.Unit(WLye, C1.C1Preview.UnitTypeEnum.Twip),
-                New C1.C1Preview.Unit(PintPointX - lngPxStart, C1.C1Preview.UnitTypeEnum.Twip),
+                New C1.C1Preview.Unit(PrintMaxX + PintPointX - lngPxStart, C1.C1Preview.UnitTypeEnum.Twip),
                 New C1.C1Preview.Unit(WLye, C1.C1Preview.UnitTypeEnum.Twip), C1E1Pen))
 
                 DrawArea.Children.Add(GetRenderText(680, WLye - 113.4, "0.0".PadLeft(10), TitleFont, 0))

@@ -136,6 +136,13 @@ Public Class ReportTests
                        Using doc As C1PrintDocument = Build(report)
                            Dim texts As List(Of String) = doc.GetBodyTexts()
                            Assert.True(HasRun(texts, run), String.Join(" | ", texts))
+                           If report = "土積図" Then ' the curve (drawn last) starts on the 0.0 line at No.0 and peaks on the 1087.4 line
+                               Dim items As List(Of LaidOutText) = doc.Pages(0).Items, curve() As Drawing.PointF = items.Last(Function(t) t.Points IsNot Nothing).Points
+                               Dim labelLine = Function(label As String) items.First(Function(t) If(t.Text, "").Trim() = label).Bounds.Y + 113.4F / 20
+                               Assert.Equal(labelLine("0.0"), curve(0).Y, 0.1)
+                               Assert.Equal(labelLine("1087.4"), curve.Min(Function(p) p.Y), 0.1)
+                               Assert.Contains(items, Function(t) t.Points IsNot Nothing AndAlso t.Points.All(Function(p) Math.Abs(p.Y - labelLine("0.0")) < 0.1) AndAlso t.Points(1).X - t.Points(0).X > 600) ' the zero line spans the page
+                           End If
                        End Using
                    End Sub)
     End Sub

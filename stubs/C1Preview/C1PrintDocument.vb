@@ -1,4 +1,4 @@
-' Stand-in for the ComponentOne print document (C1.C1Preview.C1PrintDocument): keeps the render objects, lays their texts out on pages and prints them through System.Drawing.Printing.
+' Stand-in for the ComponentOne print document (C1.C1Preview.C1PrintDocument): keeps the render objects, lays their texts and lines out on pages and prints them through System.Drawing.Printing.
 Imports System.Drawing
 Imports System.Drawing.Printing
 
@@ -34,14 +34,14 @@ Namespace Global.C1.C1Preview
             Dim result As New List(Of List(Of String))
             For n As Integer = 0 To Pages.Count - 1
                 Dim index As Integer = n
-                result.Add(Pages(n).Items.Select(Function(t) PageText(t.Text, index)).ToList())
+                result.Add(Pages(n).Items.Where(Function(t) t.Points Is Nothing).Select(Function(t) PageText(t.Text, index)).ToList())
             Next
             Return result
         End Function
 
         ''' <summary>Texts of the body only (no page headers), in document order, across all pages.</summary>
         Public Function GetBodyTexts() As List(Of String)
-            Return Pages.SelectMany(Function(p) p.Items.Where(Function(t) Not t.InHeader).Select(Function(t) t.Text)).ToList()
+            Return Pages.SelectMany(Function(p) p.Items.Where(Function(t) Not t.InHeader AndAlso t.Points Is Nothing).Select(Function(t) t.Text)).ToList()
         End Function
 
         Friend Function PageText(ByVal text As String, ByVal pageIndex As Integer) As String
@@ -68,26 +68,33 @@ Namespace Global.C1.C1Preview
             AddHandler pd.BeginPrint, Sub() index = 0
             AddHandler pd.PrintPage,
                 Sub(sender As Object, e As PrintPageEventArgs)
-                    ' Mono draws a printed page in points with fonts sized as at 96 dpi, and a preview page on a
-                    ' bitmap of 100 pixels per inch; elsewhere device pixels are DpiX per inch
+                    ' Mono draws a printed page in points with fonts sized as at 96 dpi (but its lines in pixels of DpiX
+                    ' per inch), and a preview page on a bitmap of 100 pixels per inch; elsewhere device pixels are DpiX per inch
                     e.Graphics.PageUnit = GraphicsUnit.Pixel
                     Dim onMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
                     Dim k As Single = If(Not onMono, e.Graphics.DpiX / 72, If(preview, 100.0F / 72, 1))
                     Dim fontScale As Single = If(Not onMono, 1, If(preview, 100.0F / 96, 0.75F))
-                    If Pages.Count > 0 Then DrawPage(e.Graphics, index, k, fontScale)
+                    Dim lineK As Single = If(onMono AndAlso Not preview, e.Graphics.DpiX / 72, k)
+                    If Pages.Count > 0 Then DrawPage(e.Graphics, index, k, fontScale, lineK)
                     index += 1
                     e.HasMorePages = index < Pages.Count
                 End Sub
             Return pd
         End Function
 
-        ''' <summary>Draws one page in device units, <paramref name="k"/> per point, fonts scaled by <paramref name="fontScale"/>.
+        ''' <summary>Draws one page in device units, <paramref name="k"/> per point (<paramref name="lineK"/> for the points of lines), fonts scaled by <paramref name="fontScale"/>.
         ''' Each line is drawn at a point: Mono's DrawString ignores PageUnit and drops text laid out in rectangles.</summary>
-        Friend Sub DrawPage(ByVal g As Graphics, ByVal pageIndex As Integer, ByVal k As Single, ByVal fontScale As Single)
+        Friend Sub DrawPage(ByVal g As Graphics, ByVal pageIndex As Integer, ByVal k As Single, ByVal fontScale As Single, ByVal lineK As Single)
             g.PageUnit = GraphicsUnit.Pixel
             Dim kx As Single = k, ky As Single = k
             For Each t As LaidOutText In Pages(pageIndex).Items
                 Dim r As RectangleF = t.Bounds
+                If t.Points IsNot Nothing Then
+                    Using pen As New Pen(t.Pen.Color, CSng(t.Pen.Width.ToPoints() * k)) With {.DashStyle = t.Pen.DashStyle}
+                        g.DrawLines(pen, t.Points.Select(Function(p) New PointF(p.X * lineK, p.Y * lineK)).ToArray())
+                    End Using
+                    Continue For
+                End If
                 If t.Image IsNot Nothing Then
                     g.DrawImage(t.Image, r.X * kx, r.Y * ky, r.Width * kx, r.Height * ky)
                     Continue For
@@ -121,7 +128,7 @@ Namespace Global.C1.C1Preview
         End Sub
     End Class
 
-    ''' <summary>One drawn text (or image) of a page, in points from the paper's corner.</summary>
+    ''' <summary>One drawn text (or image, or line through Points) of a page, in points from the paper's corner.</summary>
     Friend Class LaidOutText
         Public Text As String
         Public Font As Font
@@ -131,6 +138,8 @@ Namespace Global.C1.C1Preview
         Public Color As Color
         Public InHeader As Boolean
         Public Image As Image
+        Public Points As PointF()
+        Public Pen As LineDef
     End Class
 
     Friend Class LaidOutPage
@@ -138,7 +147,7 @@ Namespace Global.C1.C1Preview
         Public HasBody As Boolean
     End Class
 
-    ''' <summary>Walks the render objects in document order and places their texts on pages.</summary>
+    ''' <summary>Walks the render objects in document order and places their texts and lines on pages.</summary>
     Friend Class LayoutEngine
         Private ReadOnly doc As C1PrintDocument
         Private ReadOnly pages As New List(Of LaidOutPage)
@@ -276,9 +285,22 @@ Namespace Global.C1.C1Preview
                 Dim h As Double = If(o.Height.IsSet, o.Height.ToPoints(), w * img.Height / img.Width)
                 Dim t As Double = Take(h)
                 page.Items.Add(New LaidOutText With {.Image = img, .Bounds = New RectangleF(CSng(x), CSng(t), CSng(w), CSng(h)), .InHeader = inHeader})
+            ElseIf TypeOf o Is RenderLine Then
+                Dim l As RenderLine = DirectCast(o, RenderLine)
+                PlaceLine({New UnitPoint(l.X1, l.Y1), New UnitPoint(l.X2, l.Y2)}, False, l.LineDef, ox, oy, availW)
+            ElseIf TypeOf o Is RenderPolygon Then
+                PlaceLine(DirectCast(o, RenderPolygon).Line.Points, DirectCast(o, RenderPolygon).Line.Closed, o.Style.ShapeLine, ox, oy, availW)
             End If
             ' lines and polygons take no room in the flow
             If o.Y.IsSet AndAlso page Is startPage Then y = Math.Max(y, savedY)
+        End Sub
+
+        ''' <summary>A line through <paramref name="points"/>, placed from the container's corner (ox, oy) on the current page.</summary>
+        Private Sub PlaceLine(ByVal points As UnitPoint(), ByVal closed As Boolean, ByVal pen As LineDef, ByVal ox As Double, ByVal oy As Double, ByVal availW As Double)
+            If points Is Nothing OrElse points.Length < 2 Then Return
+            Dim pts As List(Of PointF) = points.Select(Function(p) New PointF(CSng(ox + p.X.ToPoints(availW)), CSng(oy + p.Y.ToPoints()))).ToList()
+            If closed Then pts.Add(pts(0))
+            page.Items.Add(New LaidOutText With {.Points = pts.ToArray(), .Pen = pen, .InHeader = inHeader})
         End Sub
 
         Private Sub PlaceText(ByVal text As String, ByVal x As Double, ByVal w As Double, ByVal height As Unit, ByVal styles As List(Of Style))

@@ -8,8 +8,8 @@ Namespace Global.C1.C1Preview
         Auto = 0
         Percent = 1
         Inch = 2
-        Cm = 3
-        Mm = 4
+        Mm = 3 ' the 敷均し転圧総括表's frame (Unit(271.1, 3) across an area 28cm wide) is in millimetres
+        Cm = 4
         Pixel = 5
         Point = 6
         Twip = 7
@@ -310,7 +310,7 @@ Namespace Global.C1.C1Preview
         End Function
     End Class
 
-    ''' <summary>Kept, not drawn.</summary>
+    ''' <summary>A line from (X1, Y1) to (X2, Y2), from the corner of its container.</summary>
     Public Class RenderLine
         Inherits RenderObject
         Public ReadOnly X1, Y1, X2, Y2 As Unit
@@ -326,7 +326,7 @@ Namespace Global.C1.C1Preview
         Public Closed As Boolean = True
     End Class
 
-    ''' <summary>Kept, not drawn.</summary>
+    ''' <summary>A polygon (a polyline unless Closed) through Line.Points, from the corner of its container, drawn with Style.ShapeLine.</summary>
     Public Class RenderPolygon
         Inherits RenderObject
         Public Line As New PolyLine
