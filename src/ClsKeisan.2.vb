@@ -220,7 +220,7 @@ Partial Public Class ClsKeisan
 
                                         ' A null or zero override falls back to the station's
                                         ' strTankyo, just as when no override row exists.
-                                        If IsDBNull(dr.Item("sngHTankyo")) Or (dr.Item("sngHTankyo") = 0) Then  '###227
+                                        If IsDBNull(dr.Item("sngHTankyo")) OrElse (dr.Item("sngHTankyo") = 0) Then  '###227
                                             If IsDBNull(lngRS.Item("strTankyo")) Or lngRS.Item("strTankyo") = "" Then
                                                 dblHTankyo = 0
                                             Else
