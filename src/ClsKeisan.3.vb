@@ -225,7 +225,7 @@ Partial Public Class ClsKeisan
                                     With InsCom
                                         .Parameters("@strSokutenmei").Value = "仮想点"
                                         .Parameters("@bytSokutenKubun").Value = 1
-                                        .Parameters("@sngRuikadoryo").Value = row("sngRuikadoryo")
+                                        .Parameters("@sngRuikadoryo").Value = rowCur("sngRuikadoryo")
                                         .Parameters("@sngruikakyori").Value = Format(SpanNext / 100, "0.00")
                                         .Parameters("@bytPush2").Value = intPush
                                         .Parameters("@bytPush1").Value = 0
@@ -367,6 +367,7 @@ Partial Public Class ClsKeisan
                                                     ' row is found by stepping back while the volume
                                                     ' stays equal.
                                                     If a3 = 0 Then
+                                                        index2 = indexPair
                                                         Do While Adval3 = row("sngRuikadoryo") * 100
                                                             index2 = index2 - 1
                                                             row = rs.Rows(index2)
@@ -595,8 +596,7 @@ nextFind3:
                 span1 = rowCur("sngruikakyori") * 100
                 Adval2 = row("sngRuikadoryo") * 100
                 span2 = row("sngruikakyori") * 100
-                ' There is no Case Else, so on a flat segment intPushStatus and flgFind2 keep
-                ' their previous values.
+                ' On a flat segment, flgFind2 is cleared, so no pair is sought from this start.
                 Select Case rowCur("sngRuikadoryo")
                     Case Is < row("sngRuikadoryo")
                         intPushStatus = 1 '流用土求めて
@@ -604,6 +604,8 @@ nextFind3:
                     Case Is > row("sngRuikadoryo")
                         intPushStatus = 2 '流用土求めて
                         flgFind2 = Jyudan_FindNext(rs, index2, rowCur("sngRuikadoryo"), intPushStatus)
+                    Case Else
+                        flgFind2 = False
                 End Select
                 If flgFind2 = True Then '流用土求めて
                     row = rs.Rows(index2)
@@ -713,7 +715,7 @@ nextFind3:
                                                 Case 1 '流用土求めて
                                                     Adval = Adval2 - span * a2
                                                 Case 2
-                                                    Adval = Adval2 + span * a2
+                                                    Adval = Adval2 - span * a2
                                             End Select
                                             ' Points are inserted only when their volume lies
                                             ' outside the range of the flagged rows between: below
@@ -768,7 +770,7 @@ nextFind3:
                                                         With InsCom
                                                             .Parameters("@strSokutenmei").Value = "仮想点"
                                                             .Parameters("@bytSokutenKubun").Value = 1
-                                                            .Parameters("@sngRuikadoryo").Value = row("sngRuikadoryo")
+                                                            .Parameters("@sngRuikadoryo").Value = rowCur("sngRuikadoryo")
                                                             .Parameters("@sngruikakyori").Value = Format(SpanNext / 100, "0.00")
                                                             .Parameters("@bytPush1").Value = 0
                                                             .Parameters("@bytPush2").Value = intPush
@@ -799,7 +801,7 @@ nextFind3:
                                                         Case 1
                                                             Adval = Adval2 - span * a2
                                                         Case 2
-                                                            Adval = Adval2 + span * a2
+                                                            Adval = Adval2 - span * a2
                                                     End Select
                                                     If (intPushStatus = 1 And rowCount("sngRuikadoryoMIN") * 100 > Adval) Or (intPushStatus = 2 And rowCount("sngRuikadoryoMAX") * 100 < Adval) Then
                                                         intPush = intPush + 1
@@ -849,7 +851,7 @@ nextFind3:
                                                             .Parameters("@strSokutenmei").Value = "仮想点"
                                                             .Parameters("@bytSokutenKubun").Value = 1
                                                             .Parameters("@sngRuikadoryo").Value = row("sngRuikadoryo")
-                                                            .Parameters("@sngruikakyori").Value = Format(SpanNext / 100, "0.00")
+                                                            .Parameters("@sngruikakyori").Value = Format(SpanNext2 / 100, "0.00")
                                                             .Parameters("@bytPush1").Value = 0
                                                             .Parameters("@bytPush2").Value = intPush
                                                             .ExecuteNonQuery()
@@ -866,7 +868,7 @@ nextFind3:
                                                     SpanNext2 = span0 + span
                                                     Select Case intPushStatus
                                                         Case 1
-                                                            Adval = Adval0 + span * a4
+                                                            Adval = Adval0 - span * a4
                                                         Case 2
                                                             Adval = Adval0 - span * a4
                                                     End Select
