@@ -99,7 +99,8 @@ Partial Public Class ClsKeisan
         tblWork = OpenRecordset(strSQL, MyDB)
         intRyuyoMax = 0
         Using Command As New OleDbCommand(strSQL, MyDB)
-            intRyuyoMax = CType(Command.ExecuteScalar, Integer)
+            Dim objMax As Object = Command.ExecuteScalar
+            If Not IsDBNull(objMax) Then intRyuyoMax = CType(objMax, Integer)
         End Using
         ' Rows are indexed from 1 by intRyuyoCnt, with extra room past the largest reuse number.
         ' The second index is bytRyuyoHou, and the walk below uses only columns 1 and 2.
@@ -403,7 +404,7 @@ Partial Public Class ClsKeisan
                             If sngRyuyoRyo(intIdx, 1) > 0 Then
                                 '流用横持ち量がある場合は減らす
                                 Using Command As New OleDbCommand(strSQL & " And bytRyuyoKubun=1 AND bytRyuyoBango=" & intRyuyoNo(intIdx), MyDB)
-                                    Dim dr As OleDbDataReader = Command.ExecuteReader()
+                                    Using dr As OleDbDataReader = Command.ExecuteReader()
                                     If dr.HasRows Then
                                         dr.Read()
                                         cmdUpd.Parameters("@bytRyuyoKubun").Value = 1
@@ -460,6 +461,7 @@ Partial Public Class ClsKeisan
                                             cmdIns.ExecuteNonQuery()
                                         End If
                                     End If
+                                    End Using
                                 End Using
                             End If
 
@@ -467,7 +469,7 @@ Partial Public Class ClsKeisan
                                 '流用横持ち量がある場合は減らす
                                 Using Command As New OleDbCommand(strSQL & " And bytRyuyoKubun=2 AND bytRyuyoBango=" & intRyuyoNo(intIdx), MyDB)
 
-                                    Dim dr As OleDbDataReader = Command.ExecuteReader()
+                                    Using dr As OleDbDataReader = Command.ExecuteReader()
                                     If dr.HasRows Then
                                         dr.Read()
                                         cmdUpd.Parameters("@bytRyuyoKubun").Value = 2
@@ -523,6 +525,7 @@ Partial Public Class ClsKeisan
                                         End If
 
                                     End If
+                                    End Using
                                 End Using
                             End If
 
@@ -541,7 +544,7 @@ Partial Public Class ClsKeisan
                             Using Command As New OleDbCommand(strSQL & " And bytRyuyoKubun=3 AND bytRyuyoBango=" & bytGyo, MyDB)
 
 
-                                Dim dr As OleDbDataReader = Command.ExecuteReader()
+                                Using dr As OleDbDataReader = Command.ExecuteReader()
                                 If dr.HasRows Then
                                     dr.Read()
 
@@ -573,6 +576,7 @@ Partial Public Class ClsKeisan
                                     cmdIns.ExecuteNonQuery()
 
                                 End If
+                                End Using
                             End Using
                         End If
                     Next
