@@ -281,7 +281,7 @@ Partial Public Class ClsKeisan
 
 		adoDataTableT = sdmCommon.OpenRecordset(strSQL, MyDB)
 
-		If adoDataTableT.Rows.Count > 0 Then
+		If adoDataTableT.Rows.Count > 0 AndAlso Not IsDBNull(adoDataTableT.Rows(0)("sngSumDoryoG")) Then
 			vntRec = adoDataTableT.Rows(0)
 
 			strSQL = "UPDATE dat_Tenatu SET "
