@@ -30,6 +30,7 @@ Partial Module ModPrt
 
         ' All reads and the intBDave update go through this one connection.
         cn = OpenDatabase("Tmp.ewj", sdmCommon.GPath)
+        Try
 
         Dim CsT, CsT1, CsT2, CsT3, CsT21, CsT31 As Single
         Dim LineCount As Long '行数をカウント
@@ -773,9 +774,8 @@ Partial Module ModPrt
             Next i
             ' This is the volume-weighted mean haul distance, rounded half up to a whole number
             ' and then to the nearest 10 below. Example: SM = 69520 and TM = 200 give 347.6, so i
-            ' = 348; its last digit 8 sends K up to 350. With TM at zero the division is not a
-            ' number, and the conversion to the Integer i throws.
-            i = Int(SM / TM + 0.5)
+            ' = 348; its last digit 8 sends K up to 350. With TM at zero the mean is taken as 0.
+            If TM <> 0 Then i = Int(SM / TM + 0.5) Else i = 0
             K = i
             ' Strips tens until only the last digit remains; K keeps the full value. A negative
             ' mean leaves i below zero, so neither branch below changes K.
@@ -1044,6 +1044,9 @@ Partial Module ModPrt
         Ren2.Children.Add(Ren)
         ' Ren1 is added before Ren so the title sits above the table.
         PrintMoridoUtiwake1904 = Ren2
+        Finally
+            cn.Dispose()
+        End Try
 
     End Function
 
