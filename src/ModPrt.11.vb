@@ -384,7 +384,11 @@ Partial Module ModPrt
                                 ' strCyosyoBunrui above.
                                 strSQL &= " WHERE (dat_DosekiCyosyo.bytSekkeijyotai=" & planMode & ") AND (dat_DosekiCyosyo.strCyoshoBunrui In (" & DRow("strCyosyoBunrui2") & ") AND (bytDoshituID=" & Rowdoshitu("bytDoshituID") & ")) "
 
-                                DTHon = sdmCommon.OpenRecordset(strSQL, CONt)
+                                If "" & DRow("strCyosyoBunrui2") = "" Then
+                                    DTHon = New DataTable
+                                Else
+                                    DTHon = sdmCommon.OpenRecordset(strSQL, CONt)
+                                End If
                                 If DTHon.Rows.Count <= 0 Then
                                     ab = Format(IIf(IsDBNull(Rowdoshitu("sumDoryo")), 0, Rowdoshitu("sumDoryo")), "0.0")
                                 Else
