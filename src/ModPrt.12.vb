@@ -21,7 +21,8 @@ Partial Module ModPrt
         strSQL = strSQL & " WHERE (((dat_DosekiCyosyo.bytSekkeijyotai)=" & Str(planMode) & ") AND ((dat_DosekiCyosyo.strCyoshoBunrui)='38'));"
         Dim jyunban As Long
         Using dbcmd = New OleDb.OleDbCommand(strSQL, mydb)
-            jyunban = dbcmd.ExecuteScalar()
+            Dim objMax As Object = dbcmd.ExecuteScalar()
+            If Not IsDBNull(objMax) Then jyunban = objMax
         End Using
 
         strSQL = "SELECT dat_DosekiCyosyo.sglDoryo"
@@ -67,7 +68,7 @@ Partial Module ModPrt
                     strbody2 = strbody2 & "|　　　　　　　　　不足土工"
                     strbody2 = strbody2 & "|S9990"
                     ' PadLeft(6) right-aligns the distance in a six-character field.
-                    strbody2 = strbody2 & "|運搬距離 D=" & Trim(CStr(rowBuf.Item("strFusokudoKyori"))).PadLeft(6) & " km"
+                    strbody2 = strbody2 & "|運搬距離 D=" & Trim(rowBuf.Item("strFusokudoKyori").ToString).PadLeft(6) & " km"
                     strbody2 = strbody2 & "|運搬距離は片道40km以内"
                     strbody2 = strbody2 & "|流用土"
                     strbody2 = strbody2 & "|" & Format(FUSOKUDO, "###,##0.0")
@@ -76,7 +77,7 @@ Partial Module ModPrt
                     strbody2 = "|"
                     strbody2 = strbody2 & "|　　　　　　　　　購入土工"
                     strbody2 = strbody2 & "|S3191"
-                    strbody2 = strbody2 & "|運搬距離 D=" & Trim(CStr(rowBuf.Item("strFusokudoKyori"))).PadLeft(6) & " km"
+                    strbody2 = strbody2 & "|運搬距離 D=" & Trim(rowBuf.Item("strFusokudoKyori").ToString).PadLeft(6) & " km"
                     strbody2 = strbody2 & "|運搬距離は片道40km以内"
                     strbody2 = strbody2 & "|購入土"
                     strbody2 = strbody2 & "|" & Format(FUSOKUDO, "###,##0.0")
