@@ -43,6 +43,7 @@ Partial Module ModPrt
 
         'DBオープン
         cn = sdmCommon.OpenDatabase("Tmp.ewj", sdmCommon.GPath)
+        Try
 
         ' Both queries below filter by the same plan mode and sort by lngJyunban, so the station
         ' rows and the volume rows can be walked in step with two forward-only pointers.
@@ -158,12 +159,15 @@ Partial Module ModPrt
             j = .Item("lngJyunban")
         End With
 
-        ' Counts distinct lngJyunban values, because the rows are sorted. For example, 1,1,2,5,5
-        ' gives 3 printed rows.
+        ' Counts printed lines: a new line starts at each new lngJyunban, and also when a soil's
+        ' column does not come after the previous soil's column of the same station.
+        Dim prevCol As Integer = -1
         For Each dr As DataRow In rs2.Rows
-            If j < dr.Item("lngJyunban") Then
+            Dim curCol As Integer = Array.IndexOf(col, CInt(dr.Item("intDoshituID")))
+            If j < dr.Item("lngJyunban") Or curCol <= prevCol Then
                 k += 1
             End If
+            prevCol = curCol
             j = dr.Item("lngJyunban")
         Next
 
@@ -459,6 +463,9 @@ Partial Module ModPrt
         Loop
 
         ds1.Generate()
+        Finally
+            If cn IsNot Nothing Then cn.Close()
+        End Try
 
         Return ds1
 
