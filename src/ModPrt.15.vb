@@ -136,6 +136,7 @@ Partial Module ModPrt
 		' Only the first row of dat_Init is read. If the table is empty, the passed-in names are
 		' used.
 		cn = OpenDatabase("Tmp.ewj", GPath)
+		Try
 		Using db As New OleDbCommand(strSQL, cn)
 			r = db.ExecuteReader
 			If r.HasRows Then
@@ -144,7 +145,10 @@ Partial Module ModPrt
 				strKoujikasyo = r("strKoku")
 			End If
 		End Using
-		cn.Close()
+		Finally
+			If r IsNot Nothing Then r.Close()
+			cn.Close()
+		End Try
 		cn = Nothing
 
 		''付加する文字列を決める
