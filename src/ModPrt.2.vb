@@ -50,6 +50,7 @@ Partial Module ModPrt
         Rname = get_Rname("", "")
 
         Cnn = sdmCommon.OpenDatabase("Tmp.ewj", sdmCommon.GPath)
+        Try
 
         ' Lists each work type and soil class pair used in the current stage once. The sort keys
         ' are grouped too so ORDER BY may use them.
@@ -444,17 +445,19 @@ Partial Module ModPrt
         ' Generate runs only after all pages have been added to the body.
         C1Report1.Generate()
 
+        Finally
         ' cmd exists only when planMode is not 0.
-        If sdmCommon.planMode <> 0 Then
+        If cmd IsNot Nothing Then
             cmd.Dispose()
         End If
-        rs.Dispose()
-        rsA.Dispose()
-        Cnn.Close()
+        If rs IsNot Nothing Then rs.Dispose()
+        If rsA IsNot Nothing Then rsA.Dispose()
+        If Cnn IsNot Nothing Then Cnn.Close()
 
         rs = Nothing
         rsA = Nothing
         Cnn = Nothing
+        End Try
 
         Return C1Report1
     End Function
