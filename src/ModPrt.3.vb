@@ -19,6 +19,7 @@ Partial Module ModPrt
 
         Dim Ocn As OleDb.OleDbConnection '//DB接続
         Ocn = OpenDatabase(DBName, GPath)
+        Try
 
         Dim Rs1, Rs2 As DataTable
         Dim strSQL As String
@@ -350,11 +351,13 @@ Partial Module ModPrt
         c1Doc.Generate()
         Rs1.Dispose()
         Rs2.Dispose()
-        Ocn.Close()
 
         Rs1 = Nothing
         Rs2 = Nothing
-        Ocn = Nothing
+        Finally
+            Ocn.Close()
+            Ocn = Nothing
+        End Try
 
         Return c1Doc
 
