@@ -265,7 +265,9 @@ Partial Module ModPrt
                         ' by bytDkbn descending, so the data cells come out in the same order.
                         strH4Text = strKikai(2) & strKikai(1)
                         strH4Width = strKikai1(2) & strKikai1(1)
-                        If bytKikai(3) < rowCy("bytdsu") Then
+                        If bytKikai(3) = 0 Then
+                            lngHaba = 0
+                        ElseIf bytKikai(3) < rowCy("bytdsu") Then
                             lngHaba = rowCy("bytdsu") * 720
                             strH4Text &= New String("|"c, rowCy("bytdsu") - bytKikai(3))
                             For i = 1 To rowCy("bytdsu") - bytKikai(3)
@@ -334,7 +336,7 @@ Partial Module ModPrt
             If lngHaba > 0 Then
                 lngKmSum = lngKmSum + lngHaba
                 If rowCy("bytkbn1") = 0 Then
-                    If bytDt1 <> 0 Then
+                    If bytDt1 <> 0 AndAlso lngKa1 > 0 Then
                         strCyou1(bytPage, 1) = strCyou1(bytPage, 1) & "|^+" & strLineB1 & lngKa1
                         rowH = rs12.Rows.Find(bytDt1)
                         If Not rowH.IsNull(0) Then
@@ -441,7 +443,7 @@ Partial Module ModPrt
             rowH = rs12.Rows.Find(bytDt1)
             If Not rowH.IsNull(0) Then
                 strCyou1(bytPage, 1) = strCyou1(bytPage, 1) & "|^+" & strLineB1 & lngKa1
-                If TextWidth(rowH("strH1"), font) <= lngKa1 Then
+                If TextWidth(rowH("strH1"), font) * 1.2 <= lngKa1 Then
                     strCyou(bytPage, 1) = strCyou(bytPage, 1) & "|" & rowH("strH1")
                 End If
             End If
