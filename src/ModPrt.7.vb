@@ -63,6 +63,7 @@ Partial Module ModPrt
 
 
         Db = OpenDatabase("Tmp.ewj", GPath)
+        Try
 
         hedrep.Children.Add(New RenderText("残土・不足土総括表", New Font("ＭＳ ゴシック", 18)))
 
@@ -340,9 +341,9 @@ Partial Module ModPrt
             ' row leaves the amount cell empty.
             If wkrs.Rows(0).Item("blnFusokudo") = True Then
                 ' The amount is padded with leading spaces to nine characters.
-                TmpLine = "f=1|ＤＴ運搬|ﾙｰｽﾞ|Ｄ=" & Trim(wkrs.Rows(0).Item("strFusokudoKyori")).PadLeft(5) & "km|m3| S9990|" & Space(9 - Len(TmpDoshitu)) & TmpDoshitu & "|"
+                TmpLine = "f=1|ＤＴ運搬|ﾙｰｽﾞ|Ｄ=" & Trim(wkrs.Rows(0).Item("strFusokudoKyori").ToString).PadLeft(5) & "km|m3| S9990|" & Space(9 - Len(TmpDoshitu)) & TmpDoshitu & "|"
             Else
-                TmpLine = "f=1|ＤＴ運搬|ﾙｰｽﾞ|Ｄ=" & Trim(wkrs.Rows(0).Item("strFusokudoKyori")).PadLeft(5) & "km|m3| S9990||"
+                TmpLine = "f=1|ＤＴ運搬|ﾙｰｽﾞ|Ｄ=" & Trim(wkrs.Rows(0).Item("strFusokudoKyori").ToString).PadLeft(5) & "km|m3| S9990||"
             End If
         End If
 
@@ -368,9 +369,9 @@ Partial Module ModPrt
         wkrs = OpenRecordset("SELECT dat_KeisanJyoken.* From dat_KeisanJyoken " & "WHERE (((dat_KeisanJyoken.bytSekkeijyotai)=" & planMode & "));", Db)
         If wkrs.Rows.Count > 0 Then
             If wkrs.Rows(0).Item("blnFusokudo") = False Then
-                TmpLine = "f=1|ＤＴ運搬|ﾙｰｽﾞ|Ｄ=" & Trim(wkrs.Rows(0).Item("strFusokudoKyori")).PadLeft(5) & "km|m3| S3191|" & Space(9 - Len(TmpDoshitu)) & TmpDoshitu & "|"
+                TmpLine = "f=1|ＤＴ運搬|ﾙｰｽﾞ|Ｄ=" & Trim(wkrs.Rows(0).Item("strFusokudoKyori").ToString).PadLeft(5) & "km|m3| S3191|" & Space(9 - Len(TmpDoshitu)) & TmpDoshitu & "|"
             Else
-                TmpLine = "f=1|ＤＴ運搬|ﾙｰｽﾞ|Ｄ=" & Trim(wkrs.Rows(0).Item("strFusokudoKyori")).PadLeft(5) & "km|m3| S3191||"
+                TmpLine = "f=1|ＤＴ運搬|ﾙｰｽﾞ|Ｄ=" & Trim(wkrs.Rows(0).Item("strFusokudoKyori").ToString).PadLeft(5) & "km|m3| S3191||"
             End If
         End If
 
@@ -397,8 +398,10 @@ Partial Module ModPrt
 
         ' The connection stays open through every query above, so it is closed only after the last
         ' one.
-        Db.Close()
-        Db = Nothing
+        Finally
+            Db.Close()
+            Db = Nothing
+        End Try
 
 
         frmrep.Children.Add(hedrep)
