@@ -38,6 +38,7 @@ Partial Module ModPrt
         ' The same connection serves the reads and both writes, the intBDave update and the saved
         ' cut totals.
         dbCn = OpenDatabase("Tmp.ewj", GPath)
+        Try
 
 
         Dim j As Integer
@@ -1085,10 +1086,12 @@ Partial Module ModPrt
         pt2.Children.Add(bt)
 
 
+        Finally
         ' This is closed before the fill and surplus pages are built; those calls take no
         ' connection from here.
-        dbCn.Close()
-        dbCn = Nothing
+            dbCn.Close()
+            dbCn = Nothing
+        End Try
 
         'すべての項目を出力後
         Dim ptb As New C1.C1Preview.RenderArea
