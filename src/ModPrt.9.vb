@@ -23,6 +23,7 @@ Partial Module ModPrt
 
         '値式ファイルをオープン
         Ecn = sdmCommon.OpenDatabase("TMP.ewj", GPath)
+        Try
 
         Dim p As Single
         Dim d As Single
@@ -1008,6 +1009,10 @@ Partial Module ModPrt
         rndr.Children.Add(rndr2)
 
         Return rndr
+
+        Finally
+            If Ecn IsNot Nothing Then Ecn.Close()
+        End Try
 
     End Function
 
