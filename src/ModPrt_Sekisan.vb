@@ -677,7 +677,11 @@ Partial Module ModPrt
             Next
             ' This gives the volume-weighted mean haul distance, rounded half up to whole metres.
             ' For example, totalLeng2 1850 over totalLeng 40 is 46.25, so n = 46.
-            n = Int(totalLeng2 / totalLeng + 0.5)
+            If totalLeng <> 0 Then
+                n = Int(totalLeng2 / totalLeng + 0.5)
+            Else
+                n = 0
+            End If
             leng = n
 
             ' This reduces n to its last digit, leaving leng holding the full distance. For n = 46
@@ -795,6 +799,7 @@ Partial Module ModPrt
         myView.Children.Add(TitleView)
         myView.Children.Add(RisekiView)
 
+        connection.Close()
         Return myView
 
     End Function
