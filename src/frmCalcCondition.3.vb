@@ -201,10 +201,9 @@ Partial Friend Class frmCalcCondition
                 'レコードセットをクローズする
                 rdAccess.Close()
 
-                ' Count is set only when rows were found; with no rows, Count and List keep
-                ' whatever they held before.
-                Doshitu.Count = i
+                ' Count is set after the rows are read; with no rows it becomes 0.
             End If
+            Doshitu.Count = i
 
             cnAccess.Close()
             cnAccess.Dispose()
@@ -277,8 +276,8 @@ Partial Friend Class frmCalcCondition
                 Loop
                 'レコードセットをクローズする
                 rdAccess.Close()
-                Doshitu.Count = i
             End If
+            Doshitu.Count = i
 
             cnAccess.Dispose()
 
@@ -445,9 +444,8 @@ Partial Friend Class frmCalcCondition
         Dim i As Short
 
         Using f As New frmCalcCondition2
-            ' Visible is read from the default instance of frmCalcCondition2, while the dialog
-            ' shown below is f.
-            If frmCalcCondition2.Visible = False Then
+            ' Visible is read from f, the dialog shown below.
+            If f.Visible = False Then
 
                 Call loKeisanDisp()
 
@@ -464,7 +462,7 @@ Partial Friend Class frmCalcCondition
                 'フォームロード
                 If loKeisanListDisp(f) Then
 
-                    WindowPOsi(frmCalcCondition2)
+                    WindowPOsi(f)
                     f.MdiParent = Nothing
                     f.AutoSize = False
 
@@ -506,14 +504,14 @@ Partial Friend Class frmCalcCondition
                 ' If the selection list is empty, the order is applied and saved. If only the rank
                 ' list is empty, this form is just re-enabled. If both lists hold items, applying
                 ' mid-change is refused.
-                If frmCalcCondition2.Lst選択土質名.Items.Count = 0 Then
+                If f.Lst選択土質名.Items.Count = 0 Then
                     Me.Enabled = True
                     loKeisanRyuyoJyun1Chenge()
                     loKeisanDisp()
                     loKeisanListSave()
-                ElseIf frmCalcCondition2.Lst順位決定.Items.Count = 0 Then
+                ElseIf f.Lst順位決定.Items.Count = 0 Then
                     Me.Enabled = True
-                ElseIf frmCalcCondition2.Lst選択土質名.Items.Count <> 0 And frmCalcCondition2.Lst順位決定.Items.Count <> 0 Then
+                ElseIf f.Lst選択土質名.Items.Count <> 0 And f.Lst順位決定.Items.Count <> 0 Then
                     MsgBox("優先順位の変更の途中での適用はできません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, My.Application.Info.Title)
                 End If
             End If
