@@ -213,6 +213,8 @@ Partial Friend Class frmCalcCondition
 
         wkFrm.Lst選択土質名.Items.Clear()
         wkFrm.Lst順位決定.Items.Clear()
+        wkFrm.Lst選択土質_ID.Items.Clear()
+        wkFrm.Lst順位決定_ID.Items.Clear()
 
         cnDAO = New OleDbConnection(sdmCommon2.makeConnDBStr("Tmp.ewj", GPath))
         cnDAO.Open()
@@ -477,6 +479,7 @@ Partial Friend Class frmCalcCondition
         Dim stSQL As String
 
         cnDAO.Open()
+        Try
 
         cmDAO = cnDAO.CreateCommand()
         ' The statement is built by plain concatenation. Callers pass only numbers, Boolean text
@@ -485,8 +488,10 @@ Partial Friend Class frmCalcCondition
         cmDAO.CommandText = stSQL
         cmDAO.ExecuteNonQuery()
 
+        Finally
         cnDAO.Close()
         cnDAO.Dispose()
+        End Try
     End Sub
 
     '-------------------------------------------------------------------------------
