@@ -242,7 +242,7 @@ Friend Class frmCalcScope1
             End If
 
 
-            If dtRow.Item("bytKeisankukan") = 1 Then
+            If Not IsDBNull(dtRow.Item("bytKeisankukan")) AndAlso dtRow.Item("bytKeisankukan") = 1 Then
 
                 ' Setting Text on a DropDownList selects the item with that display name. This
                 ' raises SelectedIndexChanged, which refreshes the section length.
