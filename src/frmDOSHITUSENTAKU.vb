@@ -1276,6 +1276,9 @@ Friend Class frmDOSHITUSENTAKU
 
             '続行
 
+        Finally
+            Ocn.Close()
+            Ocn.Dispose()
         End Try
 
     End Sub
@@ -1754,10 +1757,10 @@ Friend Class frmDOSHITUSENTAKU
 
             cn_rdr.Close()
 
-            cn.Close()      'マスター工種用DBの終了
-            cn.Dispose()
-
         End If
+
+        cn.Close()      'マスター工種用DBの終了
+        cn.Dispose()
 
     End Sub
 
@@ -1797,6 +1800,9 @@ Friend Class frmDOSHITUSENTAKU
             'エラーメッセージを出力する
             MsgBox("データ更新に失敗しました。", vbCritical + vbOKOnly, My.Application.Info.Title)
 
+        Finally
+            cn.Close()
+            cn.Dispose()
         End Try
 
     End Sub
@@ -2110,6 +2116,9 @@ Friend Class frmDOSHITUSENTAKU
                 TDBGrid_岩.Item(Row, "土質番号") = ""
             End If
 
+            cn_rdr.Close()
+            cn.Close()
+            cn.Dispose()
             Exit Sub
 
         End If
@@ -2117,6 +2126,8 @@ Friend Class frmDOSHITUSENTAKU
         ' After the reader closes, loGetJyunban rebinds the grid from a snapshot so the new row
         ' gets its 順番.
         cn_rdr.Close()          'DBの終了
+        cn.Close()
+        cn.Dispose()
 
         '順番の更新を行う。
         Call loGetJyunban()
