@@ -464,7 +464,7 @@ Public Class frmDOSHITUSENTAKU2
         Dim wkId As Integer
 
         wkId = frmDOSHITUSENTAKU.TDBGrid_岩.Row
-        For ii = 0 To 3
+        For ii = 0 To 2
             If Not IsDBNull(frmDOSHITUSENTAKU.TDBGrid_岩.Item(ii, "土質番号")) Then
                 If frmDOSHITUSENTAKU.TDBGrid_岩.Item(ii, "土質番号") = strWkDoshituID Then
                     MsgBox("この土質は、既に選択しています。", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
@@ -670,7 +670,7 @@ Public Class frmDOSHITUSENTAKU2
 
         For loRow = 0 To loRoeCount_Hut
 
-            For IntI = 0 To 3
+            For IntI = 0 To 2
 
                 If Not IsDBNull(frmDOSHITUSENTAKU.TDBGrid_岩.Item(IntI, "土質番号")) _
                     AndAlso TDBGrid_岩2.Columns("土質番号").CellText(e.Row).ToString = frmDOSHITUSENTAKU.TDBGrid_岩.Item(IntI, "土質番号") Then
