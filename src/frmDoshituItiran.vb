@@ -25,7 +25,7 @@ Friend Class frmDoshituItiran
     Private Sub frmDoshituItiran_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim cnSQL As New OleDb.OleDbConnection
         Dim cmSQL As New OleDb.OleDbCommand
-        Dim prSQL As OleDb.OleDbDataReader
+        Dim prSQL As OleDb.OleDbDataReader = Nothing
         Dim txtSQL, txtSQL2 As String
         Dim i As Integer = 0
 
@@ -36,6 +36,7 @@ Friend Class frmDoshituItiran
 
         ''データベース接続
         cnSQL = New OleDb.OleDbConnection(makeConnDBStr(DBSysVer, GPath))
+        Try
         cnSQL.Open()
 
         '土質情報(mst_Doshitu)をスナップショットとしてオープン
@@ -99,10 +100,12 @@ Friend Class frmDoshituItiran
                 i = i + 1
 
             End While
-            prSQL.Close()
         End If
-        cnSQL.Close()
-        cnSQL.Dispose()
+        prSQL.Close()
+        Finally
+            cnSQL.Close()
+            cnSQL.Dispose()
+        End Try
         TDBGrid1.ResumeBinding()
         TDBGrid2.ResumeBinding()
         'コラムヘッダーでのソート禁止
