@@ -810,7 +810,7 @@ Friend Class frmHenshin
                                         End If
                                         ' Precision code 2 gives two decimals and any other code
                                         ' gives one, matching the check on entry.
-                                        If CaptArray(2, i) = 2 Then
+                                        If Val(CaptArray(2, i)) = 2 Then
                                             DataArray(i + 4, xc) = Format$(Val(ValitS), "#0.00")
                                         Else
                                             DataArray(i + 4, xc) = Format$(Val(ValitS), "#0.0")
@@ -961,7 +961,7 @@ Friend Class frmHenshin
                         ' Precision code 2 in caption row 2 keeps two decimals and any other code
                         ' keeps one, so 3 becomes "3.00" or "3.0". The formatted text is also
                         ' written to DataArray, which is what the save reads.
-                        If CaptArray(2, e.ColIndex - 4) = 2 Then
+                        If Val(CaptArray(2, e.ColIndex - 4)) = 2 Then
                             TDBGrid0.Columns(e.ColIndex).Text = Format$(Val(TDBGrid0.Columns(e.ColIndex).Text), "#0.00")
                             DataArray(e.ColIndex, TDBGrid0.Row) = TDBGrid0.Columns(e.ColIndex).Text '2014.3.12
                         Else
