@@ -60,6 +60,9 @@ Friend Class frmJititaiItiran
 
         wkDT = objConnect.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
 
+        objConnect.Close()
+        objConnect.Dispose()
+
         For intcnt = 0 To wkDT.Rows.Count - 1
 
             If wkDT.Rows(intcnt)("TABLE_NAME") = "mst_City_Tmp" Then
@@ -515,10 +518,10 @@ Friend Class frmJititaiItiran
                     objCommand.Parameters.Clear()
                     objCommand.Parameters.AddWithValue("?", CType(loDT.Rows(i)("bytCityKubun"), Byte))
                     objCommand.Parameters.AddWithValue("?", CType(loDT.Rows(i)("intCityID"), Integer))
-                    objCommand.Parameters.AddWithValue("?", CType(loDT.Rows(i)("strCityName"), String))
-                    objCommand.Parameters.AddWithValue("?", CType(loDT.Rows(i)("strTel"), String))
-                    objCommand.Parameters.AddWithValue("?", CType(loDT.Rows(i)("strYubin"), String))
-                    objCommand.Parameters.AddWithValue("?", CType(loDT.Rows(i)("strAddr"), String))
+                    objCommand.Parameters.AddWithValue("?", loDT.Rows(i)("strCityName").ToString)
+                    objCommand.Parameters.AddWithValue("?", loDT.Rows(i)("strTel").ToString)
+                    objCommand.Parameters.AddWithValue("?", loDT.Rows(i)("strYubin").ToString)
+                    objCommand.Parameters.AddWithValue("?", loDT.Rows(i)("strAddr").ToString)
                     If IsDBNull(loDT.Rows(i)("dtmSelected")) = False Then
                         ' The date parameter is given the Date type explicitly instead of being
                         ' inferred from the value.
