@@ -73,6 +73,7 @@ Partial Public Class frmJyudanRyuyou
         Using r1 = OpenRecordset(SQL, MyDB)
             If r1.Rows.Count > 0 Then
                 r = r1.Rows(0)
+                If IsDBNull(r.Item("MaxDo")) Then Return False
                 MaxDo = r.Item("MaxDo")
                 minDo = r.Item("minDo")
                 MaxKyo = r.Item("MaxKyo")
