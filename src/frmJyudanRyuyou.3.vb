@@ -97,6 +97,17 @@ Partial Public Class frmJyudanRyuyou
 
 		Dim strSQL As String
 
+		If LblPoints IsNot Nothing Then
+			For Each lbl As Label In LblPoints
+				If lbl IsNot Nothing Then
+					Dim fntOld As Font = lbl.Font
+					RemoveHandler lbl.Click, AddressOf LblPoints_Click
+					ToolTip1.SetToolTip(lbl, Nothing)
+					lbl.Dispose()
+					fntOld.Dispose()
+				End If
+			Next
+		End If
 		' One slot more than the row count, so any row index i fits.
 		ReDim LblPoints(rsJyudan.Rows.Count)
 		Dim i As Integer
