@@ -155,6 +155,10 @@ Partial Public Class frmJyudanRyuyou
             Next intbook1
         End If
 
+        If lngPrev = -1 Then
+            Exit Function
+        End If
+
 
         lngX1 = rsWork.Item("lngZhyouX")
         lngY1 = rsWork.Item("lngZhyouY")
@@ -450,7 +454,9 @@ Partial Public Class frmJyudanRyuyou
                     ExtPoint.X = (ExtPoint.X + PlusX) * ScaleFactorX
                     ' The link is drawn horizontally at the current point's height.
                     ExtPoint.Y = StartPoint.Y
-                    objGraphicsimg.DrawLine(New Pen(Color.Black), StartPoint, ExtPoint)
+                    Using linePen As New Pen(Color.Black)
+                        objGraphicsimg.DrawLine(linePen, StartPoint, ExtPoint)
+                    End Using
 
 
                     ' Repaints so the drawn link is visible while the warning and the dialog are
