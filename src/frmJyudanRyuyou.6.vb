@@ -184,7 +184,9 @@ Partial Public Class frmJyudanRyuyou
         ' p2 takes p1's Y, so the preview link is drawn horizontal.
         p2.Y = p1.Y
 
-        g.DrawLine(New Pen(Color.Black), p1, p2)
+        Using pen As New Pen(Color.Black)
+            g.DrawLine(pen, p1, p2)
+        End Using
         Me.Refresh()
 
         If Chk_Line(x1, drCopy("lngZhyouX")) = False Then
@@ -344,6 +346,7 @@ Partial Public Class frmJyudanRyuyou
             End Using
             Set_RyuyoJyokyo = True
         Catch ex As Exception
+            MsgBox("予期せぬエラーです。" & vbCrLf & "エラーコード：" & Str(Err.Number) & vbCrLf & Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.ApplicationModal + MsgBoxStyle.OKOnly, "エラー")
         End Try
     End Function
     Private Sub Change_BDDT()
