@@ -612,7 +612,7 @@ Friend Class frmKOSYUSENTAKU
 			If TDBGrid工種名選択.AllowAddNew = False And TDBGrid工種名選択.Item(0, 0).ToString = "" Then          '  最終行で削除ボタンを押した場合
 				chk行移動.Enabled = True
 				chk精度変更.Enabled = True
-				chk単位変更.Checked = True
+				chk単位変更.Checked = False
 				TDBGrid工種名選択.Focus()                               '   フォーカスのセット処理
 				Exit Sub
 			ElseIf chk単位変更.Checked = True Then
