@@ -159,8 +159,8 @@ Friend Class frmKiridoMorido
                 End If
                 J = J + 1
             End While
-            loReader.Close()
         End If
+        loReader.Close()
 
 
         'SQL文
@@ -219,7 +219,7 @@ Friend Class frmKiridoMorido
         '一旦盛土を先に読み込む（途中で読まなくてもいいように）
         lsSQL = "SELECT dat_Danmenseki.* From dat_Danmenseki " & _
                 "Where (((dat_Danmenseki.bytSekkeijyotai) = " & planMode & ") And ((dat_Danmenseki.intKosyuID) = 30)) Or " & _
-                "(((dat_Danmenseki.intKosyuID) = 31)) " & _
+                "(((dat_Danmenseki.bytSekkeijyotai) = " & planMode & ") And ((dat_Danmenseki.intKosyuID) = 31)) " & _
                 "ORDER BY dat_Danmenseki.lngJyunban, dat_Danmenseki.strDanmenseki;"
         loCommand.CommandText = lsSQL
         loReader = loCommand.ExecuteReader(CommandBehavior.SingleResult)
@@ -710,6 +710,7 @@ Friend Class frmKiridoMorido
                 If IsDBNull(TDBGrid_切土.Item(icount, i)) = True Then
                 ElseIf TDBGrid_切土.Item(icount, i) = "" Then
                 ElseIf TDBGrid_切土.Item(icount, i) <> 0 Then
+                    lsMaeData = ""
                     For j = 0 To loDT_Kiri.Rows.Count - 1
                         ' The previous-design value is found by position: grid row icount is
                         ' matched to lngJyunban icount + 1 and to the soil of this column.
@@ -777,6 +778,7 @@ Friend Class frmKiridoMorido
 
         For icount = 0 To Me.TDBGrid_盛土.RowCount - 1 '測点の数だけ行われる
 
+            lsMaeMorido = ""
             For j = 0 To loDT_Mori.Rows.Count - 1
                 If ((icount + 1) = loDT_Mori.Rows(j)("lngJyunban")) Then
                     If IsDBNull(loDT_Mori.Rows(j)("strMaeTotal")) = True Then Exit For '盛土発生数量
@@ -899,7 +901,7 @@ Friend Class frmKiridoMorido
         loCommand = loConnect.CreateCommand()
 
         lsSQL = "SELECT dat_Danmenseki.* From dat_Danmenseki " & _
-                "WHERE (((dat_Danmenseki.bytSekkeijyotai)=" & planMode & ") AND ((dat_Danmenseki.intKosyuID)=30)) OR (((dat_Danmenseki.intKosyuID)=31));"
+                "WHERE (((dat_Danmenseki.bytSekkeijyotai)=" & planMode & ") AND ((dat_Danmenseki.intKosyuID)=30)) OR (((dat_Danmenseki.bytSekkeijyotai)=" & planMode & ") AND ((dat_Danmenseki.intKosyuID)=31));"
         loCommand.CommandText = lsSQL
         loReader = loCommand.ExecuteReader(CommandBehavior.SingleResult)
 
@@ -1080,7 +1082,7 @@ Friend Class frmKiridoMorido
                         End If
                     End If
 
-                    If Check_IsNumeric(TDBGrid_切土.Columns(dbgAp).Text) = False Then
+                    If Check_IsNumeric(TDBGrid_切土.Columns(dbgAp).Text) = False OrElse Not IsNumeric(TDBGrid_切土.Columns(dbgAp).Text) Then
                         MsgBox("入力データに誤りがあります。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                         TDBGrid_切土.Columns(dbgAp).Text = ""
                         e.Cancel = True
@@ -1198,7 +1200,7 @@ Friend Class frmKiridoMorido
                     End If
 
                     '入力データの文字チェック
-                    If Check_IsNumeric(TDBGrid_盛土.Columns(dbgAp).Text) = False Then
+                    If Check_IsNumeric(TDBGrid_盛土.Columns(dbgAp).Text) = False OrElse Not IsNumeric(TDBGrid_盛土.Columns(dbgAp).Text) Then
                         MsgBox("入力データに誤りがあります。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                         TDBGrid_盛土.Columns(dbgAp).Text = ""
                         e.Cancel = True
