@@ -105,15 +105,21 @@ Friend Class frmMascurbPrn
     End Sub
 
     ''' <summary>
-    ''' This runs only on the first activation. It recomputes the scale from the selected range,
-    ''' which replaces txtYoko and clears txtPage.
+    ''' This runs only on the first activation. With no saved scale it recomputes the scale from
+    ''' the selected range; a saved scale and page are kept.
     ''' </summary>
     Private Sub frmMascurbPrn_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
         If Me.runOnce = False Then
             'マスカーブ印刷設定値があればそれで
             Me.runOnce = True
             If Check_CalcScope() = True Then
-                ChangeRituX2()
+                If String.IsNullOrEmpty(Me.txtYoko.Text) Then
+                    ChangeRituX2()
+                Else
+                    Dim strPage As String = Me.txtPage.Text
+                    PageCount()
+                    Me.txtPage.Text = strPage
+                End If
             End If
         End If
     End Sub
@@ -168,8 +174,7 @@ Friend Class frmMascurbPrn
             objCom.Connection = objConn
             objConn.Open()
             objDr = objCom.ExecuteReader()
-            If objDr.HasRows = True Then
-                objDr.Read()
+            If objDr.Read() = True AndAlso IsDBNull(objDr.Item("MAXsngRuikakyori")) = False Then
 
                 Me.txt_L_zentai.Text = CType(objDr.Item("MAXsngRuikakyori"), Single).ToString("#0.00")
                 Me.txt_L_PSaidai.Text = CType(objDr.Item("MAXsngRuikaDoryo"), Single).ToString("#0.0 ")
@@ -426,7 +431,7 @@ Friend Class frmMascurbPrn
 		Dim intpage As Object
 		
 		
-		If Not String.IsNullOrEmpty(Me.txtYoko.Text) Then
+		If Not String.IsNullOrEmpty(Me.txtYoko.Text) AndAlso Val(Me.txtYoko.Text) <> 0 Then
 			'空白にしないとラベルの設定から再表示するため
 			
 			intpage = Int(Val(Me.txt_L_sansho.Text) / Val(Me.txtYoko.Text))
@@ -444,7 +449,7 @@ Friend Class frmMascurbPrn
 				
 			End If
 		Else
-			' An empty scale falls back to the reference value, which always fits on one page.
+			' An empty or zero scale falls back to the reference value, which always fits on one page.
 			Me.txtYoko.Text = Me.txt_L_sansho.Text
 			Me.txt_L_Page.Text = "1"
 		End If
