@@ -277,6 +277,10 @@ Friend Class frmOpenFile
                                     End If
                                     n = n - 1
                                 Loop
+                                If n < 0 Then
+                                    MessageBox.Show("この設計書種別は作成できません。", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                                    GoTo LOAD_EXIT_CHECK
+                                End If
                             End If
 
                             ' -1 means the user cancelled the save prompt or saving failed, and
@@ -532,7 +536,7 @@ LOAD_EXIT_CHECK:
                         .Columns.Add("変１", GetType(String))
                         .Columns.Add("変２", GetType(String))
                         .Columns.Add("清算", GetType(String))
-                        .Columns.Add("更新日", GetType(String))
+                        .Columns.Add("更新日", GetType(Date))
                         For Each fileName As String In Files
                             dr = .NewRow
                             With New System.IO.FileInfo(fileName)
@@ -540,7 +544,7 @@ LOAD_EXIT_CHECK:
                                 .Refresh()
                                 nFile = System.IO.Path.GetFileName(fileName)
                                 dr("ファイル名") = nFile
-                                ' LastWriteTime is stored as text in a string column; the grid
+                                ' LastWriteTime is stored as a date in a date column; the grid
                                 ' hides it further below.
                                 dr("更新日") = .LastWriteTime
 
@@ -609,7 +613,7 @@ LOAD_EXIT_CHECK:
 
                         '更新日でソーティング・・・
                         Using dvFiles As DataView = New DataView(dtFiles)
-                            ' Descending sort on the 更新日 text; the grid rows follow this order.
+                            ' Descending sort on the 更新日 date; the grid rows follow this order.
                             dvFiles.Sort = "更新日 DESC"
                             Dim nCnt As Integer = 0
                             For Each item As System.Data.DataRowView In dvFiles
@@ -1580,7 +1584,7 @@ LOAD_EXIT_CHECK:
                 Next
             End Using
         Finally
-            cmdSysData09.Dispose()  'コマンドの解放
+            If Not cmdSysData09 Is Nothing Then cmdSysData09.Dispose()  'コマンドの解放
         End Try
 
     End Sub
