@@ -439,6 +439,7 @@ Friend Class frmRosenItiran
             'データの更新
             ''''''''''''''''''''''''''''''''''''''''''
             cnC = New OleDbConnection(makeConnDBStr(DBSysVer, GPath))
+            Try
             cnC.Open()
             cmC = cnC.CreateCommand()
 
@@ -521,9 +522,14 @@ Friend Class frmRosenItiran
                 End If
 
             Next
-            ' loRowInsert opens its own connection, so this one is finished here.
-            cmC.Dispose()
-            cnC.Dispose()
+            Catch
+                Cursor.Current = Cursors.Default
+                Throw
+            Finally
+                ' loRowInsert opens its own connection, so this one is finished here.
+                cmC.Dispose()
+                cnC.Dispose()
+            End Try
 
             ''''''''''''''''''''''''''''''''''
             'テンポラリーからレコードコピー
