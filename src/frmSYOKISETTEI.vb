@@ -555,7 +555,8 @@ Friend Class frmSYOKISETTEI
 
             wkTransaction.Commit()
         Catch ex As Exception
-            wkTransaction.Rollback()
+            If wkTransaction IsNot Nothing Then wkTransaction.Rollback()
+            wkConn.Dispose()
             loUpdate = False
             Exit Function
         End Try
@@ -685,9 +686,9 @@ Friend Class frmSYOKISETTEI
                             'まず道路作成テーブルをインサートモードでオープン
                             Call loSokutenUpdate(planMode, wkCounter, "No." & Trim(Str(wkStart)), wk単距離(0), wkUpdateFlg)
                             ' A failed insert stops the ascending road loop at once, and Exit
-                            ' Function returns False.
+                            ' For leaves with wkUpdateFlg False.
                             If wkUpdateFlg = False Then
-                                Exit Function
+                                Exit For
                             End If
                             wkStart += 1
                         Next
@@ -710,6 +711,7 @@ Friend Class frmSYOKISETTEI
                             End If
                             'まず道路作成テーブルをインサートモードでオープン
                             Call loSokutenUpdate(planMode, wkCounter, "No." & Trim(Str(wkStart)), wk単距離(0), wkUpdateFlg)
+                            If wkUpdateFlg = False Then Exit For
                             wkStart -= 1
                         Next
                     End If
@@ -752,6 +754,7 @@ Friend Class frmSYOKISETTEI
                             ' of standard-distance multiples.
                             Dim m As Short = CType(wkStart_B Mod wkKyori, Short)
                             Dim n As Short = CType(wkEnd_B Mod wkKyori, Short)
+                            Dim wkOrg_B As Integer = wkStart_B
 
                             wkCounter = 1
                             ' Ascending walk. Example with 25 m spacing, start 2360 and end 2410
@@ -802,10 +805,9 @@ Friend Class frmSYOKISETTEI
                                                 Exit Do
                                             End If
                                         Case 2
-                                            ' At or past the end, the end record carries the
-                                            ' remainder measured back to the last grid point: n =
-                                            ' 10 on a 25 m grid gives 010.00, and n = -10 gives
-                                            ' 015.00.
+                                            ' At or past the end, the previous record is the start,
+                                            ' so the end record carries its distance from the
+                                            ' start: 2360 to 2370 gives 010.00.
                                             If wkStart_B >= wkEnd_B Then
                                                 If wkEnd_B < 0 Then
                                                     wk測点名 = Format(wkEnd_B \ 1000, "-00") & "K " & Format(CType(Math.Abs(wkEnd_B) Mod 1000, Integer), "000") & ".00"
@@ -815,13 +817,7 @@ Friend Class frmSYOKISETTEI
                                                 Else
                                                     wk測点名 = Format(wkEnd_B \ 1000, "000") & "K " & Format(CType(Math.Abs(wkEnd_B) Mod 1000, Integer), "000") & ".00"
                                                 End If
-                                                If n < 0 Then
-                                                    wk単距離(0) = Format(CType(wkKyori - Math.Abs(n), Short), "000") & ".00"
-                                                ElseIf n > 0 Then
-                                                    wk単距離(0) = Format(CType(n, Short), "000") & ".00"
-                                                Else
-                                                    wk単距離(0) = Format(CType(wkKyori, Short), "000") & ".00"
-                                                End If
+                                                wk単距離(0) = Format(CType(wkEnd_B - wkOrg_B, Short), "000") & ".00"
                                                 Call loSokutenUpdate(planMode, wkCounter, wk測点名, wk単距離(0), wkUpdateFlg)
                                                 Exit Do
 
@@ -882,6 +878,7 @@ Friend Class frmSYOKISETTEI
                                     ' Do before reaching it. wkCounter becomes lngJyunban,
                                     ' starting at 1.
                                     Call loSokutenUpdate(planMode, wkCounter, wk測点名, wk単距離(0), wkUpdateFlg)
+                                    If wkUpdateFlg = False Then Exit Do
                                     wkCounter += 1
                                     wkStart_B += CType(wkKyori, Short)
                                 Loop
@@ -937,16 +934,10 @@ Friend Class frmSYOKISETTEI
                                                 Else
                                                     wk測点名 = Format(wkEnd_B \ 1000, "000") & "K " & Format(CType(Math.Abs(wkEnd_B) Mod 1000, Integer), "000") & ".00"
                                                 End If
-                                                ' The descending end record measures from the last
-                                                ' grid point above the end: 25 - 10 = 015.00 for n =
-                                                ' 10, or Abs(n) for a negative n.
-                                                If n < 0 Then
-                                                    wk単距離(0) = Format(CType(Math.Abs(n), Short), "000") & ".00"
-                                                ElseIf n > 0 Then
-                                                    wk単距離(0) = Format(CType(wkKyori - n, Short), "000") & ".00"
-                                                Else
-                                                    wk単距離(0) = Format(CType(wkKyori, Short), "000") & ".00"
-                                                End If
+                                                ' In this second pass the previous record is the
+                                                ' start, so the end record carries its distance from
+                                                ' the start.
+                                                wk単距離(0) = Format(CType(wkOrg_B - wkEnd_B, Short), "000") & ".00"
                                                 Call loSokutenUpdate(planMode, wkCounter, wk測点名, wk単距離(0), wkUpdateFlg)
                                                 Exit Do
                                             Else
@@ -1002,6 +993,7 @@ Friend Class frmSYOKISETTEI
                                             End If
                                     End Select
                                     Call loSokutenUpdate(planMode, wkCounter, wk測点名, wk単距離(0), wkUpdateFlg)
+                                    If wkUpdateFlg = False Then Exit Do
                                     wkCounter += 1
                                     wkStart_B -= CType(wkKyori, Short)
                                 Loop
@@ -1033,6 +1025,7 @@ Friend Class frmSYOKISETTEI
                                     'でかい方向けの採番は
                                     'まず道路作成テーブルをインサートモードでオープン
                                     Call loSokutenUpdate(planMode, wkCounter, "No." & Trim(Str(wkStart)), wk単距離(0), wkUpdateFlg)
+                                    If wkUpdateFlg = False Then Exit For
                                     wkStart += 1
                                 Next
                             Else
@@ -1056,6 +1049,7 @@ Friend Class frmSYOKISETTEI
                                     'でかい方向けの採番は
                                     'まず道路作成テーブルをインサートモードでオープン
                                     Call loSokutenUpdate(planMode, wkCounter, wkStr, wk単距離(0), wkUpdateFlg)
+                                    If wkUpdateFlg = False Then Exit For
                                     wkStart -= 1
                                 Next
                             End If
@@ -1120,6 +1114,7 @@ Friend Class frmSYOKISETTEI
 
             wkTransaction.Commit()
         Catch ex As Exception
+            wkConn.Dispose()
             wkUpdateFlg = False
             Exit Sub
         End Try
