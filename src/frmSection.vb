@@ -650,6 +650,8 @@ Friend Class frmSection
             Loop
           End If
         Else
+          SokuTenCount = 0
+          ReDim NameArray(0, 0)
           ReDim strDoshitu(0)
         End If
       End Using
@@ -1150,7 +1152,7 @@ Friend Class frmSection
                   If currentJyunban <> "" Then
                     ' A zero area leaves the cell empty, and empty cells are not written on save.
                     If Val(currentJyunban) <> 0 Then
-                      If CaptArray(2, i) = 2 Then '小数点以下の桁数は2
+                      If Val(CaptArray(2, i)) = 2 Then '小数点以下の桁数は2
                         DataArray(i + 4, Column) = Format(Val(currentJyunban), "#0.00")
                       Else
                         DataArray(i + 4, Column) = Format(Val(currentJyunban), "#0.0")
@@ -1698,16 +1700,18 @@ Friend Class frmSection
               VB.MsgBox("入力データが大き過ぎます。", MsgBoxStyle.Information, My.Application.Info.Title)
               TDBGrid0.Focus()
               e.Cancel = True
+              Exit Sub
 
             ElseIf Val(.Columns(e.ColIndex).Text) <= -1000000 Then
 
               VB.MsgBox("入力データが小さ過ぎます。", MsgBoxStyle.Information, My.Application.Info.Title)
               TDBGrid0.Focus()
               e.Cancel = True
+              Exit Sub
 
             Else
               ' CaptArray row 2 "2" means two decimals; anything else means one.
-              If CaptArray(2, CInt(e.ColIndex - 4)) = 2 Then '小数点以下の桁数は2
+              If Val(CaptArray(2, CInt(e.ColIndex - 4))) = 2 Then '小数点以下の桁数は2
                 .Columns(e.ColIndex).Text = Format(Val(.Columns(e.ColIndex).Text), "#0.00")
                 DataArray(e.ColIndex, TDBGrid0.Bookmark) = .Columns(e.ColIndex).Text
               Else
@@ -2739,7 +2743,7 @@ Friend Class frmSection
             pNo = DataArray.GetUpperBound(1)
             pBack = StrConv(TDBGrid0.Columns(1).Text, VbStrConv.Narrow)
             If VB.Left(pBack, 1) = "+" Or VB.Left(pBack, 1) = "-" Then
-              If Val(DataArray(pNo, 1)) > Val(pBack) Then
+              If Val(DataArray(1, pNo)) > Val(pBack) Then
 
                 VB.MsgBox("入力データに誤りがあります。", MsgBoxStyle.Information, My.Application.Info.Title)
                 e.Cancel = True
@@ -2987,7 +2991,7 @@ Friend Class frmSection
               Exit Sub
             Else
 
-              If CaptArray(2, CInt(e.ColIndex - 4)) = 2 Then '小数点以下の桁数は2
+              If Val(CaptArray(2, CInt(e.ColIndex - 4))) = 2 Then '小数点以下の桁数は2
                 TDBGrid0.Columns(e.ColIndex).Text = Format(Val(TDBGrid0.Columns(e.ColIndex).Text), "#0.00")
                 DataArray(e.ColIndex, TDBGrid0.Bookmark) = TDBGrid0.Columns(e.ColIndex).Text
               Else
