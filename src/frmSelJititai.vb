@@ -194,6 +194,9 @@ Friend Class frmSelJititai
                     MsgBox("更新に失敗しました。", MsgBoxStyle.Critical, My.Application.Info.Title)
                     ' On failure the dialog stays open and lo工事箇所 is left unchanged.
                     Exit Sub
+                Finally
+                    Cn.Close()
+                    Cn.Dispose()
                 End Try
 
                 Dim sFrm As New frmSYOKISETTEI
