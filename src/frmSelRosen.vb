@@ -193,6 +193,9 @@ Friend Class frmSelRosen
                     ' are set.
                     MsgBox("更新に失敗しました。", MsgBoxStyle.Critical, My.Application.Info.Title)
                     Exit Sub
+                Finally
+                    loConn.Close()
+                    loConn.Dispose()
                 End Try
 
                 '路線名・路線番号が取得できたのであればフォームを閉じる
