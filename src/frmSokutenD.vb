@@ -847,7 +847,7 @@ Friend Class frmSokutenD
 
                 Dim loRet As Object
                 loRet = Check_IsNumeric(TDBGrid1.Columns(loGridCol).Text)
-                If loRet = False Then
+                If loRet = False OrElse Not IsNumeric(TDBGrid1.Columns(loGridCol).Text) Then
                     MsgBox("入力データに誤りがあります。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     TDBGrid1.Columns(loGridCol).Text = ""
                     e.Cancel = True
@@ -883,7 +883,7 @@ Friend Class frmSokutenD
 
                             ' When 精度 is 2, two decimals are kept, and otherwise one. For example,
                             ' 5 becomes 5.00 or 5.0.
-                            If TDBGrid1(loGridRow, "精度") = 2 Then
+                            If Val(TDBGrid1(loGridRow, "精度").ToString) = 2 Then
                                 TDBGrid1.Columns(loGridCol).Text = Format(CDec(TDBGrid1.Columns(loGridCol).Text), "#0.00")
                             Else
                                 TDBGrid1.Columns(loGridCol).Text = Format(CDec(TDBGrid1.Columns(loGridCol).Text), "#0.0")
@@ -924,7 +924,7 @@ Friend Class frmSokutenD
                             loSeidi = CSng(CDec(TDBGrid1(loGridRow, "曲線半径")) / 20)
                             loHenshin = CSng(Math.Abs(CDec(TDBGrid1.Columns(loGridCol).Text)))
                             If loSeidi <= loHenshin Then
-                                If CDbl(TDBGrid1(loGridRow, "曲線半径")) = 2 Then
+                                If Val(TDBGrid1(loGridRow, "精度").ToString) = 2 Then
                                     TDBGrid1.Columns(loGridCol).Text = Format(CDec(TDBGrid1.Columns(loGridCol).Text), "#0.00")
                                 Else
                                     TDBGrid1.Columns(loGridCol).Text = Format(CDec(TDBGrid1.Columns(loGridCol).Text), "#0.0")
