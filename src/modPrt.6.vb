@@ -59,6 +59,7 @@ Partial Module ModPrt
         KeyTitle = get_Rname("", "")
 
         dbsRyuyou = OpenDatabase("tmp.ewj", GPath)
+        Try
 
         Doc.DocumentInfo.Title = "マスカーブ"
         With Doc.PageLayout
@@ -98,6 +99,7 @@ Partial Module ModPrt
             Else
                 IntPage = reader.Item("intPage")
             End If
+            reader.Close()
 
         End Using
 
@@ -136,6 +138,7 @@ Partial Module ModPrt
                 ' Both values are rounded to one decimal.
                 sngDoryoMin = Format(-reader.Item("MINsngRuikaDoryo"), "0.0")
             End If
+            reader.Close()
         End Using
 
         ' With no volume range there is nothing to scale, and the UPDATE would divide by zero.
@@ -222,7 +225,7 @@ Partial Module ModPrt
         If IntPage > 1 Then
             For PageCount As Integer = 0 To WRecRyuyou.Rows.Count - 1
                 With WRecRyuyou.Rows(PageCount)
-                    If .Item("sngruikakyori") > CountStart * (IntPage - 1) / 100 Then
+                    If .Item("sngruikakyori") > WRecRyuyou.Rows(0).Item("sngruikakyori") + CountStart * (IntPage - 1) / 100 Then
                         StartPoint = PageCount - 1
                         Exit For
                     End If
@@ -362,6 +365,10 @@ IIf(Row.Item("bytRyuyoHou") = 1, Color.Blue, Color.Red))
         Doc.Generate()
 
         Return Doc
+
+        Finally
+            dbsRyuyou.Close()
+        End Try
 
     End Function
 
