@@ -21,6 +21,7 @@ Partial Module ModPrt
 		Dim tmpMoridoJouken1(7) As Boolean
 
         adoCN = sdmCommon.OpenDatabase("Tmp.ewj", sdmCommon.GPath)
+        Try
         dtrs = sdmCommon.OpenRecordset("SELECT dat_Doshitu.* From dat_Doshitu Where (((dat_Doshitu.bytSekkeijyotai) = " & CInt(planMode) & ")) ORDER BY dat_Doshitu.bytDkbn , dat_Doshitu.bytDoshituJyun;", adoCN)
 
 		cnt = 0
@@ -43,8 +44,10 @@ Partial Module ModPrt
 		tmpCnt = dtrs.Rows.Count
 		dtrs = Nothing
 
-		adoCN.Close()
-		adoCN = Nothing
+		Finally
+			adoCN.Close()
+			adoCN = Nothing
+		End Try
 
 		'************************************************
 		'   内訳書ドキュメントを取得
