@@ -1174,8 +1174,10 @@ Module sdmCommon
         Catch ex As IOException
             If doOverWrite = False Then
                 MessageBox.Show("同じ名前のファイルが存在するか，アクセス権がありません。", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-                Return -1
+            Else
+                MessageBox.Show("ファイルコピーでエラーが発生しました。", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             End If
+            Return -1
         Catch ex As Exception
             MessageBox.Show("ファイルコピーでエラーが発生しました。", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Return -1
