@@ -53,6 +53,7 @@ Module sdmCommon3
         ' The connection is opened before the length check, so both branches below must close it.
         cmConn = New OleDbConnection(makeConnDBStr("System.ewj", GPath)) 'プロジェクトフォルダのSystem.ewjに接続
         cmConn.Open()
+        Try
         cmCmd = cmConn.CreateCommand()
 
         ' Stays "" when the trimmed input is not six characters, when no mst_Nengou row has this
@@ -74,6 +75,7 @@ Module sdmCommon3
 
             cmCmd.CommandText = wkSQL
             cmDR = cmCmd.ExecuteReader(CommandBehavior.SingleResult)
+            Try
             If cmDR.HasRows = True Then
                 ' Only the first matching row is read.
                 cmDR.Read()
@@ -106,7 +108,9 @@ Module sdmCommon3
                         wkHizuke = ""
                 End Select
             End If
+            Finally
             cmDR.Close()
+            End Try
             cmConn.Close()
             cmConn.Dispose()
 
@@ -115,6 +119,9 @@ Module sdmCommon3
             cmConn.Close()
             cmConn.Dispose()
         End If
+        Finally
+            cmConn.Dispose()
+        End Try
     End Function
 
 #End Region
@@ -339,6 +346,8 @@ Module sdmCommon3
                     cmConn.Close()
                     cmConn.Dispose()
                 Catch ex As Exception
+                Finally
+                    cmConn.Dispose()
                 End Try
 
             Case Con_Enum_ComboBox_Identifier.道路種別
