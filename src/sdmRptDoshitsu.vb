@@ -152,7 +152,7 @@ Module sdmRptDoshitsu
 			LineCount = 1
 
 			Do
-				For RecNo = 1 To DoshitsuCount
+				For RecNo = 1 To 18
 
 					If RecNo = 1 Then
 
@@ -221,9 +221,9 @@ Module sdmRptDoshitsu
 				Next
 
 				' The offset added to PageNo grows by 18 on each pass, and passes continue while
-				' LineCount × 18 is below the row count.
+				' the rows already covered, (LineCount - 1) × 18, are below the row count.
 				LineCount = LineCount + 1
-			Loop While ((LineCount * 18) < DoshitsuCount)
+			Loop While (((LineCount - 1) * 18) < DoshitsuCount)
 
 
 			'描画のための準備コード（必ずつけること）
@@ -241,6 +241,9 @@ Module sdmRptDoshitsu
 			Return objMyPrintDocument
 
 		End If
+
+		rsSysConf200.Dispose()
+		cnSysConf200.Close()
 
 	End Function
 	'把握している限り全て
