@@ -209,7 +209,8 @@ Module sdmRptHyoshi
 
             Dim intLen As Integer
             'ファイル名の表示
-            For intLen = 1 To Len(openFile)
+            strFileName = openFile
+            For intLen = Len(openFile) To 1 Step -1
                 If Mid(openFile, intLen, 1) = "." Then          'ファイル名取得
                     strFileName = Left(openFile, intLen - 1)
                     Exit For
@@ -244,7 +245,7 @@ Module sdmRptHyoshi
             ' so that the corners close.
             rObjBody.Children.Add(New C1.C1Preview.RenderLine(New Unit(11700, UnitTypeEnum.Twip), New Unit(0.8, UnitTypeEnum.Mm), New Unit(11700, UnitTypeEnum.Twip), New Unit(15.15, UnitTypeEnum.Mm), LinDef))
 
-            rObjBody.Children.Add(New C1.C1Preview.RenderLine(New Unit(14094, UnitTypeEnum.Twip), New Unit(1, UnitTypeEnum.Mm), New Unit(14094, UnitTypeEnum.Twip), New Unit(15, UnitTypeEnum.Mm), LinDef))
+            rObjBody.Children.Add(New C1.C1Preview.RenderLine(New Unit(14094, UnitTypeEnum.Twip), New Unit(0.8, UnitTypeEnum.Mm), New Unit(14094, UnitTypeEnum.Twip), New Unit(15.15, UnitTypeEnum.Mm), LinDef))
             rObjBody.Children.Add(New C1.C1Preview.RenderLine(New Unit(12834, UnitTypeEnum.Twip), New Unit(0.8, UnitTypeEnum.Mm), New Unit(12834, UnitTypeEnum.Twip), New Unit(15.15, UnitTypeEnum.Mm), LinDef))
 
             ' The document is generated here, before the record set and connection are released,
@@ -263,6 +264,8 @@ Module sdmRptHyoshi
 PrintHeaderPageEnd:
         Exit Function
 PrintHeaderPageError:
+        If Not rs Is Nothing Then rs.Dispose()
+        If Not con Is Nothing Then con.Close()
         If prnCanFlag <> 1 Then
             MsgBox("予期せぬエラーです。" & vbCrLf & "エラーコード：" & Str(Err.Number) & vbCrLf & Err.Description, MsgBoxStyle.Exclamation, "エラー")
         End If
