@@ -8,7 +8,9 @@ Module sdmRptJichitai
         Dim doc As New C1PrintDocument()
         Dim dbAccess As OleDbConnection = sdmCommon.OpenDatabase("SysConf320.ewj", sdmCommon.GPath)
         ' The sort order here is the print order.
-        Dim dbDataSet As DataTable = OpenRecordset("SELECT intCityID, strCityName, strTel, strYubin, strAddr" _
+        Dim dbDataSet As DataTable = Nothing
+        Try
+        dbDataSet = OpenRecordset("SELECT intCityID, strCityName, strTel, strYubin, strAddr" _
                                      & " FROM mst_City ORDER BY bytCityKubun, intCityID;", dbAccess)
         Dim TotalRecordCount As Integer = dbDataSet.Rows.Count
 
@@ -181,6 +183,10 @@ Module sdmRptJichitai
 
         End If
 
+        Finally
+            If dbDataSet IsNot Nothing Then dbDataSet.Dispose()
+            If dbAccess IsNot Nothing Then dbAccess.Close()
+        End Try
 
     End Function
 
