@@ -50,6 +50,7 @@ Module sdmRptJoken
         ' before previewing.
         If rsKeisanJyoken.Rows.Count = 0 Then
             MsgBox("印刷するデータがありません。印刷処理を中止します。", , "エラー")
+            rsKeisanJyoken.Dispose() : db.Close()
             Return Nothing
         End If
 
@@ -235,12 +236,12 @@ Module sdmRptJoken
         rna1a.Children.Add(GetRenderTableJoken(sp(1), "||(3) 工事延長|" & "Ｌ= " & Format(MAXKYORI, "#0.00") & " ｍ", ft3, "0.44cm"))
 
 
-        ' The full range counts every station row. A specified range prints End minus Start, so
-        ' stations 3 to 10 give 7.
+        ' The full range counts every station row. A specified range counts both ends, so
+        ' stations 3 to 10 give 8.
         If dRec("bytKeisankukan") = 0 Then
             tmp = CStr(head)
         Else
-            tmp = dRec("lngEndJyunban") - dRec("lngStartJyunban")
+            tmp = dRec("lngEndJyunban") - dRec("lngStartJyunban") + 1
         End If
         rna1a.Children.Add(GetRenderTableJoken(sp(1), "||(4) 全測点数|" & "( " & tmp & " )測点", ft3, "0.44cm"))
 
@@ -524,6 +525,7 @@ IFX:
         ' Exactly one of the two shortage cases is filled from the row, chosen by blnFusokudo. The
         ' other prints four spaces and a blank comment.
         If dRec("blnFusokudo") <> False Then
+            strBuf = ""
             If IsDBNull(dRec("strFusokudoKyori")) = False Then
                 strBuf = dRec("strFusokudoKyori")
             End If
@@ -544,8 +546,8 @@ IFX:
         rna3.Children.Add(GetRenderTableJoken(sp(0), "|", ft3, "0.4cm"))
 
         If dRec("blnFusokudo") = False Then
-            strBuf = dRec("strFusokudoKyori")
-            strBuf2 = dRec("strFusokudoMemo")
+            strBuf = dRec("strFusokudoKyori").ToString
+            strBuf2 = dRec("strFusokudoMemo").ToString
             If Len(strBuf) < 4 Then
                 strBuf = MkSpc(4 - Len(strBuf)) & strBuf
             End If
