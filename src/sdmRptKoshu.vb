@@ -279,7 +279,7 @@ Module sdmRptKoshu
             '----------------------------------------------------------------------------------
             '1ページ目が終わって２ページになった場合の設定
             '----------------------------------------------------------------------------------
-            If (kosyuMaxRow >= 22) Then
+            If (kosyuMaxRow > 22) Then
 
                 ' The body runs before the condition is tested, so once this branch is entered at
                 ' least one more page is added. With 60 records, page 2 ends at 2×28−6 = 50 < 60,
