@@ -313,6 +313,7 @@ Module sdmRptNyuryoku
         If blnMode = True And intCntKosyu = 0 Then
             MsgBox("印刷するデータがありません。印刷処理を中止します。", MsgBoxStyle.OkOnly, "エラー")
             PrintDataNyuryoku = Nothing
+            Cn.Close()
             Exit Function
         End If
         ' 測点・測長データ取得
@@ -434,7 +435,7 @@ Module sdmRptNyuryoku
         For idx1 = 0 To 13
             If idx1 = 13 Then
                 strHeadMax(3) = strHeadMax(3) & "|<+FRR~" & CStr(909)
-                strHeadMax(4) = strHeadMax(4) & "|<+BRR~" & CStr(909)
+                strHeadMax(4) = strHeadMax(4) & "|<+FBRR~" & CStr(909)
                 strHeadBody1(0) = strHeadBody1(0) & "|>+BRR~" & CStr(909)
                 strHeadBody1(1) = strHeadBody1(1) & "|>+BBRR~" & CStr(909)
             Else
