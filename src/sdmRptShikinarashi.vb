@@ -43,6 +43,7 @@ Module sdmRptShikinarashi
 
         'データオープン
         con = OpenDatabase("Tmp.ewj", GPath)
+        Try
         '下層件名
         rs = OpenRecordset("SELECT * FROM dat_Doshitu Where (((bytSekkeijyotai) = " & CStr(planMode) & ")) ORDER BY bytDkbn, bytDoshituJyun", con)
         ' This fills the seven soil-type column headings in bytDoshituJyun order. Slots 0 to 3
@@ -491,7 +492,9 @@ Module sdmRptShikinarashi
         prt.Generate()
 
         rs.Dispose()
+        Finally
         con.Close()
+        End Try
 
         rs = Nothing
         con = Nothing
