@@ -401,7 +401,7 @@ Partial Friend Class frmCalcCondition
             rst = cm.ExecuteReader(CommandBehavior.SingleResult)
             'Recordsetオブジェクトの作成
             j = 0
-            ' With no rows, Doshitu.List and Doshitu.Count keep their previous contents.
+            ' With no rows, Doshitu.Count becomes 0.
             If rst.HasRows = True Then
                 While rst.Read
                     If rst.Item("blnMoridoJyoken1") = True Then
@@ -429,10 +429,10 @@ Partial Friend Class frmCalcCondition
                         j = j + 1
                     End If
                 End While
-                ' Count is set only after every pass, and it equals the number of list slots
-                ' filled.
-                Doshitu.Count = j
             End If
+            ' Count is set only after every pass, and it equals the number of list slots
+            ' filled.
+            Doshitu.Count = j
         Else
             strSql = "SELECT dat_Doshitu_Tmp.bytSekkeijyotai, dat_Doshitu_Tmp.bytDkbn, dat_Doshitu_Tmp.bytDoshituJyun,"
             strSql = strSql & " dat_Doshitu_Tmp.bytDoshituID, dat_Doshitu_Tmp.strDoshituName, dat_Doshitu_Tmp.strDoshituNameS,"
@@ -491,8 +491,8 @@ Partial Friend Class frmCalcCondition
                         j = j + 1
                     End If
                 End While
-                Doshitu.Count = j
             End If
+            Doshitu.Count = j
         End If
         cn.Close()
         cn.Dispose()
