@@ -54,7 +54,9 @@ Public Class FileJobTests
                        NewFile(0)
                        Exec("UPDATE dat_Init SET strRosen='国道101号', strKoku='第1工区', bytSekkeisyo1=2, bytSekkeisyo2=1")
                        Exec("INSERT INTO dat_Danmenseki VALUES (1, 1, 30, 1, '12.5', '')")
-                       SaveTmpAs(UseDataFolder(), "開く.ewa")
+                       Dim dir As String = UseDataFolder()
+                       System.IO.File.SetLastWriteTime(SaveTmpAs(dir, "開く.ewa"), New Date(2026, 2, 1))
+                       System.IO.File.SetLastWriteTime(SaveTmpAs(dir, "古い.ewa"), New Date(2025, 12, 1))
                        Exec("DELETE FROM dat_Danmenseki")
                        Dim row As String = Nothing
                        RunOpenFile(Sub(o)

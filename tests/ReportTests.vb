@@ -143,6 +143,12 @@ Public Class ReportTests
                                Assert.Equal(labelLine("1087.4"), curve.Min(Function(p) p.Y), 0.1)
                                Assert.Contains(items, Function(t) t.Points IsNot Nothing AndAlso t.Points.All(Function(p) Math.Abs(p.Y - labelLine("0.0")) < 0.1) AndAlso t.Points(1).X - t.Points(0).X > 600) ' the zero line spans the page
                            End If
+                           If report = "計算及び積算条件" Then ' a specified range counts both its ends: stations 3 to 10 are 8
+                               Exec("UPDATE dat_KeisanJyoken SET bytKeisankukan=1, lngStartJyunban=3, lngEndJyunban=10")
+                               Using ranged As C1PrintDocument = Build(report)
+                                   Assert.True(HasRun(ranged.GetBodyTexts(), {"(4) 全測点数", "( 8 )測点"}), String.Join(" | ", ranged.GetBodyTexts()))
+                               End Using
+                           End If
                        End Using
                    End Sub)
     End Sub
@@ -308,6 +314,21 @@ Public Class ReportTests
                        Assert.Contains("No.2", texts)
                        Assert.Contains("No.7", texts)
                        Assert.DoesNotContain("No.8", texts)
+                       ' at half the reference scale (3 pages), page 2 of the range holds its middle, and the scale and page are kept when the form opens again
+                       f.txtYoko.Text = CStr(Val(f.txt_L_sansho.Text) \ 2)
+                       f.txtPage.Text = "2"
+                       Using WhenShown(Of EW.frmPrint)(Sub(p)
+                                                           texts = CType(p.C1PrintPreviewControl1.Document, C1PrintDocument).GetBodyTexts()
+                                                           p.btnClose.PerformClick()
+                                                       End Sub)
+                           f.btnPreview.PerformClick()
+                       End Using
+                       Assert.Equal("No.4|No.5|No.6", String.Join("|", texts.Where(Function(t) t.StartsWith("No."))))
+                       Dim yoko As String = f.txtYoko.Text
+                       f.Close()
+                       Forms.frmMascurbPrn.Show()
+                       GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.frmMascurbPrn, {EventArgs.Empty}) ' no window manager here to activate it
+                       Assert.Equal(yoko & "|2", Forms.frmMascurbPrn.txtYoko.Text & "|" & Forms.frmMascurbPrn.txtPage.Text)
                    End Sub)
     End Sub
 

@@ -41,8 +41,11 @@ Public Class ShokiSetteiTests
                    End Sub)
     End Sub
 
-    <Fact>
-    Public Sub RiverKmFormFromBelowZero()
+    ''' <summary>River km stations from below zero, and an end within the first interval of an off-grid start.</summary>
+    <Theory>
+    <InlineData("-1", "010", "0", "010", "100", "-01K 010.00/000.00|-01K 000.00/010.00|-00K 900.00/100.00|-00K 800.00/100.00|-00K 700.00/100.00|-00K 600.00/100.00|-00K 500.00/100.00|-00K 400.00/100.00|-00K 300.00/100.00|-00K 200.00/100.00|-00K 100.00/100.00|000K 000.00/100.00|000K 010.00/010.00")>
+    <InlineData("2", "360", "2", "370", "25", "002K 360.00/000.00|002K 370.00/010.00")>
+    Public Sub RiverKmForm(ByVal startKm As String, ByVal start As String, ByVal endKm As String, ByVal [end] As String, ByVal tankyo As String, ByVal stations As String)
         OnUiThread(Sub()
                        NewFile(1)
                        Forms.frmMainmenu.btnShokiSettei_kasen.PerformClick()
@@ -51,19 +54,17 @@ Public Class ShokiSetteiTests
                        f.txt路線名.Text = "さんぷる川"
                        f.txt年度.Text = "6"
                        f.cbo形式.SelectedIndex = 0
-                       f.txt始点.Text = "-1"
-                       f.txt河川_始点.Text = "010"
-                       f.txt終点.Text = "0"
-                       f.txt河川_終点.Text = "010"
-                       f.txt標準単距離.Text = "100"
+                       f.txt始点.Text = startKm
+                       f.txt河川_始点.Text = start
+                       f.txt終点.Text = endKm
+                       f.txt河川_終点.Text = [end]
+                       f.txt標準単距離.Text = tankyo
                        Using New MessageAnswers(DialogResult.Yes)
                            f.btn終了.PerformClick()
                        End Using
                        Dim st = Query("SELECT strSokutenmei || '/' || strTankyo FROM dat_Sokuten WHERE bytSekkeijyotai=0 ORDER BY lngJyunban")
                        Dim got = st.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray()
-                       Assert.Equal({"-01K 010.00/000.00", "-01K 000.00/010.00", "-00K 900.00/100.00", "-00K 800.00/100.00", "-00K 700.00/100.00",
-                                     "-00K 600.00/100.00", "-00K 500.00/100.00", "-00K 400.00/100.00", "-00K 300.00/100.00", "-00K 200.00/100.00",
-                                     "-00K 100.00/100.00", "000K 000.00/100.00", "000K 010.00/010.00"}, got)
+                       Assert.Equal(stations.Split("|"c), got)
                        Assert.True(Forms.frmMainmenu.btnDoshitsuSentaku_kasen.Enabled)
                    End Sub)
     End Sub
