@@ -1,4 +1,4 @@
-''' <summary>R3 計算及び積算条件の設定: frmCalcCondition with its priority dialog frmCalcCondition2.</summary>
+''' <summary>3 計算及び積算条件の設定: frmCalcCondition with its priority dialog frmCalcCondition2.</summary>
 Public Class CalcConditionTests
 
     ''' <summary>Steps 1 and 2 done, with soils 砂 (1), 粘性土 (3) and 軟岩Ⅰ (7) chosen, all reused and unranked.</summary>

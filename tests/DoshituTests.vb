@@ -1,6 +1,6 @@
 Imports C1.Win.C1TrueDBGrid
 
-''' <summary>R2 土質名選択: frmDOSHITUSENTAKU with its master list (2) and row move (3).</summary>
+''' <summary>2 土質名選択: frmDOSHITUSENTAKU with its master list (2) and row move (3).</summary>
 Public Class DoshituTests
 
     ''' <summary>A new road file with 初期設定 done and one work type (9: soils 7-10 only), menu reloaded, then button 2.</summary>

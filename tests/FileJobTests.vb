@@ -1,6 +1,6 @@
 ''' <summary>
-''' J2–J6: the File-menu jobs run behind the licence check through their own code, and the check
-''' itself (X2).
+''' The File-menu jobs run behind the licence check through their own code, and the check
+''' itself.
 ''' </summary>
 Public Class FileJobTests
 

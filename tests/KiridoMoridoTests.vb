@@ -1,4 +1,4 @@
-''' <summary>R8 切土・盛土発生量入力 (frmKiridoMorido) and the main menu's check for work types 30/31.</summary>
+''' <summary>8 切土・盛土発生量入力 (frmKiridoMorido) and the main menu's check for work types 30/31.</summary>
 Public Class KiridoMoridoTests
 
     ''' <summary>Steps 1-7 done with 切土・盛土発生量 on; work types 30 (切土) and 31 (盛土) chosen unless told.</summary>

@@ -1,4 +1,4 @@
-''' <summary>R4 工種名選択: frmKOSYUSENTAKU with its master list frmKOSYUSENTAKU2.</summary>
+''' <summary>4 工種名選択: frmKOSYUSENTAKU with its master list frmKOSYUSENTAKU2.</summary>
 Public Class KosyuTests
 
     ''' <summary>

@@ -1,4 +1,4 @@
-''' <summary>E1–E4: the masters of the 編集 menu, edited in SysConf320.ewj through their *_Tmp tables.</summary>
+''' <summary>The masters of the 編集 menu, edited in SysConf320.ewj through their *_Tmp tables.</summary>
 Public Class MasterTests
 
     Private Const Conf As String = "SysConf320.ewj"

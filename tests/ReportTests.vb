@@ -1,7 +1,7 @@
 Imports C1.C1Preview
 
 ''' <summary>
-''' P1 帳票印刷 (frmLetsPrintSel, frmPrinterSetup, frmMascurbPrn), V1–V7 画面表示 (frmPrint) and the
+''' 帳票印刷 (frmLetsPrintSel, frmPrinterSetup, frmMascurbPrn), 画面表示 (frmPrint) and the
 ''' report builders they call, on the seeded road file after K 前計算 and the after-calculation.
 ''' </summary>
 Public Class ReportTests

@@ -1,6 +1,6 @@
 Imports C1.Win.C1TrueDBGrid
 
-''' <summary>R5 表形式 断面積入力 (frmSection): save, entry sheets, station-name and input rules.</summary>
+''' <summary>5 表形式 断面積入力 (frmSection): save, entry sheets, station-name and input rules.</summary>
 Public Class SectionTests
 
     ''' <summary>Steps 1-4 done for stage 0: stations No.0-No.2, soil 2, work type 2 (one column for soil 2).</summary>

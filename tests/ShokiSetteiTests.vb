@@ -1,4 +1,4 @@
-''' <summary>R1 初期設定: frmSYOKISETTEI with its route and municipality lists and the station generation.</summary>
+''' <summary>1 初期設定: frmSYOKISETTEI with its route and municipality lists and the station generation.</summary>
 Public Class ShokiSetteiTests
 
     <Fact>

@@ -1,4 +1,4 @@
-''' <summary>R6 測点毎 断面積入力 (frmSokutenD) and R7 表形式 偏心距離入力 (frmHenshin).</summary>
+''' <summary>6 測点毎 断面積入力 (frmSokutenD) and 7 表形式 偏心距離入力 (frmHenshin).</summary>
 Public Class SokutenHenshinTests
 
     ''' <summary>Steps 1-5 done with 偏心 on: station 1 has radius 300 and an area 5.0 (前回 4.0).</summary>

@@ -1,4 +1,4 @@
-''' <summary>S0/J1: the start path's new file and the main menu it opens.</summary>
+''' <summary>The start path's new file and the main menu it opens.</summary>
 Public Class StartTests
 
     <Fact>
