@@ -475,5 +475,5 @@ Namespace Global.C1.C1Report
 End Namespace
 
 Namespace Global.C1.C1Excel
-    ' ModPrt.15.vb imports this namespace but uses nothing from it.
+    ' ModPrt.Render.vb imports this namespace but uses nothing from it.
 End Namespace
