@@ -11,8 +11,8 @@ Module sdmRptDoshitsu
 
 		Dim objMyPrintDocument As New C1PrintDocument
 
-		Dim cnSysConf200 As System.Data.OleDb.OleDbConnection
-		Dim rsSysConf200 As DataTable
+		Dim cnSysConf As System.Data.OleDb.OleDbConnection
+		Dim rsSysConf As DataTable
 
 		Dim strPrnFormat As String
 		Dim strOutputBody As String
@@ -41,14 +41,14 @@ Module sdmRptDoshitsu
 
 
 		'データベースオープン（ SysConf.ewj  ）
-		cnSysConf200 = sdmCommon.OpenDatabase(sdmCommon.DBSysVer, sdmCommon.GPath)
+		cnSysConf = sdmCommon.OpenDatabase(sdmCommon.DBSysVer, sdmCommon.GPath)
 
 		'レコードセットオープン(土質マスタテーブル)
 
-		rsSysConf200 = sdmCommon.OpenRecordset("SELECT bytDoshituID, strDoshituName, strDoshituNo, strHenkaL, strHenkaC, strDoshituNameS, bytHyoujiJyun" & _
-											   " FROM mst_Doshitu ORDER BY bytHyoujiJyun;", cnSysConf200)
+		rsSysConf = sdmCommon.OpenRecordset("SELECT bytDoshituID, strDoshituName, strDoshituNo, strHenkaL, strHenkaC, strDoshituNameS, bytHyoujiJyun" & _
+											   " FROM mst_Doshitu ORDER BY bytHyoujiJyun;", cnSysConf)
 
-		DoshitsuCount = rsSysConf200.Rows.Count
+		DoshitsuCount = rsSysConf.Rows.Count
 
 		' When mst_Doshitu has no rows, nothing is built and the function returns Nothing, so
 		' callers must handle a Nothing document.
@@ -182,7 +182,7 @@ Module sdmRptDoshitsu
 
 
 						' Rows are zero-based, hence PageNo - 1.
-						With rsSysConf200.Rows(PageNo - 1)
+						With rsSysConf.Rows(PageNo - 1)
 							' Cells are split on "|", so a field value containing "|" would push
 							' every later field one column to the right.
 							ItemBody = CStr(.Item("bytDoshituID")) & "|"      '土質ID
@@ -197,7 +197,7 @@ Module sdmRptDoshitsu
 						rdaRenderArea.Children.Add(GetRenderDoshitu(ItemBody1, ItemBody, sFontM, True, True))
 					ElseIf (PageNo) = DoshitsuCount Then
 
-						With rsSysConf200.Rows(PageNo - 1)
+						With rsSysConf.Rows(PageNo - 1)
 							ItemBody = CStr(.Item("bytDoshituID")) & "|"      '土質ID
 							ItemBody = ItemBody & " " & .Item("strDoshituName") + "|"     '土質名
 							ItemBody = ItemBody + .Item("strDoshituNo") + "|"   '土質コード
@@ -230,20 +230,20 @@ Module sdmRptDoshitsu
 			objMyPrintDocument.Generate()
 
 			'開放処理
-			rsSysConf200.Dispose()
+			rsSysConf.Dispose()
 			' Generate runs first; the row text was already copied into the cells as strings, so
 			' releasing the table and connection afterwards does not affect the document.
-			cnSysConf200.Close()
+			cnSysConf.Close()
 
-			rsSysConf200 = Nothing
-			cnSysConf200 = Nothing
+			rsSysConf = Nothing
+			cnSysConf = Nothing
 
 			Return objMyPrintDocument
 
 		End If
 
-		rsSysConf200.Dispose()
-		cnSysConf200.Close()
+		rsSysConf.Dispose()
+		cnSysConf.Close()
 
 	End Function
 	'把握している限り全て
