@@ -194,7 +194,7 @@ Friend Class frmSection
     Dim DKosyuCount As Short = 0
     Dim TougaiCount As Integer = 0
     Dim Y As Integer = 0
-    Dim currentJyunban As String = "" 'レコードを抽出した時の必要な列
+    Dim columnValue As String = "" 'レコードを抽出した時の必要な列
     Dim i, j, X As Short
     Dim strSokuten As String = ""
     Dim sngVal As Single
@@ -334,26 +334,26 @@ Friend Class frmSection
                   End With
 
                   CaptArray(0, Y) = CStr(strDoshitu(CInt(i) - 10).ID)
-                  currentJyunban = myDataReader.Item("intKosyuID")
-                  CaptArray(1, Y) = currentJyunban
+                  columnValue = myDataReader.Item("intKosyuID")
+                  CaptArray(1, Y) = columnValue
                   If IsDBNull(myDataReader.Item("strSeido")) Then
-                    currentJyunban = ""
+                    columnValue = ""
                   Else
-                    currentJyunban = myDataReader.Item("strSeido")
+                    columnValue = myDataReader.Item("strSeido")
                   End If
-                  CaptArray(2, Y) = currentJyunban
+                  CaptArray(2, Y) = columnValue
                   If IsDBNull(myDataReader.Item("strKosyuShort1")) Then
-                    currentJyunban = ""
+                    columnValue = ""
                   Else
-                    currentJyunban = myDataReader.Item("strKosyuShort1")
+                    columnValue = myDataReader.Item("strKosyuShort1")
                   End If
-                  CaptArray(3, Y) = currentJyunban
+                  CaptArray(3, Y) = columnValue
                   If IsDBNull(myDataReader.Item("strKosyuShort2")) Then
-                    currentJyunban = ""
+                    columnValue = ""
                   Else
-                    currentJyunban = myDataReader.Item("strKosyuShort2")
+                    columnValue = myDataReader.Item("strKosyuShort2")
                   End If
-                  CaptArray(4, Y) = currentJyunban
+                  CaptArray(4, Y) = columnValue
                   CaptArray(5, Y) = strDoshitu(CInt(i) - 10).Names
 
                   Section_CaptionStyle(CaptArray(3, Y), CaptArray(4, Y), Y)
@@ -421,36 +421,36 @@ Friend Class frmSection
 
               End With
               CaptArray(0, Y) = 0
-              currentJyunban = myDataReader.Item("intKosyuID")
-              CaptArray(1, Y) = currentJyunban
+              columnValue = myDataReader.Item("intKosyuID")
+              CaptArray(1, Y) = columnValue
 
               If IsDBNull(myDataReader.Item("strSeido")) Then
-                currentJyunban = ""
+                columnValue = ""
               Else
-                currentJyunban = myDataReader.Item("strSeido")
+                columnValue = myDataReader.Item("strSeido")
               End If
-              CaptArray(2, Y) = currentJyunban
+              CaptArray(2, Y) = columnValue
 
               If IsDBNull(myDataReader.Item("strKosyuShort1")) Then
-                currentJyunban = ""
+                columnValue = ""
               Else
-                currentJyunban = myDataReader.Item("strKosyuShort1")
+                columnValue = myDataReader.Item("strKosyuShort1")
               End If
-              CaptArray(3, Y) = currentJyunban
+              CaptArray(3, Y) = columnValue
 
               If IsDBNull(myDataReader.Item("strKosyuShort2")) Then
-                currentJyunban = ""
+                columnValue = ""
               Else
-                currentJyunban = myDataReader.Item("strKosyuShort2")
+                columnValue = myDataReader.Item("strKosyuShort2")
               End If
-              CaptArray(4, Y) = currentJyunban
+              CaptArray(4, Y) = columnValue
 
               If IsDBNull(myDataReader.Item("strKosyuShort3")) Then
-                currentJyunban = ""
+                columnValue = ""
               Else
-                currentJyunban = myDataReader.Item("strKosyuShort3")
+                columnValue = myDataReader.Item("strKosyuShort3")
               End If
-              CaptArray(5, Y) = currentJyunban
+              CaptArray(5, Y) = columnValue
 
               Section_CaptionStyle(CaptArray(3, Y), CaptArray(4, Y), Y)
 
@@ -526,28 +526,28 @@ Friend Class frmSection
               ReDim Preserve DataArray(TougaiCount, SokuTenCount)
               ReDim Preserve NameArray(0, SokuTenCount)
 
-              currentJyunban = myDataReader.Item("lngJyunban")
-              DataArray(0, j) = currentJyunban
+              columnValue = myDataReader.Item("lngJyunban")
+              DataArray(0, j) = columnValue
 
               ' A name whose first five characters match the last full name is shown with them
               ' blanked. For example, "001K 020.00" after "001K 000.00" shows as "     020.00".
               ' Saving rebuilds the full name from the nearest row that has a K.
               If VB.Left(strSokuten, 5) = VB.Left(myDataReader.Item("strSokutenmei"), 5) Then
-                currentJyunban = Space(5) + Mid(myDataReader.Item("strSokutenmei"), 6)
+                columnValue = Space(5) + Mid(myDataReader.Item("strSokutenmei"), 6)
               Else
-                currentJyunban = myDataReader.Item("strSokutenmei")
+                columnValue = myDataReader.Item("strSokutenmei")
                 strSokuten = myDataReader.Item("strSokutenmei")
               End If
-              DataArray(1, j) = currentJyunban
+              DataArray(1, j) = columnValue
 
-              currentJyunban = myDataReader.Item("strTankyo")
-              DataArray(2, j) = Format(Val(currentJyunban), "#0.00")
+              columnValue = myDataReader.Item("strTankyo")
+              DataArray(2, j) = Format(Val(columnValue), "#0.00")
 
               ' Zero is shown as empty; saving writes an empty or "-" entry back as 0.
               If myDataReader.Item("intHankei") = 0 Then
-                currentJyunban = ""
+                columnValue = ""
               Else
-                currentJyunban = myDataReader.Item("intHankei")
+                columnValue = myDataReader.Item("intHankei")
               End If
 
               If blnHenshin = False Then
@@ -559,14 +559,14 @@ Friend Class frmSection
                 End With
               End If
 
-              DataArray(3, j) = currentJyunban 'intHankei
+              DataArray(3, j) = columnValue 'intHankei
 
               If Not IsDBNull(myDataReader.Item("strKosyumei")) Then
-                currentJyunban = myDataReader.Item("strKosyumei")
+                columnValue = myDataReader.Item("strKosyumei")
               Else
-                currentJyunban = ""
+                columnValue = ""
               End If
-              NameArray(0, j) = currentJyunban     '記事
+              NameArray(0, j) = columnValue     '記事
               j = j + 1
             Loop
           Else
@@ -579,11 +579,11 @@ Friend Class frmSection
 
               ReDim Preserve NameArray(0, SokuTenCount)
 
-              currentJyunban = myDataReader.Item("lngJyunban")
-              DataArray(0, j) = currentJyunban
+              columnValue = myDataReader.Item("lngJyunban")
+              DataArray(0, j) = columnValue
 
               strSelect = ""
-              currentJyunban = myDataReader.Item("strSokutenmei")
+              columnValue = myDataReader.Item("strSokutenmei")
               ' Finds the number after "No." on the nearest row above that starts with "No.".
               For X = j - 1 To 0 Step -1
                 If VB.Left(DataArray(1, X), 3) = "No." Then
@@ -594,22 +594,22 @@ Friend Class frmSection
               ' A name with that same number and an offset after position 7 is reduced to the
               ' offset, with the sign at position 7. "No.1  +5.00" becomes "      + 5.00" and
               ' "No.1  +12.50" becomes "      +12.50". Saving puts the "No." head back.
-              If strSelect = Trim(Mid(currentJyunban, 4, 3)) And Len(currentJyunban) > 6 Then
-                If InStr(Mid(currentJyunban, 7), "+") Or InStr(Mid(currentJyunban, 7), "-") Then
-                  currentJyunban = Mid(currentJyunban, 7)
-                  sngVal = Val(currentJyunban)
+              If strSelect = Trim(Mid(columnValue, 4, 3)) And Len(columnValue) > 6 Then
+                If InStr(Mid(columnValue, 7), "+") Or InStr(Mid(columnValue, 7), "-") Then
+                  columnValue = Mid(columnValue, 7)
+                  sngVal = Val(columnValue)
                   If sngVal <= -10 Then
-                    currentJyunban = Space(6) + Trim(currentJyunban)
+                    columnValue = Space(6) + Trim(columnValue)
                   ElseIf sngVal > -10 And sngVal < 0 Then
-                    currentJyunban = Space(6) + VB.Left(currentJyunban, 1) + Space(1) + Trim(Mid(currentJyunban, 2))
+                    columnValue = Space(6) + VB.Left(columnValue, 1) + Space(1) + Trim(Mid(columnValue, 2))
                   ElseIf sngVal >= 0 And sngVal < 10 Then
-                    currentJyunban = Space(6) + VB.Left(currentJyunban, 1) + Space(1) + Trim(Mid(currentJyunban, 2))
+                    columnValue = Space(6) + VB.Left(columnValue, 1) + Space(1) + Trim(Mid(columnValue, 2))
                   ElseIf sngVal >= 10 Then
-                    currentJyunban = Space(6) + Trim(currentJyunban)
+                    columnValue = Space(6) + Trim(columnValue)
                   End If
                 End If
               End If
-              DataArray(1, j) = currentJyunban
+              DataArray(1, j) = columnValue
 
               '例）No.    -11.00 → No.0 -11.00の変換処理
               If InStr(DataArray(1, j), "№") Then
@@ -620,13 +620,13 @@ Friend Class frmSection
                 DataArray(1, j) = "No." & Mid(DataArray(1, j), 4)
               End If
 
-              currentJyunban = myDataReader.Item("strTankyo")
-              DataArray(2, j) = Format(Val(currentJyunban), "#0.00")
+              columnValue = myDataReader.Item("strTankyo")
+              DataArray(2, j) = Format(Val(columnValue), "#0.00")
 
               If myDataReader.Item("intHankei") = 0 Then
-                currentJyunban = ""
+                columnValue = ""
               Else
-                currentJyunban = myDataReader.Item("intHankei") '曲線半径
+                columnValue = myDataReader.Item("intHankei") '曲線半径
               End If
 
               If blnHenshin = False Then
@@ -638,14 +638,14 @@ Friend Class frmSection
                 End With
               End If
 
-              DataArray(3, j) = currentJyunban 'intHankei
+              DataArray(3, j) = columnValue 'intHankei
 
               If Not IsDBNull(myDataReader.Item("strKosyumei")) Then
-                currentJyunban = myDataReader.Item("strKosyumei")
+                columnValue = myDataReader.Item("strKosyumei")
               Else
-                currentJyunban = ""
+                columnValue = ""
               End If
-              NameArray(0, j) = currentJyunban     '記事
+              NameArray(0, j) = columnValue     '記事
               j = j + 1
             Loop
           End If
@@ -1102,7 +1102,7 @@ Friend Class frmSection
     Dim Column As Integer             'データの列番号最大数
     Dim xx As Short                   '工種ID番号保存用
     Dim x As Short                    '工種順番保存用
-    Dim currentJyunban As String
+    Dim columnValue As String
     Dim connectionString As String
 
     connectionString = makeConnDBStr("Tmp.ewj", GPath)
@@ -1142,20 +1142,20 @@ Friend Class frmSection
                 ' matching column takes the value.
                 If CaptArray(0, i) = x And CaptArray(1, i) = Trim(Str(xx)) Then
                   If IsDBNull(myDataReader.Item("strMaeData")) Then
-                    currentJyunban = ""
+                    columnValue = ""
                   Else
-                    currentJyunban = myDataReader.Item("strMaeData")
+                    columnValue = myDataReader.Item("strMaeData")
                   End If
-                  MaeData(i, Column) = currentJyunban
+                  MaeData(i, Column) = columnValue
 
-                  currentJyunban = myDataReader.Item("strDanmenseki")
-                  If currentJyunban <> "" Then
+                  columnValue = myDataReader.Item("strDanmenseki")
+                  If columnValue <> "" Then
                     ' A zero area leaves the cell empty, and empty cells are not written on save.
-                    If Val(currentJyunban) <> 0 Then
+                    If Val(columnValue) <> 0 Then
                       If Val(CaptArray(2, i)) = 2 Then '小数点以下の桁数は2
-                        DataArray(i + 4, Column) = Format(Val(currentJyunban), "#0.00")
+                        DataArray(i + 4, Column) = Format(Val(columnValue), "#0.00")
                       Else
-                        DataArray(i + 4, Column) = Format(Val(currentJyunban), "#0.0")
+                        DataArray(i + 4, Column) = Format(Val(columnValue), "#0.0")
                       End If
                     End If
                   End If
@@ -2385,7 +2385,7 @@ Friend Class frmSection
     Dim q As Short
 
     Dim strSQL As String          'SQL文
-    Dim currentJyunban As String
+    Dim columnValue As String
     Dim RHead As String = ""
 
     Cursor.Current = Cursors.WaitCursor
@@ -2478,11 +2478,11 @@ Friend Class frmSection
           ' Column 3 empty or "-" is saved as 0.
           If DataArray(3, p) = "-" Or DataArray(3, p) = "" Then
 
-            currentJyunban = "0"
+            columnValue = "0"
 
           Else
 
-            currentJyunban = DataArray(3, p)
+            columnValue = DataArray(3, p)
 
           End If
 
@@ -2490,7 +2490,7 @@ Friend Class frmSection
           strSQL = "INSERT INTO dat_Sokuten" & _
                    " ( bytSekkeijyotai, lngJyunban, strSokutenmei, strTankyo, intHankei, strKosyumei )" & _
                    " SELECT DISTINCTROW " & planMode.ToString() & ", " & _
-                          DataArray(0, p) & ", ?, ?, " & currentJyunban & ", ?;"
+                          DataArray(0, p) & ", ?, ?, " & columnValue & ", ?;"
           Using cmd = New OleDb.OleDbCommand(strSQL, cn)
             cmd.Parameters.AddWithValue("@strSokutenmei", If(DataArray(1, p), ""))
             cmd.Parameters.AddWithValue("@strTankyo", If(DataArray(2, p), ""))
@@ -2536,16 +2536,16 @@ Friend Class frmSection
 
 
           If DataArray(3, p) = "-" Or DataArray(3, p) = "" Then
-            currentJyunban = "0"
+            columnValue = "0"
           Else
-            currentJyunban = DataArray(3, p)
+            columnValue = DataArray(3, p)
           End If
 
           ' 標準単距離
           strSQL = "INSERT INTO dat_Sokuten" & _
                    " ( bytSekkeijyotai, lngJyunban, strSokutenmei, strTankyo, intHankei, strKosyumei )" & _
                    " SELECT DISTINCTROW " & planMode.ToString() & ", " & _
-                          DataArray(0, p) & ", ?, ?, " & currentJyunban & ", ?;"
+                          DataArray(0, p) & ", ?, ?, " & columnValue & ", ?;"
           Using cmd = New OleDb.OleDbCommand(strSQL, cn)
             cmd.Parameters.AddWithValue("@strSokutenmei", If(DataArray(1, p), ""))
             cmd.Parameters.AddWithValue("@strTankyo", If(DataArray(2, p), ""))

@@ -20,7 +20,7 @@ Module sdmRptDoshitsu
 		Dim DoshitsuCount As Integer
 		Dim RecNo As Integer
 		Dim LineCount As Integer
-		Dim PageNo As Integer
+		Dim RowNo As Integer
 
 		Dim objLineDef0_8 As New LineDef(New Unit("0.8pt"), Color.Black)
 		Dim objLineDef2 As New LineDef(New Unit("2pt"), Color.Black)
@@ -172,17 +172,17 @@ Module sdmRptDoshitsu
 						rdaRenderArea.Children.Add(New RenderLine(New Unit(0, UnitTypeEnum.Twip), New Unit(21, UnitTypeEnum.Mm), New Unit(13667.4, UnitTypeEnum.Twip), New Unit(21, UnitTypeEnum.Mm), objLineDef0_8))
 
 					End If
-					' PageNo is a 1-based row number, RecNo shifted by 18 for each extra pass;
+					' RowNo is a 1-based row number, RecNo shifted by 18 for each extra pass;
 					' RecNo 3 on the second pass gives 21.
-					PageNo = RecNo + 18 * (LineCount - 1)
+					RowNo = RecNo + 18 * (LineCount - 1)
 
 					' Rows before the last use ItemBody1 (0.3pt bottom rule); the row equal to
 					' DoshitsuCount uses ItemBody2, whose "BB" markers give a 1.2pt closing rule.
-					If PageNo < DoshitsuCount Then
+					If RowNo < DoshitsuCount Then
 
 
-						' Rows are zero-based, hence PageNo - 1.
-						With rsSysConf.Rows(PageNo - 1)
+						' Rows are zero-based, hence RowNo - 1.
+						With rsSysConf.Rows(RowNo - 1)
 							' Cells are split on "|", so a field value containing "|" would push
 							' every later field one column to the right.
 							ItemBody = CStr(.Item("bytDoshituID")) & "|"      '土質ID
@@ -195,9 +195,9 @@ Module sdmRptDoshitsu
 						End With
 						'行のBOXを生成
 						rdaRenderArea.Children.Add(GetRenderDoshitu(ItemBody1, ItemBody, sFontM, True, True))
-					ElseIf (PageNo) = DoshitsuCount Then
+					ElseIf (RowNo) = DoshitsuCount Then
 
-						With rsSysConf.Rows(PageNo - 1)
+						With rsSysConf.Rows(RowNo - 1)
 							ItemBody = CStr(.Item("bytDoshituID")) & "|"      '土質ID
 							ItemBody = ItemBody & " " & .Item("strDoshituName") + "|"     '土質名
 							ItemBody = ItemBody + .Item("strDoshituNo") + "|"   '土質コード
@@ -220,7 +220,7 @@ Module sdmRptDoshitsu
 
 				Next
 
-				' The offset added to PageNo grows by 18 on each pass, and passes continue while
+				' The offset added to RowNo grows by 18 on each pass, and passes continue while
 				' the rows already covered, (LineCount - 1) × 18, are below the row count.
 				LineCount = LineCount + 1
 			Loop While (((LineCount - 1) * 18) < DoshitsuCount)
