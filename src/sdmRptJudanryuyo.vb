@@ -323,7 +323,7 @@ Module sdmRptJudanryuyo
                 ' page, NextPage starts a new page. Each added line must be followed by this
                 ' check, or a page overflows its frame.
                 If (readrec) = (intRECinPAGE * intPage) Then
-                    rarea1 = NextArea(C1PrintDocument1)
+                    rarea1 = NextPage(C1PrintDocument1)
                 End If
             Loop
 
@@ -339,14 +339,14 @@ Module sdmRptJudanryuyo
                 rarea1.Children.Add(GetRenderTableJudanryuyo(strLine(3), strBody, fnt, True, True)) 'ｾﾙ当たれのﾃｷｽﾄを表示する
                 readrec = readrec + 1      'ｶｳﾝﾀのたしこみ
                 '処理①終了後SPLIT　ﾘｽﾄ/ﾍｯﾀﾞｰのPRINT
-                If readrec = (intRECinPAGE * intPage) Then rarea1 = NextArea(C1PrintDocument1)
+                If readrec = (intRECinPAGE * intPage) Then rarea1 = NextPage(C1PrintDocument1)
 
                 '処理①２行目
                 strBody = "| ＢＤ平均運搬距離(5m 単位、二捨三入、七捨八入)|||||||"
                 rarea1.Children.Add(GetRenderTableJudanryuyo(strLine(4), strBody, fnt, True, True)) 'ｾﾙ当たれのﾃｷｽﾄを表示する
                 readrec = readrec + 1      'ｶｳﾝﾀのたしこみ
                 '処理①終了後SPLIT　ﾘｽﾄ/ﾍｯﾀﾞｰのPRINT
-                If readrec = (intRECinPAGE * intPage) Then rarea1 = NextArea(C1PrintDocument1)
+                If readrec = (intRECinPAGE * intPage) Then rarea1 = NextPage(C1PrintDocument1)
 
                 '処理②平均運搬距離 = Int(dblV*L / dblV + 0.5 )  5m単位で丸める
                 col = Int(dblTot(1) / dblTot(0) + 0.5)
@@ -376,7 +376,7 @@ Module sdmRptJudanryuyo
                 rarea1.Children.Add(GetRenderTableJudanryuyo(strLine(5), strBody, fnt, True, True)) 'ｾﾙ当たれのﾃｷｽﾄを表示する
                 readrec = readrec + 1       'ｶｳﾝﾀのたしこみ
                 '処理①終了後SPLIT　ﾘｽﾄ/ﾍｯﾀﾞｰのPRINT
-                If readrec = (intRECinPAGE * intPage) And strData(rec, 10) <> 0 Then rarea1 = NextArea(C1PrintDocument1)
+                If readrec = (intRECinPAGE * intPage) And strData(rec, 10) <> 0 Then rarea1 = NextPage(C1PrintDocument1)
 
             End If
 
@@ -396,7 +396,7 @@ Module sdmRptJudanryuyo
             rarea1.Children.Add(GetRenderTableJudanryuyo(strLine(3), strBody, fnt, True, True)) 'ｾﾙ当たれのﾃｷｽﾄを表示する
             readrec = readrec + 1       'ｶｳﾝﾀのたしこみ
             '処理①終了後SPLIT　ﾘｽﾄ/ﾍｯﾀﾞｰのPRINT
-            If readrec = (intRECinPAGE * intPage) Then rarea1 = NextArea(C1PrintDocument1)
+            If readrec = (intRECinPAGE * intPage) Then rarea1 = NextPage(C1PrintDocument1)
 
             strBody = "ＤＴ運搬"
             Do While strData(rec, 10) = 2
@@ -426,7 +426,7 @@ Module sdmRptJudanryuyo
                 strBody = ""
                 rec = rec + 1
                 If (readrec) = (intRECinPAGE * intPage) Then
-                    rarea1 = NextArea(C1PrintDocument1)
+                    rarea1 = NextPage(C1PrintDocument1)
                 End If
 
             Loop
@@ -444,14 +444,14 @@ Module sdmRptJudanryuyo
                 rarea1.Children.Add(GetRenderTableJudanryuyo(strLine(3), strBody, fnt, True, True)) 'ｾﾙ当たれのﾃｷｽﾄを表示する
 
                 readrec = readrec + 1      'ｶｳﾝﾀのたしこみ
-                If readrec = (intRECinPAGE * intPage) Then rarea1 = NextArea(C1PrintDocument1)
+                If readrec = (intRECinPAGE * intPage) Then rarea1 = NextPage(C1PrintDocument1)
 
                 '処理①２行目
                 strBody = "| ＤＴ平均運搬距離(10m 単位、四捨五入)|||||||"
                 rarea1.Children.Add(GetRenderTableJudanryuyo(strLine(4), strBody, fnt, True, True)) 'ｾﾙ当たれのﾃｷｽﾄを表示する
                 readrec = readrec + 1      'ｶｳﾝﾀのたしこみ
                 '処理①終了後SPLIT　ﾘｽﾄ/ﾍｯﾀﾞｰのPRINT
-                If readrec = (intRECinPAGE * intPage) Then rarea1 = NextArea(C1PrintDocument1)
+                If readrec = (intRECinPAGE * intPage) Then rarea1 = NextPage(C1PrintDocument1)
 
                 '処理②平均運搬距離 = Int(dblV*L / dblV + 0.5 )  10m単位で丸める
                 col = Int(dblTot(1) / dblTot(0) + 0.5)
@@ -478,7 +478,7 @@ Module sdmRptJudanryuyo
                 readrec = readrec + 1       'ｶｳﾝﾀのたしこみ
 
                 '処理①終了後SPLIT　ﾘｽﾄ/ﾍｯﾀﾞｰのPRINT
-                If readrec = (intRECinPAGE * intPage) And strData(rec, 10) <> 0 Then rarea1 = NextArea(C1PrintDocument1)
+                If readrec = (intRECinPAGE * intPage) And strData(rec, 10) <> 0 Then rarea1 = NextPage(C1PrintDocument1)
 
             End If
 
@@ -497,7 +497,7 @@ Module sdmRptJudanryuyo
             rarea1.Children.Add(GetRenderTableJudanryuyo(strLine(3), strBody, fnt, True, True)) 'ｾﾙ当たれのﾃｷｽﾄを表示する
             readrec = readrec + 1       'ｶｳﾝﾀのたしこみ
             '処理①終了後SPLIT　ﾘｽﾄ/ﾍｯﾀﾞｰのPRINT
-            If readrec = (intRECinPAGE * intPage) Then rarea1 = NextArea(C1PrintDocument1)
+            If readrec = (intRECinPAGE * intPage) Then rarea1 = NextPage(C1PrintDocument1)
 
             strBody = "残土処理"
             Do While strData(rec, 10) = 3
@@ -527,7 +527,7 @@ Module sdmRptJudanryuyo
                 strBody = ""
                 rec = rec + 1
                 If (readrec) = (intRECinPAGE * intPage) Then
-                    rarea1 = NextArea(C1PrintDocument1)
+                    rarea1 = NextPage(C1PrintDocument1)
                 End If
             Loop
 
@@ -544,7 +544,7 @@ Module sdmRptJudanryuyo
                 rarea1.Children.Add(GetRenderTableJudanryuyo(strLine(3), strBody, fnt, True, True)) 'ｾﾙ当たれのﾃｷｽﾄを表示する
 
                 readrec = readrec + 1      'ｶｳﾝﾀのたしこみ
-                If readrec = (intRECinPAGE * intPage) And strData(rec, 10) <> 0 Then rarea1 = NextArea(C1PrintDocument1)
+                If readrec = (intRECinPAGE * intPage) And strData(rec, 10) <> 0 Then rarea1 = NextPage(C1PrintDocument1)
             End If
 
         End If
@@ -560,7 +560,7 @@ Module sdmRptJudanryuyo
             rarea1.Children.Add(GetRenderTableJudanryuyo(strLine(3), strBody, fnt, True, True)) 'ｾﾙ当たれのﾃｷｽﾄを表示する
             readrec = readrec + 1       'ｶｳﾝﾀのたしこみ
             '処理①終了後SPLIT　ﾘｽﾄ/ﾍｯﾀﾞｰのPRINT
-            If readrec = (intRECinPAGE * intPage) Then rarea1 = NextArea(C1PrintDocument1)
+            If readrec = (intRECinPAGE * intPage) Then rarea1 = NextPage(C1PrintDocument1)
 
             strBody = "不足土"
             Do While strData(rec, 10) = 4
@@ -578,7 +578,7 @@ Module sdmRptJudanryuyo
                 strBody = ""
                 rec = rec + 1
                 If (readrec) = (intRECinPAGE * intPage) Then
-                    rarea1 = NextArea(C1PrintDocument1)
+                    rarea1 = NextPage(C1PrintDocument1)
                 End If
             Loop
 
@@ -765,7 +765,7 @@ Module sdmRptJudanryuyo
     ''' It uses the module-level strDoshituName and intPageMax set by PrintJudanryuyo. Any change to
     ''' the header layout must be made in both places.
     ''' </summary>
-    Public Function NextPage(ByRef C1PrintDocument1 As C1PrintDocument) As Boolean
+    Public Function NextPage(ByRef C1PrintDocument1 As C1PrintDocument) As RenderArea
         Dim fnt As Font                'ﾌｫﾝﾄ格納用
 
         Dim strLine(6) As String
@@ -858,12 +858,8 @@ Module sdmRptJudanryuyo
         Next
         rarea2.Children.Add(GetRenderTableJudanryuyo(strLine(2), strPrtText, Font11, True, False)) 'ﾍｯﾀﾞｰ
         strPrtText = ""
+        Return rarea2
 
-    End Function
-
-    Private Function NextArea(ByRef C1PrintDocument1 As C1PrintDocument) As RenderArea
-        NextPage(C1PrintDocument1)
-        Return CType(C1PrintDocument1.Body.Children(C1PrintDocument1.Body.Children.Count - 1), RenderArea)
     End Function
 
 End Module
