@@ -75,7 +75,6 @@ Module sdmCommon3
 
             cmCmd.CommandText = wkSQL
             cmDR = cmCmd.ExecuteReader(CommandBehavior.SingleResult)
-            Try
             If cmDR.HasRows = True Then
                 ' Only the first matching row is read.
                 cmDR.Read()
@@ -108,9 +107,7 @@ Module sdmCommon3
                         wkHizuke = ""
                 End Select
             End If
-            Finally
             cmDR.Close()
-            End Try
             cmConn.Close()
             cmConn.Dispose()
 
