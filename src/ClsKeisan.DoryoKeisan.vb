@@ -152,7 +152,7 @@ Partial Public Class ClsKeisan
                                 If dr.HasRows = True Then
                                     '###227 2016/10/10 障害No.2-727 MOD　土量計算書 単位相違　_start
                                     dr.Read()
-                                    If IsDBNull(dr.Item("strDanmenseki")) Or dr("strDanmenseki") = "" Then
+                                    If IsDBNull(dr.Item("strDanmenseki")) OrElse dr("strDanmenseki") = "" Then
                                         dblKamiDanmenseki = 0
                                     Else
                                         ' Val reads only the leading numeric part of the text, so
@@ -177,7 +177,7 @@ Partial Public Class ClsKeisan
                                     If dr.HasRows = True Then
                                         '###227 2016/10/10 障害No.2-727 MOD　土量計算書 単位相違　_start
                                         dr.Read()
-                                        If IsDBNull(.Item("strDanmenseki")) Or .Item("strDanmenseki") = "" Then
+                                        If IsDBNull(.Item("strDanmenseki")) OrElse .Item("strDanmenseki") = "" Then
                                             dblShitaDanmenseki = 0
                                         Else
                                             dblShitaDanmenseki = Val(.Item("strDanmenseki"))
@@ -198,7 +198,7 @@ Partial Public Class ClsKeisan
 
                             ' Without overrides, the distance always comes from the station's own
                             ' strTankyo.
-                            If IsDBNull(lngRS.Item("strTankyo")) Or lngRS.Item("strTankyo") = "" Then
+                            If IsDBNull(lngRS.Item("strTankyo")) OrElse lngRS.Item("strTankyo") = "" Then
                                 dblHTankyo = 0
                             Else
                                 dblHTankyo = Val(lngRS.Item("strTankyo"))
@@ -221,7 +221,7 @@ Partial Public Class ClsKeisan
                                         ' A null or zero override falls back to the station's
                                         ' strTankyo, just as when no override row exists.
                                         If IsDBNull(dr.Item("sngHTankyo")) OrElse (dr.Item("sngHTankyo") = 0) Then  '###227
-                                            If IsDBNull(lngRS.Item("strTankyo")) Or lngRS.Item("strTankyo") = "" Then
+                                            If IsDBNull(lngRS.Item("strTankyo")) OrElse lngRS.Item("strTankyo") = "" Then
                                                 dblHTankyo = 0
                                             Else
                                                 dblHTankyo = Val(lngRS.Item("strTankyo"))
@@ -230,7 +230,7 @@ Partial Public Class ClsKeisan
                                             dblHTankyo = dr.Item("sngHTankyo")
                                         End If
                                     Else
-                                        If IsDBNull(lngRS.Item("strTankyo")) Or lngRS.Item("strTankyo") = "" Then
+                                        If IsDBNull(lngRS.Item("strTankyo")) OrElse lngRS.Item("strTankyo") = "" Then
                                             dblHTankyo = 0
                                         Else
                                             dblHTankyo = Val(lngRS.Item("strTankyo"))

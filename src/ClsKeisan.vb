@@ -136,6 +136,7 @@ sdmKeisanError:
 
             Call setProcState(planMode, 25, 1)
         End If
+        Main_Maekeisan = True
 exit_sdmKeisanError:
         Unload_wspdb()
         objFrmKeisan.Dispose()
@@ -146,7 +147,7 @@ exit_sdmKeisanError:
 
         System.Windows.Forms.Cursor.Current = Cursors.Default
 
-        Return True
+        Return Main_Maekeisan
 sdmKeisanError:
         System.Windows.Forms.Cursor.Current = Cursors.Default
         MsgBox("予期せぬエラーです。" & vbCrLf & _
@@ -263,7 +264,7 @@ sdmKeisanError:
                                         tankyo2 = 0
                                     End If
                                     dtHenshin.Dispose()
-                                    If IsDBNull(dtDosekiDepView.Rows(i).Item("strTankyo")) Or dtDosekiDepView.Rows(i).Item("strTankyo") = "" Then
+                                    If IsDBNull(dtDosekiDepView.Rows(i).Item("strTankyo")) OrElse dtDosekiDepView.Rows(i).Item("strTankyo") = "" Then
                                         sngHankei = 0
                                     Else
                                         sngHankei = Val(dtDosekiDepView.Rows(i).Item("strTankyo"))

@@ -158,6 +158,39 @@ Public Class KeisanTests
     End Sub
 
     <Fact>
+    Public Sub ErrorInTheCalculationKeepsTheForm()
+        OnUiThread(Sub()
+                       NewFile(0)
+                       SeedSteps1to5()
+                       ' a database failure: the volume table is gone
+                       Exec("DROP TABLE dat_Risseki")
+                       Dim a As MessageAnswers = RunK(Nothing, 0, DialogResult.Yes, DialogResult.OK)
+                       Assert.StartsWith("予期せぬエラーです。", a.Texts(1))
+                       Assert.True(Forms.frmCalcScope1.Visible)
+                   End Sub)
+    End Sub
+
+    <Theory>
+    <InlineData(0)>
+    <InlineData(-1)>
+    Public Sub EmptyAreaAndDistanceCountAsZero(ByVal henshin As Integer)
+        OnUiThread(Sub()
+                       NewFile(0)
+                       SeedSteps1to5()
+                       Exec("UPDATE dat_Danmenseki SET strDanmenseki=NULL WHERE lngJyunban=2 AND intKosyuID=2 AND intDoshituID=2")
+                       Exec("UPDATE dat_Sokuten SET strTankyo=NULL WHERE lngJyunban=4")
+                       Exec("UPDATE dat_Sokuten SET intHankei=100 WHERE lngJyunban IN (3, 4)")
+                       Exec("UPDATE dat_KeisanJyoken SET blnHenshin=" & henshin)
+                       Exec("INSERT INTO dat_Henshin (bytSekkeijyotai, lngJyunban, intKosyuID, intDoshituID, strHenshin) VALUES (0, 4, 2, 2, '1')")
+                       Calculate()
+                       ' No.1's area counts as 0 on both sides, No.3's distance as 0
+                       Assert.Equal(100.0, Num("SELECT sngRisseki FROM dat_Risseki WHERE lngJyunban=2 AND intKosyuID=2 AND bytDoshituID=2"), 2)
+                       Assert.Equal(140.0, Num("SELECT sngRisseki FROM dat_Risseki WHERE lngJyunban=3 AND intKosyuID=2 AND bytDoshituID=2"), 2)
+                       Assert.Equal(0.0, Num("SELECT sngRisseki FROM dat_Risseki WHERE lngJyunban=4 AND intKosyuID=2 AND bytDoshituID=2"), 2)
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RiverCalculationGivesVolumesAndOpensPrinting()
         OnUiThread(Sub()
                        NewFile(1)
