@@ -178,6 +178,7 @@ Partial Module ModPrt
 
                     ' AL holds the previous design's values, and each printed value is compared
                     ' with them to detect a change.
+                    ReDim AL(10)
                     If Not IsDBNull(matchrow("strMaeMorido")) Then
                         AL(0) = matchrow("strMaeMorido")
                     End If
@@ -468,6 +469,8 @@ Partial Module ModPrt
             y.Text = ""
             y.BreakBefore = BreakEnum.Page
             pd.Body.Children.Add(y)
+            area = New RenderArea
+            pd.Body.Children.Add(area)
             Page = Page + 1
 
             Windows.Forms.Application.DoEvents()

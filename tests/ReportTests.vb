@@ -190,6 +190,33 @@ Public Class ReportTests
                    End Sub)
     End Sub
 
+    ''' <summary>
+    ''' 盛土発生量集計表 of a 変更 stage with 23 rows: row 23 and the 合計 stand alone on page 2, and rows
+    ''' without a previous design are not marked as changed by the row before them.
+    ''' </summary>
+    <Fact>
+    Public Sub FillReportBreaksPagesAndMarksOnlyChanges()
+        OnUiThread(Sub()
+                       NewFile(0)
+                       SeedSteps1to5()
+                       Exec("UPDATE dat_Sokuten SET bytSekkeijyotai=1")
+                       Exec("INSERT INTO dat_MoridoRyo (bytSekkeijyotai, lngJyunban, strMorido, strTotal, strMaeMorido, strMaeTotal) VALUES (1, 1, '5.0', '5.0', '5.0', '5.0')")
+                       For i As Integer = 2 To 23
+                           Exec(String.Format("INSERT INTO dat_MoridoRyo (bytSekkeijyotai, lngJyunban, strTotal, strMaeTotal) VALUES (1, {0}, '1.0', '1.0')", Math.Min(i, 10)))
+                       Next
+                       EW.sdmCommon.planMode = 1
+                       Using doc As C1PrintDocument = EW.ModPrt.PrintMorido()
+                           Dim pages As List(Of List(Of String)) = doc.GetPageTexts()
+                           Assert.Equal(2, pages.Count)
+                           Assert.DoesNotContain("23", pages(0))
+                           Assert.True(HasRun(pages(1), {"23", "No.9", "1.0"}), String.Join(" | ", pages(1)))
+                           Assert.Contains("合計", pages(1))
+                           Dim marked = doc.Pages.SelectMany(Function(p) p.Items).Where(Function(t) t.Text = "1.0" AndAlso (t.Font.Bold OrElse t.Color.ToArgb() <> Drawing.Color.Black.ToArgb()))
+                           Assert.Empty(marked)
+                       End Using
+                   End Sub)
+    End Sub
+
     ''' <summary>frmPrint picks the builder by PrintID: each string against the title its document shows.</summary>
     <Fact>
     Public Sub PreviewBuildsReportOfPrintID()
