@@ -110,6 +110,8 @@ Module sdmRptRosen
                 For column0 = 1 To lMaxKoumokuPerPage 'データ取得
                     Select Case column0
                         Case 1
+                            body2 = Nothing
+                            body3 = Nothing
                             body1 = New RenderArea()
                             body1.X = "1.5cm"
                             body1.Y = "3.5cm"
@@ -127,15 +129,17 @@ Module sdmRptRosen
                             ' reads any row. The row with intPager = 1 skips the heading logic
                             ' below, so the heading appears only once.
                             If intPageNum = 1 Then
-                                ' Both queries sort by bytRoadKubun, so index 0 is the lowest type
-                                ' code.
-                                strBody = "|" & koumokuMemo(0)
+                                ' The heading is the type of the first route row.
+                                strBody = "|" & koumokuMemo(Array.IndexOf(koumokuCd, adoRec.Rows(0)("bytRoadKubun").ToString()))
                                 body1.Children.Add(GetRenderRosen(strKubunFormat, strBody, fnt1))
                                 lMeisai = 1
                                 column0 = column0 + 1
                                 line11 = line11 + 1
                             End If
-                        Case 29
+                        Case 27 To 29
+                            ' A separator and a heading can move a row two slots on, so the middle
+                            ' column is made from slot 27 once per page.
+                            If body2 IsNot Nothing Then Exit Select
                             body2 = New RenderArea()
                             ' 5040 twips is 8.89cm, so body1 ends at 1.5 + 8.89 = 10.39cm.
                             ' Adjacent columns share that edge, and only body3 draws its own right
@@ -151,7 +155,8 @@ Module sdmRptRosen
                             body2.Children.Add(New RenderLine(New Unit(0, UnitTypeEnum.Twips), New Unit(15, UnitTypeEnum.Point), New Unit(5040, UnitTypeEnum.Twips), New Unit(15, UnitTypeEnum.Point), firstLine))
                             body2.Children.Add(New RenderLine(New Unit(0, UnitTypeEnum.Twips), New Unit(0, UnitTypeEnum.Point), New Unit(0, UnitTypeEnum.Twips), New Unit(452, UnitTypeEnum.Point), doubleLine))
                             body2.Children.Add(New RenderLine(New Unit(0, UnitTypeEnum.Twips), New Unit(452, UnitTypeEnum.Point), New Unit(5040, UnitTypeEnum.Twips), New Unit(452, UnitTypeEnum.Point), firstLine))
-                        Case 57
+                        Case 55 To 57
+                            If body3 IsNot Nothing Then Exit Select
                             body3 = New RenderArea()
                             body3.X = "19.28cm"
                             body3.Y = "3.5cm"
@@ -215,6 +220,10 @@ Module sdmRptRosen
                                     line11 = line11 + 1
                                 End If
                                 column0 = column0 + 1
+                                ' A heading on the last slot ends the page like the separator above.
+                                If column0 > lMaxKoumokuPerPage Then
+                                    Exit For
+                                End If
                             End If
                         End If
                         strPrevRoadKubun = rowRosen("bytRoadKubun").ToString()

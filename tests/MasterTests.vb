@@ -113,6 +113,32 @@ Public Class MasterTests
                    End Sub)
     End Sub
 
+    ''' <summary>
+    ''' 登録路線名一覧 when 一般国道 has no routes, 主要地方道 has 26 and 一般県道 53: the first heading is
+    ''' 主要地方道, 一般県道's heading at slot 29 opens the middle column, and 市町村道's heading at slot 84
+    ''' sends its route to the top of page 2.
+    ''' </summary>
+    <Fact>
+    Public Sub RosenListHeadsEachTypeInItsColumn()
+        OnUiThread(Sub()
+                       NewFile(0)
+                       Exec("DELETE FROM mst_Rosen WHERE bytRoadKubun <> 4", Conf)
+                       For i As Integer = 1 To 53
+                           If i <= 26 Then Exec(String.Format("INSERT INTO mst_Rosen VALUES (2, {0}, '主要地方道{0}号線', NULL)", i), Conf)
+                           Exec(String.Format("INSERT INTO mst_Rosen VALUES (3, {0}, '県道{0}号線', NULL)", i), Conf)
+                       Next
+                       Forms.frmPrint.PrintID = "登録路線名一覧"
+                       Using doc As C1.C1Preview.C1PrintDocument = Forms.frmPrint.MakeDocument()
+                           Dim pages = doc.GetPageTexts().Select(Function(p) p.Select(Function(t) If(t, "").Trim()).ToList()).ToList()
+                           Assert.Equal(2, pages.Count)
+                           Assert.Equal("主要地方道", pages(0).First(Function(t) {"一般国道", "主要地方道"}.Contains(t)))
+                           Assert.Contains("県道53号線", pages(0))
+                           Assert.DoesNotContain("市道1号線", pages(0))
+                           Assert.Equal({"市町村道", "1", "市道1号線"}, pages(1).SkipWhile(Function(t) t <> "市町村道").Take(3))
+                       End Using
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub JititaiPerKindAddModifyDeleteSaves()
         OnUiThread(Sub()
