@@ -249,7 +249,7 @@ Partial Module ModPrt
             For fDan = 1 To 7
                 w1 = w1 & "|"
                 w2 = w2 & "|"
-                dblVal = Format(rc(fDan), "")
+                If IsDBNull(rc(fDan)) Then dblVal = 0 Else dblVal = Format(rc(fDan), "")
                 ' A zero volume leaves its cell blank and adds nothing to any total.
                 If dblVal <> 0 And Not IsDBNull(dblVal) Then
                     w1 = w1 & Format(dblVal, "0.0")
@@ -304,7 +304,7 @@ Partial Module ModPrt
             For fDan = 1 To 7
                 w1 = w1 & "|"
                 w2 = w2 & "|"
-                dblVal = Format(rc(fDan), "")
+                If IsDBNull(rc(fDan)) Then dblVal = 0 Else dblVal = Format(rc(fDan), "")
                 If dblVal <> 0 And Not IsDBNull(dblVal) Then
                     w1 = w1 & Format(dblVal, "0.0")
                     w2 = w2 & Format(dblVal * X(fDan), "0.0")
@@ -492,7 +492,7 @@ Partial Module ModPrt
         Else
             For fDan = 1 To 7  'tegata購入時、深い掘削（3列目ー欠番）対応
                 w1 = w1 & "|"
-                dblVal = Format(rc(fDan), "")
+                If IsDBNull(rc(fDan)) Then dblVal = 0 Else dblVal = Format(rc(fDan), "")
                 If dblVal <> 0 And Not IsDBNull(dblVal) Then
                     w1 = w1 & Format(dblVal, "0.0")
                     ' These are natural ground volumes, added to the column totals as printed, to
@@ -537,7 +537,7 @@ Partial Module ModPrt
         Else
             For fDan = 1 To 7  'tegata購入時、深い掘削（3列目ー欠番）対応
                 w1 = w1 & "|"
-                dblVal = Format(rc(fDan), "")
+                If IsDBNull(rc(fDan)) Then dblVal = 0 Else dblVal = Format(rc(fDan), "")
                 If dblVal <> 0 And Not IsDBNull(dblVal) Then
                     w1 = w1 & Format(dblVal, "0.0")
                     dblSumKei(fDan) = Format(dblSumKei(fDan) + dblVal, "0.0")
@@ -580,7 +580,7 @@ Partial Module ModPrt
             For fDan = 1 To 7  'tegata購入時、深い掘削（3列目ー欠番）対応
                 w1 = w1 & "|"
                 w2 = w2 & "|"
-                dblVal = Format(rc(fDan), "")
+                If IsDBNull(rc(fDan)) Then dblVal = 0 Else dblVal = Format(rc(fDan), "")
                 If dblVal <> 0 And Not IsDBNull(dblVal) Then
                     ' Row 103 holds volumes with C already applied, so the f=1 row divides by the
                     ' factor and the f=C row prints the stored value; e.g. 22.0 with C = 1.1 shows
