@@ -328,11 +328,11 @@ Partial Public Class frmJyudanRyuyou
                                 Chk_RYUYO = False
                                 Exit Function
                             Else
-                                Ryuyo_NO2 = CType(rsPush2("intRyuyoNo2"), Integer)
+                                Ryuyo_NO2 = CInt(Val("" & rsPush2("intRyuyoNo2")))
                                 ' The numbers differ, so the chain is followed: find the row whose
                                 ' intRyuyoNo2 is the current number and take its intRyuyoNo1.
-                                ' Reaching Ryuyo_NO2, or finding no such row, passes. A zero
-                                ' intRyuyoNo1 leaves the loop and fails.
+                                ' Reaching Ryuyo_NO2, or finding no such row, passes. A zero or
+                                ' empty intRyuyoNo1 leaves the loop and fails.
                                 If Ryuyo_NO1 <> Ryuyo_NO2 Then
                                     'do loop no 1 dankai
                                     Do
@@ -347,7 +347,7 @@ Partial Public Class frmJyudanRyuyou
                                             End If
                                         Next
                                         If kasane_FLG = True Then
-                                            Ryuyo_NO1 = CType(rsPush2("intRyuyoNo1"), Integer)
+                                            Ryuyo_NO1 = CInt(Val("" & rsPush2("intRyuyoNo1")))
                                             If Ryuyo_NO1 > 0 Then
                                                 If Ryuyo_NO1 <> Ryuyo_NO2 Then
                                                 Else
